@@ -39,7 +39,7 @@ Public Class frmScheduler
             objReg = objReg.OpenSubKey("Software\QuavoVel\BlueMarket pro\Scheduler")
             dtpStart.Text = CStr(objReg.GetValue("Start"))
         Catch
-            dtpStart.Text = CStr(Date.Now)
+            dtpStart.Value = Date.Now
         End Try
     End Sub
 
@@ -55,7 +55,7 @@ Public Class frmScheduler
             objReg = objReg.OpenSubKey("Software\QuavoVel\BlueMarket pro\Scheduler")
             dtpStop.Text = CStr(objReg.GetValue("Stop"))
         Catch
-            dtpStop.Text = CStr(Date.Now)
+            dtpStop.Value = Date.Now
         End Try
     End Sub
 

@@ -164,7 +164,7 @@ Public Class frmRecoveryMonitor
     End Sub
     Private Sub WritteAutoRecovered(ByVal recovered As Boolean)
         Dim regKey As Microsoft.Win32.RegistryKey
-        regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\LansaVik Co\BlueMarket pro\Settings")
+        regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Settings")
         regKey.SetValue("Recovered", recovered)
     End Sub
 

@@ -1,0 +1,44 @@
+Imports System.Reflection
+
+''' <summary>Drives a form as the program does: shown on the display, its private handlers called by name.</summary>
+Module FormTestHelpers
+
+    Public ReadOnly ProgramsFolder As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "bin"))
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Try
+            Return m.Invoke(target, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Public Function GetPrivate(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    ''' <summary>Starts one of the programs as its README start command does: through the runtime copy that bears its name.</summary>
+    Public Function StartProgram(ByVal exePath As String) As Process
+        Dim name As String = IO.Path.GetFileNameWithoutExtension(exePath)
+        Dim runtime As String = IO.Path.Combine(IO.Path.GetDirectoryName(exePath), name)
+        If Not IO.File.Exists(runtime) Then IO.File.Copy(IO.Path.Combine(ProgramsFolder, "BlueMarket Scheduler"), runtime)
+        Dim psi As New ProcessStartInfo(runtime, """" & exePath & """")
+        psi.UseShellExecute = False
+        psi.WorkingDirectory = IO.Path.GetDirectoryName(exePath)
+        Dim p As Process = Process.Start(psi)
+        For i As Integer = 1 To 100
+            If Process.GetProcessesByName(name).Length > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return p
+    End Function
+
+    Public Sub DeleteRegKey(ByVal path As String)
+        Try
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(path)
+        Catch
+        End Try
+    End Sub
+
+End Module
