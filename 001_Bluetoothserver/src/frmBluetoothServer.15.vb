@@ -128,24 +128,11 @@ Partial Public Class frmBluetoothServer
         na
     End Enum
 
-    Delegate Sub ClearRadioInfoCallback()
-    Delegate Sub ClearDevInfoCallback()
-    Delegate Sub AddToListCallback(ByVal [text] As String, ByVal status As ObexStatusCode)
-    Delegate Sub RefreshDevLstCallback()
-    Delegate Sub cbDevicesCallback(ByVal datasource As Object)
+    Delegate Sub RefreshDevLstCallback(ByVal bUpdateStats As Boolean)
     Delegate Sub progressRSMaxCallback(ByVal max As Int32)
     Delegate Sub progressRSValueCallback(ByVal value As Int32)
-    Delegate Sub PhoneModelsCallback(ByVal [type] As String)
-    Delegate Sub NoDiscoveredDevCallback(ByVal [text] As String)
-    Delegate Sub NoTotalDiscoveredDevCallback(ByVal [text] As String)
-    Delegate Sub StatusCounterCallback(ByVal BTstatus As eBTStatus, ByVal FileSize As Int64, ByVal status As ObexStatusCode)
-    Delegate Sub StatusChangedCallback(ByVal state As eBTStatus)
     Delegate Sub lblProgressCallback(ByVal [text] As String)
     Delegate Sub lblProgress2Callback(ByVal [text] As String)
-    Delegate Sub TdiscoverCallback(ByVal text As String)
-    Delegate Sub SOconnsCallback(ByVal text As String)
-    Delegate Sub ROconnsCallback(ByVal text As String)
-    Delegate Sub DOconnsCallback(ByVal text As String)
 
 #End Region
 

@@ -303,7 +303,7 @@ LoopAround:
         On Error Resume Next
         If lstActiveDevices.InvokeRequired Then
             Dim d As New RefreshDevLstCallback(AddressOf RefreshDevicesList)
-            Me.Invoke(d, New Object() {})
+            Me.Invoke(d, New Object() {bUpdateStats})
         Else
             lstActiveDevices.Items.Clear()
             lstNotActiveDevices.Items.Clear()

@@ -52,7 +52,7 @@ Partial Public Class frmBluetoothServer
             'and set max value
             UpdateprogressRSMax(requestProgress.ContentLength)
             'and set KB to the label
-            UpdatelblProgress2(decimal.Round(requestProgress.ContentLength / 1024, False) & " KB")
+            UpdatelblProgress2(Math.Round(requestProgress.ContentLength / 1024, 0) & " KB")
 
             bt = Nothing
             '---pass in the PIN
