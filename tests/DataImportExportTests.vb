@@ -43,6 +43,61 @@ Public Class DataImportExportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TextAndXmlExportsImportedBackRestoreTheDeletedRows()
+        Dim folder As String = NewFilledFolder()
+        Dim rows As String = TableRows(folder)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            CallPrivate(f, "btnISelAll_Click", f, EventArgs.Empty)
+            f.txtExportFileName.Text = "saved"
+            f.rbExportText.Checked = True
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+            f.rbExportXml.Checked = True
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+
+            ' The text files hold every group but the logos.
+            CallPrivate(f, "EmptyData", True, True, True, True, True, True, True, True, False)
+            Assert.Equal("", TableRows(folder))
+            Import(f, ".txt")
+            Assert.Equal(rows.Replace("tblLogos:ReportsLogo|C:\logo.png|89504E470D0A1A0A" & vbLf, ""), TableRows(folder))
+
+            CallPrivate(f, "EmptyData", True, True, True, True, True, True, True, True, False)
+            Import(f, ".xml")
+            Assert.Equal(rows, TableRows(folder))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SettingsFilesAreHandedToRegeditWhoseFailureIsShownAndLogged()
+        Dim folder As String = NewFilledFolder()
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            Dim logged As Integer = ErrorLogLines().Count
+            f.rbExportReg.Checked = True
+            f.txtExportFileName.Text = "saved"
+            Dim shown As List(Of String) = AnswerMessageBoxes("OK")
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+            Assert.Equal({"Settings export failure!"}, shown)
+
+            File.WriteAllText(DataFile(folder, "saved.reg"), "Windows Registry Editor Version 5.00" & vbCrLf)
+            CallPrivate(f, "ReadFiles")
+            f.ListBoxImport.SetSelected(f.ListBoxImport.Items.IndexOf("saved.reg"), True)
+            shown = AnswerMessageBoxes("OK")
+            CallPrivate(f, "btnImport_Click", f, EventArgs.Empty)
+            Assert.Equal({"Settings import failure!"}, shown)
+
+            Dim lines As List(Of String) = ErrorLogLines().Skip(logged).Where(Function(l) l.Contains("frmDataImportExport_")).ToList
+            Assert.Equal(2, lines.Count)
+            Assert.Contains("frmDataImportExport_ExportSettings: 53 System.IO.FileNotFoundException", lines(0))
+            Assert.Contains("frmDataImportExport_ImportSettings: 53 System.IO.FileNotFoundException", lines(1))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' A server folder as NewServerFolder makes it, with one row in every table the window handles.
     Private Function NewFilledFolder() As String
         Dim folder As String = NewServerFolder()
@@ -72,6 +127,58 @@ Public Class DataImportExportTests
         SetPrivate(f, "strAppDataDir", folder & "\Data")
         f.Show()
         Return f
+    End Function
+
+    ' Selects every listed file of that kind and presses Import.
+    Private Sub Import(ByVal f As frmDataImportExport, ByVal extension As String)
+        f.ListBoxImport.ClearSelected()
+        For i As Integer = 0 To f.ListBoxImport.Items.Count - 1
+            If f.ListBoxImport.Items(i).ToString.EndsWith(extension) Then f.ListBoxImport.SetSelected(i, True)
+        Next
+        CallPrivate(f, "btnImport_Click", f, EventArgs.Empty)
+    End Sub
+
+    ' Every row of the window's tables, one a line, without the numbers the database gives new rows.
+    Private Function TableRows(ByVal folder As String) As String
+        Dim text As New Text.StringBuilder
+        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "Database.mdb"))
+            conn.Open()
+            For Each table As String In Tables
+                Using reader As Mono.Data.Sqlite.SqliteDataReader = New Mono.Data.Sqlite.SqliteCommand("SELECT * FROM " & table, conn).ExecuteReader()
+                    While reader.Read()
+                        Dim fields As New List(Of String)
+                        For i As Integer = 0 To reader.FieldCount - 1
+                            If reader.GetName(i) = "ID" And table <> "tblBTDevices" And table <> "tblBTRadio" And table <> "tblRSSmenu" Then Continue For
+                            fields.Add(If(TypeOf reader(i) Is Byte(), BitConverter.ToString(CType(reader(i), Byte())).Replace("-", ""), reader(i).ToString))
+                        Next
+                        text.Append(table & ":" & String.Join("|", fields) & vbLf)
+                    End While
+                End Using
+            Next
+        End Using
+        Return text.ToString
+    End Function
+
+    ' Clicks, in the message boxes the next steps show, the named buttons one after the other, as
+    ' a user would; the list returned fills with the boxes' texts.
+    Private Function AnswerMessageBoxes(ByVal ParamArray buttons() As String) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick, Sub()
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                                   If box Is Nothing Then Exit Sub
+                                   shown.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
+                                   If shown.Count = buttons.Length Then timer.Dispose()
+                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = buttons(shown.Count - 1)).PerformClick()
+                               End Sub
+        timer.Start()
+        Return shown
+    End Function
+
+    ' The lines the program's error logger has written so far.
+    Private Function ErrorLogLines() As List(Of String)
+        Dim log As String = Path.Combine(Application.StartupPath, "ErrorLog.txt")
+        Return If(File.Exists(log), File.ReadAllLines(log).ToList, New List(Of String))
     End Function
 
     Private Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
