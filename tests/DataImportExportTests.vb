@@ -98,12 +98,70 @@ Public Class DataImportExportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BackupCopiesTablesLogsLogoAndDatabaseToDataBackupAndRestoreBringsTheRowsBack()
+        Dim folder As String = NewFilledFolder()
+        Dim rows As String = TableRows(folder)
+        File.WriteAllText(Path.Combine(folder, "ServerLog.txt"), "Server started" & vbCrLf)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            CallPrivate(f, "btnBackup_Click", f, EventArgs.Empty)
+            Dim backup As String = Path.Combine(folder, "Data", "Backup")
+            For Each suffix As String In {"DEVS", "DLOG", "RSLOG", "RAD", "TIME", "LOGO", "RSSM", "RSSF", "COD", "CMP"}
+                Assert.True(File.Exists(Path.Combine(backup, "Backup_" & suffix & ".xml")), suffix)
+            Next
+            Assert.Equal(File.ReadAllBytes(Path.Combine(folder, "Database.mdb")), File.ReadAllBytes(Path.Combine(backup, "Database.mdb")))
+            Assert.Equal({&H89, &H50, &H4E, &H47, &HD, &HA, &H1A, &HA}, File.ReadAllBytes(Path.Combine(backup, "ReportsLogo.png")).Select(Function(b) CInt(b)))
+            Assert.Equal("Server started" & vbCrLf, File.ReadAllText(Path.Combine(backup, "ServerLog.txt")))
+            Assert.Equal("Latest backup: " & File.GetLastWriteTime(Path.Combine(backup, "Backup_DEVS.xml")), f.lblLatestBackup.Text)
+
+            Exec(folder, "DELETE FROM tblBTDevices; INSERT INTO tblPersonalCodes VALUES ('ZZ','z.jpg')")
+            File.Delete(Path.Combine(folder, "ServerLog.txt"))
+            CallPrivate(f, "btnRestore_Click", f, EventArgs.Empty)
+            Assert.Equal(rows, TableRows(folder))
+            Assert.Equal("Server started" & vbCrLf, File.ReadAllText(Path.Combine(folder, "ServerLog.txt")))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ABackupWithCompressionZipsTheNamedFilesWithTheLogoAsStoredAndRestoreTakesThatZip()
+        Dim folder As String = NewFilledFolder()
+        Dim rows As String = TableRows(folder)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            f.chkBackupZIP.Checked = True
+            CallPrivate(f, "chkBackupZIP_Click", f.chkBackupZIP, EventArgs.Empty)
+            Assert.True(New clsBT().ZipBackup)
+            Assert.Equal("Latest backup: Never done!", f.lblLatestBackup.Text)
+            ' The settings file regedit would write (it can't be had here; see the README).
+            Dim backup As String = Path.Combine(folder, "Data", "Backup")
+            File.WriteAllText(Path.Combine(backup, "Backup_Settings.reg"), "Windows Registry Editor Version 5.00" & vbCrLf)
+            CallPrivate(f, "btnBackup_Click", f, EventArgs.Empty)
+
+            ' The zip is the only file left in Data\Backup.
+            Dim zip As String = New clsBT().ZipBackupLatest.Replace("\", "/")
+            Assert.Equal({zip}, Directory.GetFiles(backup))
+            Dim listed As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(zip))
+            For Each name As String In {"Backup_DEVS.xml", "Backup_LOGO.xml", "Backup_CMP.xml", "Backup_Settings.reg", "Database.mdb", "ReportsLogo.png"}
+                Assert.Contains(name, listed)
+            Next
+            Assert.Equal("Latest backup: " & File.GetLastWriteTime(zip), f.lblLatestBackup.Text)
+
+            Exec(folder, "DELETE FROM tblBTDevices; INSERT INTO tblPersonalCodes VALUES ('ZZ','z.jpg')")
+            CallPrivate(f, "btnRestore_Click", f, EventArgs.Empty)
+            Assert.Equal(rows, TableRows(folder))
+            Assert.Equal({zip}, Directory.GetFiles(backup))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' A server folder as NewServerFolder makes it, with one row in every table the window handles.
     Private Function NewFilledFolder() As String
         Dim folder As String = NewServerFolder()
-        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "Database.mdb"))
-            conn.Open()
-            Dim cmd As New Mono.Data.Sqlite.SqliteCommand(
+        Exec(folder,
                 "INSERT INTO tblBTDevices VALUES ('001122AABBCC','Nokia 6300',5243404,'2024-03-05 10:11:12','2024-03-06 11:12:13',1,0,1,0);" &
                 "INSERT INTO tblBTLogD VALUES ('2024-03-05 10:00:00',1,3,2,1,'Discovery done',1,'BlueMarket Radio');" &
                 "INSERT INTO tblBTLogRS VALUES ('2024-03-05 10:05:00',4,'001122AABBCC','promo.jpg',12345,'Sent',160,'BlueMarket Radio');" &
@@ -113,15 +171,23 @@ Public Class DataImportExportTests
                 "INSERT INTO tblRSSmenu VALUES ('news','News',1);" &
                 "INSERT INTO tblRSSfeeds VALUES ('Local news','http://127.0.0.1:2580/rss.xml','news',1);" &
                 "INSERT INTO tblPersonalCodes VALUES ('AB12CD34','gift.jpg');" &
-                "INSERT INTO tblCampaigns (SendingPeriod,DateTimeStart,DateTimeStop,SendingType,FileToSend,Active) VALUES (0,'2024-04-01 09:00:00','2024-04-02 18:00:00',2,'camp.jpg',1);", conn)
-            cmd.ExecuteNonQuery()
-        End Using
+                "INSERT INTO tblCampaigns (SendingPeriod,DateTimeStart,DateTimeStop,SendingType,FileToSend,Active) VALUES (0,'2024-04-01 09:00:00','2024-04-02 18:00:00',2,'camp.jpg',1);")
         Return folder
     End Function
+
+    Private Sub Exec(ByVal folder As String, ByVal sql As String)
+        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "Database.mdb"))
+            conn.Open()
+            Call New Mono.Data.Sqlite.SqliteCommand(sql, conn).ExecuteNonQuery()
+        End Using
+    End Sub
 
     ' The window as mnuIO_Click makes it, told that the program's folder is the test's server folder
     ' (its own field initialisers would take the test host's folder); Show runs its Load.
     Private Function OpenWindow(ByVal folder As String) As frmDataImportExport
+        Dim settings As New clsBT
+        settings.ZipBackup = False
+        settings.ZipBackupLatest = ""
         Dim f As New frmDataImportExport
         SetPrivate(f, "strAppPath", folder)
         SetPrivate(f, "strAppDataDir", folder & "\Data")

@@ -307,7 +307,8 @@ Partial Public Class frmDataImportExport
                 If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ErrorLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ErrorLog.txt", "")
                 If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ServerLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ServerLog.txt", "")
                 objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Database.mdb", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ReportsLogo.jpg", "")
+                ' ObtainPhoto names the logo by the extension of its stored path, and writes none without a logo row.
+                For Each strLogo As String In System.IO.Directory.GetFiles(Me.strAppPath & "\Data\Backup", "ReportsLogo*") : objZFCreateNew.AddFile(strLogo, "") : Next
 
                 objZFCreateNew.Save()
                 objZFCreateNew.Dispose()
@@ -335,7 +336,7 @@ Partial Public Class frmDataImportExport
                     System.IO.File.Delete(Me.strAppPath & "\Data\Backup\ErrorLog.txt")
                     System.IO.File.Delete(Me.strAppPath & "\Data\Backup\ServerLog.txt")
                     System.IO.File.Delete(Me.strAppPath & "\Data\Backup\Database.mdb")
-                    System.IO.File.Delete(Me.strAppPath & "\Data\Backup\ReportsLogo.jpg")
+                    For Each strLogo As String In System.IO.Directory.GetFiles(Me.strAppPath & "\Data\Backup", "ReportsLogo*") : System.IO.File.Delete(strLogo) : Next
                 Catch ex As Exception
                     ErrorLogger("frmDataImportExport_Backup2", Err)
 

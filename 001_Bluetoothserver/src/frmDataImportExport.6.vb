@@ -549,7 +549,7 @@ Partial Public Class frmDataImportExport
                     File.Delete(strAppPath & "\Data\Backup\ErrorLog.txt")
                     File.Delete(strAppPath & "\Data\Backup\ServerLog.txt")
                     File.Delete(strAppPath & "\Data\Backup\Database.mdb")
-                    File.Delete(strAppPath & "\Data\Backup\ReportsLogo.jpg")
+                    For Each strLogo As String In Directory.GetFiles(strAppPath & "\Data\Backup", "ReportsLogo*") : File.Delete(strLogo) : Next
                 Catch exep As Exception
                     ErrorLogger("frmDataImportExport_Backup2", Err)
                 End Try
