@@ -158,6 +158,46 @@ Public Class DataImportExportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DeleteDataWithEverythingTickedEmptiesEveryTableMiscIncludedAndTheServerAndErrorLogs()
+        Dim folder As String = NewFilledFolder()
+        File.WriteAllText(Path.Combine(folder, "ServerLog.txt"), "Server started" & vbCrLf)
+        File.WriteAllText(Path.Combine(folder, "ErrorLog.txt"), "An error" & vbCrLf)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            CallPrivate(f, "btnDSelAll_Click", f, EventArgs.Empty)
+            Dim shown As List(Of String) = AnswerMessageBoxes("Yes")
+            CallPrivate(f, "btnDeleteData_Click", f, EventArgs.Empty)
+            Assert.Equal({"Are You sure that You want to Delete selected data?" & vbCrLf & "You should backup all data first!"}, shown)
+            Assert.Equal("", TableRows(folder))
+            Assert.False(File.Exists(Path.Combine(folder, "ServerLog.txt")))
+            Assert.False(File.Exists(Path.Combine(folder, "ErrorLog.txt")))
+            Assert.False(f.chkDMisc.Checked Or f.chkDDevices.Checked Or f.chkDServerErrLog.Checked)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteDataTakesOnlyTheTickedGroupAndNothingWhenTheQuestionIsAnsweredNo()
+        Dim folder As String = NewFilledFolder()
+        Dim rows As String = TableRows(folder)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            f.chkDMisc.Checked = True
+            AnswerMessageBoxes("No")
+            CallPrivate(f, "btnDeleteData_Click", f, EventArgs.Empty)
+            Assert.Equal(rows, TableRows(folder))
+
+            f.chkDMisc.Checked = True
+            AnswerMessageBoxes("Yes")
+            CallPrivate(f, "btnDeleteData_Click", f, EventArgs.Empty)
+            Assert.Equal(Text.RegularExpressions.Regex.Replace(rows, "^(tblBTRadio|tblLogos):.*\n", "", Text.RegularExpressions.RegexOptions.Multiline), TableRows(folder))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' A server folder as NewServerFolder makes it, with one row in every table the window handles.
     Private Function NewFilledFolder() As String
         Dim folder As String = NewServerFolder()

@@ -599,7 +599,7 @@ Partial Public Class frmDataImportExport
 
         Select Case MsgBox("Are You sure that You want to Delete selected data?" & vbCrLf & "You should backup all data first!", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Delete data")
             Case MsgBoxResult.Yes
-                EmptyData(chkDDevices.Checked, chkDDiscoverLog.Checked, chkDRecSendLog.Checked, chkDTimer.Checked, False, chkDRSS.Checked, chkDPersonalCodes.Checked, chkDCampaigns.Checked, chkDServerErrLog.Checked)
+                EmptyData(chkDDevices.Checked, chkDDiscoverLog.Checked, chkDRecSendLog.Checked, chkDTimer.Checked, chkDMisc.Checked, chkDRSS.Checked, chkDPersonalCodes.Checked, chkDCampaigns.Checked, chkDServerErrLog.Checked)
                 ' All boxes are cleared after the delete, whether or not every step succeeded.
                 chkDDevices.Checked = False
                 chkDRecSendLog.Checked = False
