@@ -198,6 +198,32 @@ Public Class DataImportExportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ANewEventPutsTheBlankDatabaseInPlaceDeletesTheLogsAndHandsEventKeyToRegedit()
+        Dim folder As String = NewFilledFolder()
+        File.WriteAllText(Path.Combine(folder, "ServerLog.txt"), "Server started" & vbCrLf)
+        File.WriteAllText(Path.Combine(folder, "ErrorLog.txt"), "An error" & vbCrLf)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            File.Copy(Path.Combine(ProgramsFolder, "Data", "blank_Database.mdb"), DataFile(folder, "blank_Database.mdb"))
+            File.WriteAllText(DataFile(folder, "Event.key"), "Windows Registry Editor Version 5.00" & vbCrLf)
+            Dim logged As Integer = ErrorLogLines().Count
+            Dim shown As List(Of String) = AnswerMessageBoxes("Yes", "OK")
+            CallPrivate(f, "LinkLblNextEvent_LinkClicked", f.LinkLblNextEvent, New LinkLabelLinkClickedEventArgs(f.LinkLblNextEvent.Links(0)))
+            Assert.Equal(2, shown.Count)
+            Assert.StartsWith("This will erase all your data enteries:", shown(0))
+            Assert.Equal("All files & settings prepared for your next event!", shown(1))
+
+            Assert.Equal(File.ReadAllBytes(DataFile(folder, "blank_Database.mdb")), File.ReadAllBytes(Path.Combine(folder, "Database.mdb")))
+            Assert.Equal("", TableRows(folder))
+            Assert.False(File.Exists(Path.Combine(folder, "ServerLog.txt")))
+            Assert.False(File.Exists(Path.Combine(folder, "ErrorLog.txt")))
+            Assert.Contains(ErrorLogLines().Skip(logged), Function(l) l.Contains("frmDataImportExport_ImportSettings: 53 System.IO.FileNotFoundException"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' A server folder as NewServerFolder makes it, with one row in every table the window handles.
     Private Function NewFilledFolder() As String
         Dim folder As String = NewServerFolder()
