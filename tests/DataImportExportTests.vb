@@ -9,6 +9,8 @@ Imports Xunit
 ''' </summary>
 <Collection("Registry")>
 Public Class DataImportExportTests
+    Private ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Shown As New List(Of String)
     Private ReadOnly Tables() As String = {"tblBTDevices", "tblBTLogD", "tblBTLogRS", "tblBTTimer", "tblBTRadio", "tblLogos", "tblRSSmenu", "tblRSSfeeds", "tblPersonalCodes", "tblCampaigns"}
 
     <Fact>
@@ -224,6 +226,32 @@ Public Class DataImportExportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RequestsTheWindowRefusesAreAnsweredAsItSaysAndLeaveFilesAndRowsAlone()
+        Dim folder As String = NewFilledFolder()
+        Dim rows As String = TableRows(folder)
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            Dim shown As List(Of String) = AnswerMessageBoxes("OK", "OK", "OK", "OK", "OK", "OK")
+            f.rbExportText.Checked = True
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+            f.txtExportFileName.Text = "saved"
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+            f.chkDevices.Checked = True
+            File.WriteAllText(DataFile(folder, "saved_CMP.txt"), "")
+            CallPrivate(f, "btnExport_Click", f, EventArgs.Empty)
+            CallPrivate(f, "btnImport_Click", f, EventArgs.Empty)
+            CallPrivate(f, "btnRestore_Click", f, EventArgs.Empty)
+            CallPrivate(f, "btnDeleteData_Click", f, EventArgs.Empty)
+            Assert.Equal({"Type file name!", "Choose at least one data!", "File with this name already exists! Choose another name.",
+                          "Select file to Import!", "No backup files!", "No data selected!"}, shown)
+            Assert.Equal({"saved_CMP.txt"}, Directory.GetFiles(Path.Combine(folder, "Data")).Select(Function(x) Path.GetFileName(x)))
+            Assert.Equal(rows, TableRows(folder))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' A server folder as NewServerFolder makes it, with one row in every table the window handles.
     Private Function NewFilledFolder() As String
         Dim folder As String = NewServerFolder()
@@ -257,6 +285,17 @@ Public Class DataImportExportTests
         Dim f As New frmDataImportExport
         SetPrivate(f, "strAppPath", folder)
         SetPrivate(f, "strAppDataDir", folder & "\Data")
+        ' A message box nobody expects gets its first button, so that no test waits on it.
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick, Sub()
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                                   If box Is Nothing Then Exit Sub
+                                   Shown.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
+                                   Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                                   box.Controls.OfType(Of Button).First(Function(b) answer Is Nothing Or b.Text = answer).PerformClick()
+                               End Sub
+        AddHandler f.FormClosed, Sub() timer.Dispose()
+        timer.Start()
         f.Show()
         Return f
     End Function
@@ -291,20 +330,12 @@ Public Class DataImportExportTests
         Return text.ToString
     End Function
 
-    ' Clicks, in the message boxes the next steps show, the named buttons one after the other, as
-    ' a user would; the list returned fills with the boxes' texts.
+    ' Has the message boxes of the next steps answered with the named buttons, one after the other,
+    ' as a user would; the list returned fills with the boxes' texts.
     Private Function AnswerMessageBoxes(ByVal ParamArray buttons() As String) As List(Of String)
-        Dim shown As New List(Of String)
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick, Sub()
-                                   Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
-                                   If box Is Nothing Then Exit Sub
-                                   shown.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)))
-                                   If shown.Count = buttons.Length Then timer.Dispose()
-                                   box.Controls.OfType(Of Button).First(Function(b) b.Text = buttons(shown.Count - 1)).PerformClick()
-                               End Sub
-        timer.Start()
-        Return shown
+        Shown.Clear()
+        For Each b As String In buttons : Answers.Enqueue(b) : Next
+        Return Shown
     End Function
 
     ' The lines the program's error logger has written so far.
