@@ -30,7 +30,7 @@ Public Class frmDevicesList
         Dim regGetValueN As RegistryKey = Registry.LocalMachine
         Dim returnedKeyValue As Object
         Try
-            regGetValueN = regGetValueN.OpenSubKey("Software\QuavoVel\BlueMarket pro\Options")
+            regGetValueN = regGetValueN.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             returnedKeyValue = regGetValueN.GetValue("Database path")
             ' With Option Strict Off, a missing value (Nothing) compares equal to "" here, so it
             ' takes the fallback.

@@ -17,7 +17,7 @@ Public Class frmDevicesType
         Try
             ' A missing key gives Nothing and makes GetValue throw. The catch then falls back to
             ' the Database.mdb file in the startup folder, as an empty value does.
-            regkey = regkey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
+            regkey = regkey.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             Dim regvalue = regkey.GetValue("Database path")
             If regvalue <> "" Then
                 fReadDatabasePath = regvalue

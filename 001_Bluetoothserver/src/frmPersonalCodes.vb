@@ -58,7 +58,7 @@ Public Class frmPersonalCodes
         Dim SettingsRegKey As RegistryKey = Registry.LocalMachine
         Dim objStr As Object
         Try
-            SettingsRegKey = SettingsRegKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
+            SettingsRegKey = SettingsRegKey.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             objStr = SettingsRegKey.GetValue("Database path")
             If objStr <> "" Then
                 RetVal = objStr
@@ -79,7 +79,7 @@ Public Class frmPersonalCodes
         Dim SettingsRegKey As RegistryKey = Registry.LocalMachine
         Dim objStr As Object
         Try
-            SettingsRegKey = SettingsRegKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Settings")
+            SettingsRegKey = SettingsRegKey.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Settings")
             objStr = SettingsRegKey.GetValue("OutboxFolderPath")
             If objStr <> "" Then
                 RetVal = objStr

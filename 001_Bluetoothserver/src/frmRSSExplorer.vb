@@ -29,7 +29,7 @@ Public Class frmRSSExplorer
         Dim keyHKLM As Microsoft.Win32.RegistryKey
         keyHKLM = Microsoft.Win32.Registry.LocalMachine
         Try
-            keyHKLM = keyHKLM.OpenSubKey("Software\QuavoVel\BlueMarket pro\Options")
+            keyHKLM = keyHKLM.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             Dim unamereg As Object
             unamereg = keyHKLM.GetValue("Database path")
 
