@@ -13,6 +13,7 @@ Imports Xunit
 Public Class DataWindowsTests
     Implements IDisposable
 
+    Private Const SettingsKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Settings"
     Private ReadOnly m_Timers As New List(Of Timer)
 
     <Fact>
@@ -80,11 +81,135 @@ Public Class DataWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DevicesTypeAddsRefreshesAndDeletesADevicePrefixToPhoneTypeEntry()
+        Dim folder As String = NewServerFolder()
+        Dim f As New frmDevicesType
+        f.Show()
+        Try
+            f.txtDeviceType.Text = "Samsung"
+            f.txtDeviceID.Text = "002233"
+            Run(Answer("Yes"))
+            f.btnAdd.PerformClick()
+            Assert.Equal("Samsung", QueryScalar(folder, "SELECT DeviceType FROM tblBluePrints WHERE DeviceID = '002233'"))
+            Exec(folder, "INSERT INTO tblBluePrints (DeviceType,DeviceID) VALUES ('Nokia','001122')")
+            f.btnRefresh.PerformClick()
+            Assert.Equal({"Nokia", "Samsung"}, f.lvwDevsType.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+
+            f.lvwDevsType.Items(0).Selected = True
+            Assert.Equal("001122", f.txtDeviceID.Text)
+            Run(Answer("Yes"))
+            f.btnDelete.PerformClick()
+            Assert.Equal(0L, QueryScalar(folder, "SELECT COUNT(*) FROM tblBluePrints WHERE DeviceType = 'Nokia'"))
+            Assert.Equal("1", f.lblListCount.Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IOExplorerAddsThePhoneFolderChosenInDevicesTypeAndRemovesIt()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblBluePrints (DeviceType,DeviceID) VALUES ('Samsung','002233')")
+        Dim outbox As String = NewInOutbox(folder)(1)
+        Dim f As New frmIOExplorer
+        f.Show()
+        Try
+            Run(Inside(Of frmDevicesType)(Sub(t)
+                                              t.lvwDevsType.Items(0).Selected = True
+                                              t.btnOK.PerformClick()
+                                          End Sub))
+            f.btnAddPhone.PerformClick()
+            Assert.True(Directory.Exists(Path.Combine(outbox, "Samsung")))
+            Assert.Equal("Samsung", f.cboPhonesList.Text)
+
+            Run(Answer("Yes"))
+            f.btnRemovePhone.PerformClick()
+            Assert.False(Directory.Exists(Path.Combine(outbox, "Samsung")))
+            Assert.Equal(0, f.cboPhonesList.SelectedIndex)
+            Assert.Equal(1, f.cboPhonesList.Items.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IOExplorerListsAddsAndRemovesInboxFiles()
+        Dim folder As String = NewServerFolder()
+        Dim inbox As String = NewInOutbox(folder)(0)
+        File.WriteAllText(Path.Combine(inbox, "card.vcf"), "BEGIN:VCARD")
+        Dim picture As String = Path.Combine(folder, "photo.jpg")
+        File.WriteAllText(picture, "jpg")
+        Dim f As New frmIOExplorer
+        f.Show()
+        Try
+            Assert.Equal({"card.vcf"}, f.lstInbox.Items.Cast(Of String))
+            Run(ChooseFile(picture))
+            f.btnIAdd.PerformClick()
+            Assert.Equal("jpg", File.ReadAllText(Path.Combine(inbox, "photo.jpg")))
+            Assert.Contains("photo.jpg", f.lstInbox.Items.Cast(Of String))
+
+            f.lstInbox.SelectedItem = "card.vcf"
+            Run(Answer("Yes"))
+            f.btnIRemove.PerformClick()
+            Assert.False(File.Exists(Path.Combine(inbox, "card.vcf")))
+            Assert.Equal({"photo.jpg"}, f.lstInbox.Items.Cast(Of String))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IOExplorerAddsAndRemovesFilesInTheOutboxFolderOfAPhone()
+        Dim folder As String = NewServerFolder()
+        Dim outbox As String = NewInOutbox(folder)(1)
+        File.WriteAllText(Path.Combine(outbox, "promo.jpg"), "all")
+        Directory.CreateDirectory(Path.Combine(outbox, "Nokia"))
+        File.WriteAllText(Path.Combine(outbox, "Nokia", "nokia.jpg"), "nokia")
+        Dim picture As String = Path.Combine(folder, "new.jpg")
+        File.WriteAllText(picture, "new")
+        Dim f As New frmIOExplorer
+        f.Show()
+        Try
+            Assert.Equal({"promo.jpg"}, f.lstOutbox.Items.Cast(Of String))
+            f.cboPhonesList.SelectedItem = "Nokia"
+            Assert.Equal({"nokia.jpg"}, f.lstOutbox.Items.Cast(Of String))
+            Run(ChooseFile(picture))
+            f.btnOAdd.PerformClick()
+            Assert.Equal("new", File.ReadAllText(Path.Combine(outbox, "Nokia", "new.jpg")))
+
+            f.lstOutbox.SelectedItem = "nokia.jpg"
+            Run(Answer("Yes"))
+            f.btnORemove.PerformClick()
+            Assert.Equal({"new.jpg"}, Directory.GetFiles(Path.Combine(outbox, "Nokia")).Select(Function(p) Path.GetFileName(p)))
+            Assert.Equal({"new.jpg"}, f.lstOutbox.Items.Cast(Of String))
+            Assert.True(File.Exists(Path.Combine(outbox, "promo.jpg")))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t As Timer In m_Timers
             t.Stop()
         Next
+        Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(SettingsKey, True)
+        If key IsNot Nothing Then
+            key.DeleteValue("InboxFolderPath", False)
+            key.DeleteValue("OutboxFolderPath", False)
+        End If
     End Sub
+
+    ' Inbox and Outbox folders in the server folder, named in the settings as Server Options would.
+    Private Function NewInOutbox(ByVal folder As String) As String()
+        Dim boxes() As String = {Path.Combine(folder, "Inbox"), Path.Combine(folder, "Outbox")}
+        Directory.CreateDirectory(boxes(0))
+        Directory.CreateDirectory(boxes(1))
+        Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey(SettingsKey)
+        key.SetValue("InboxFolderPath", boxes(0))
+        key.SetValue("OutboxFolderPath", boxes(1))
+        Return boxes
+    End Function
 
     Private Sub Exec(ByVal folder As String, ByVal sql As String)
         QueryScalar(folder, sql)
@@ -113,6 +238,18 @@ Public Class DataWindowsTests
                    Dim box As Form = OpenForms().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                    If box Is Nothing Then Return Nothing
                    Return AddressOf box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick
+               End Function
+    End Function
+
+    ' The program's file dialog, given one file by its full path.
+    Private Function ChooseFile(ByVal file As String) As Func(Of Action)
+        Return Function()
+                   Dim dialog As Form = OpenForms().FirstOrDefault(Function(f) f.Text = "Select file(s)")
+                   If dialog Is Nothing Then Return Nothing
+                   Return Sub()
+                              dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                              dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                          End Sub
                End Function
     End Function
 
