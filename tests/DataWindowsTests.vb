@@ -189,6 +189,109 @@ Public Class DataWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PersonalCodesAddsAnEightCharacterCodeForAnOutboxFileAndRefusesAShorterOne()
+        Dim folder As String = NewServerFolder()
+        File.WriteAllText(Path.Combine(NewInOutbox(folder)(1), "gift.jpg"), "gift")
+        Dim f As New frmPersonalCodes
+        f.Show()
+        Try
+            Assert.Equal({"gift.jpg"}, f.cboFile.Items.Cast(Of String))
+            f.txtCode.Text = "AB12CD34"
+            f.cboFile.SelectedItem = "gift.jpg"
+            Run(Answer("Yes"))
+            f.btnAdd.PerformClick()
+            Assert.Equal("gift.jpg", QueryScalar(folder, "SELECT FilePath FROM tblPersonalCodes WHERE CodeID = 'AB12CD34'"))
+            Assert.Equal("AB12CD34", f.lvwPersonalCodes.Items(0).SubItems(2).Text)
+
+            ' Seven characters: nothing asked, nothing stored.
+            f.txtCode.Text = "AB12CD3"
+            f.cboFile.SelectedItem = "gift.jpg"
+            Run(Answer("Yes"))
+            f.btnAdd.PerformClick()
+            Assert.Equal(1L, QueryScalar(folder, "SELECT COUNT(*) FROM tblPersonalCodes"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PersonalCodesGeneratesTheAskedNumberOfRandomEightDigitCodesForTheFile()
+        Dim folder As String = NewServerFolder()
+        File.WriteAllText(Path.Combine(NewInOutbox(folder)(1), "gift.jpg"), "gift")
+        Dim f As New frmPersonalCodes
+        f.Show()
+        Try
+            f.nudGenerateNo.Value = 5
+            f.cboFile.SelectedItem = "gift.jpg"
+            f.btnGenerate.PerformClick()
+            Assert.Equal("5", f.lblListCount.Text)
+            Assert.Equal(5L, QueryScalar(folder, "SELECT COUNT(*) FROM tblPersonalCodes WHERE FilePath = 'gift.jpg' AND CodeID GLOB '[0-9][0-9][0-9][0-9][0-9][0-9][0-9][0-9]'"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PersonalCodesDeletesTheSelectedCodes()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblPersonalCodes VALUES ('11111111','a.jpg'), ('22222222','a.jpg'), ('33333333','b.jpg')")
+        Dim f As New frmPersonalCodes
+        f.Show()
+        Try
+            f.lvwPersonalCodes.Items(0).Selected = True
+            f.lvwPersonalCodes.Items(2).Selected = True
+            Run(Answer("Yes"))
+            f.btnDelete.PerformClick()
+            Assert.Equal("22222222", QueryScalar(folder, "SELECT group_concat(CodeID) FROM tblPersonalCodes"))
+            Assert.Equal("1", f.lblListCount.Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PersonalCodesDisplaysTheCodesOfTheChosenFileAndStaysOpenWhenOpenedFromServerOptions()
+        Dim folder As String = NewServerFolder()
+        Dim outbox As String = NewInOutbox(folder)(1)
+        File.WriteAllText(Path.Combine(outbox, "a.jpg"), "a")
+        File.WriteAllText(Path.Combine(outbox, "b.jpg"), "b")
+        Exec(folder, "INSERT INTO tblPersonalCodes VALUES ('11111111','a.jpg'), ('22222222','b.jpg'), ('33333333','b.jpg')")
+        Dim shown() As String = Nothing
+        Run(Inside(Of frmPersonalCodes)(Sub(p)
+                                            p.cboFileName.SelectedItem = "b.jpg"
+                                            p.btnView.PerformClick()
+                                        End Sub),
+            Inside(Of frmPersonalCodes)(Sub(p)
+                                            shown = p.lvwPersonalCodes.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).Concat({p.lblListCount.Text}).ToArray()
+                                            p.btnClose.PerformClick()
+                                        End Sub))
+        ' As the personal-sending link of Server Options opens it.
+        Dim f As New frmPersonalCodes
+        f.ShowDialog()
+        Assert.Equal({"22222222", "33333333", "2"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub PersonalCodesReportShowsTheChosenFileAsFormulaWithTheReportTitles()
+        Dim folder As String = NewServerFolder()
+        File.WriteAllText(Path.Combine(NewInOutbox(folder)(1), "gift.jpg"), "gift")
+        Dim f As New frmPersonalCodes
+        f.Show()
+        Try
+            f.cboFileName.SelectedItem = "gift.jpg"
+            f.btnReport.PerformClick()
+            Assert.Equal({"Report: PersonalCodesReport",
+                          "Table: tblPersonalCodes (" & Path.Combine(folder, "Database.mdb") & ")",
+                          "Selection formula: {tblPersonalCodes.FilePath} = 'gift.jpg'",
+                          "Parameters:",
+                          "  Head1 = BlueMarket Reports", "  Head2 = (Personal codes)", "  Total = Total:", "  CodeID = Code", "  FilePath = File"},
+                         ReportLines())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t As Timer In m_Timers
             t.Stop()
@@ -239,6 +342,13 @@ Public Class DataWindowsTests
                    If box Is Nothing Then Return Nothing
                    Return AddressOf box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick
                End Function
+    End Function
+
+    ' The lines of the report window that is open, which is then closed.
+    Private Function ReportLines() As String()
+        Dim report As frmReport = OpenForms().OfType(Of frmReport)().Single()
+        report.Close()
+        Return report.CrystalReportViewer2.Text.Split({Environment.NewLine}, StringSplitOptions.None)
     End Function
 
     ' The program's file dialog, given one file by its full path.

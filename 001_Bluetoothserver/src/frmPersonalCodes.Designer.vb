@@ -235,7 +235,6 @@ Partial Class frmPersonalCodes
         'btnView
         '
         Me.btnView.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.btnView.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnView.Image = CType(resources.GetObject("btnView.Image"), System.Drawing.Image)
         Me.btnView.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnView.ImeMode = System.Windows.Forms.ImeMode.NoControl
