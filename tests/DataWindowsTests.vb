@@ -292,6 +292,126 @@ Public Class DataWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RSSExplorerAddsAndChangesMenuEntriesAndRemovingOneExcludesItsFeeds()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblRSSfeeds VALUES ('Local news','http://127.0.0.1/news.xml','news',1)")
+        Dim f As New frmRSSExplorer
+        f.Show()
+        Try
+            f.txtMCode.Text = "news"
+            f.txtMName.Text = "News"
+            f.chkMInclude.Checked = True
+            Run(Answer("Yes"))
+            f.btnMAdd.PerformClick()
+            Assert.Equal("News|1", QueryScalar(folder, "SELECT Name || '|' || [Include] FROM tblRSSmenu WHERE ID = 'news'"))
+            Assert.Equal({"news"}, f.cboFCode.Items.Cast(Of String))
+
+            f.lvwMenu.Items(0).Selected = True
+            f.txtMName.Text = "Shop news"
+            f.chkMInclude.Checked = False
+            Run(Answer("Yes"))
+            f.btnMChange.PerformClick()
+            Assert.Equal("Shop news|0", QueryScalar(folder, "SELECT Name || '|' || [Include] FROM tblRSSmenu WHERE ID = 'news'"))
+
+            f.lvwMenu.Items(0).Selected = True
+            Run(Answer("Yes"))
+            f.btnMRemove.PerformClick()
+            Assert.Equal(0L, QueryScalar(folder, "SELECT COUNT(*) FROM tblRSSmenu"))
+            Assert.Equal(False, QueryScalar(folder, "SELECT [Include] FROM tblRSSfeeds"))
+            Assert.Equal("False", f.lvwFeeds.Items(0).SubItems(3).Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RSSExplorerAddsChangesAndRemovesFeedsByTheirUrl()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblRSSmenu VALUES ('news','News',1), ('sport','Sport',1)")
+        Dim f As New frmRSSExplorer
+        f.Show()
+        Try
+            f.txtFTitle.Text = "Local news"
+            f.txtFURL.Text = "http://127.0.0.1/news.xml"
+            f.cboFCode.SelectedItem = "news"
+            f.chkFInclude.Checked = True
+            Run(Answer("Yes"))
+            f.btnFAdd.PerformClick()
+            Assert.Equal("Local news|news|1", QueryScalar(folder, "SELECT Title || '|' || MenuID || '|' || [Include] FROM tblRSSfeeds WHERE URL = 'http://127.0.0.1/news.xml'"))
+
+            f.lvwFeeds.Items(0).Selected = True
+            f.txtFTitle.Text = "Sport news"
+            f.cboFCode.SelectedItem = "sport"
+            Run(Answer("Yes"))
+            f.btnFChange.PerformClick()
+            Assert.Equal("Sport news|sport|1", QueryScalar(folder, "SELECT Title || '|' || MenuID || '|' || [Include] FROM tblRSSfeeds WHERE URL = 'http://127.0.0.1/news.xml'"))
+            Assert.Equal("Sport news", f.lvwFeeds.Items(0).Text)
+
+            f.lvwFeeds.Items(0).Selected = True
+            Run(Answer("Yes"))
+            f.btnFRemove.PerformClick()
+            Assert.Equal(0L, QueryScalar(folder, "SELECT COUNT(*) FROM tblRSSfeeds"))
+            Assert.Equal(0, f.lvwFeeds.Items.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RSSExplorerRefreshShowsMenuEntriesAndFeedsAddedMeanwhile()
+        Dim folder As String = NewServerFolder()
+        Dim f As New frmRSSExplorer
+        f.Show()
+        Try
+            Assert.Equal(0, f.lvwMenu.Items.Count + f.lvwFeeds.Items.Count)
+            Exec(folder, "INSERT INTO tblRSSmenu VALUES ('news','News',1); INSERT INTO tblRSSfeeds VALUES ('Local news','http://127.0.0.1/news.xml','news',1)")
+            f.btnMRefresh.PerformClick()
+            f.btnFRefresh.PerformClick()
+            Assert.Equal({"news", "News", "True"}, f.lvwMenu.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
+            Assert.Equal({"Local news", "http://127.0.0.1/news.xml", "news", "True"}, f.lvwFeeds.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RSSExplorerPreviewsTheFeedItReadsFromALocalWebServer()
+        Dim folder As String = NewServerFolder()
+        Dim port As Integer = FreePort()
+        Dim url As String = "http://127.0.0.1:" & port & "/rss.xml"
+        Exec(folder, "INSERT INTO tblRSSfeeds VALUES ('Local news','" & url & "','news',1)")
+        Dim web As New Net.HttpListener
+        web.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        web.Start()
+        Dim served As Task = Task.Run(Sub()
+                                          Dim c As Net.HttpListenerContext = web.GetContext()
+                                          Dim body() As Byte = Text.Encoding.UTF8.GetBytes(
+                                              "<?xml version=""1.0""?><rss version=""2.0""><channel><title>Local News</title><link>http://127.0.0.1/</link>" &
+                                              "<description>News from the shop</description><language>en</language><pubDate>Mon, 14 Dec 2026 10:00:00 GMT</pubDate>" &
+                                              "<item><title>Opening hours</title><link>http://127.0.0.1/hours</link><pubDate>Mon, 14 Dec 2026 09:00:00 GMT</pubDate>" &
+                                              "<description>&lt;p&gt;Open &lt;b&gt;9-17&lt;/b&gt; every day&lt;/p&gt;</description></item>" &
+                                              "<item><title>Sale</title><link>http://127.0.0.1/sale</link><pubDate>Mon, 14 Dec 2026 08:00:00 GMT</pubDate><description>Half price</description></item>" &
+                                              "</channel></rss>")
+                                          c.Response.OutputStream.Write(body, 0, body.Length)
+                                          c.Response.Close()
+                                      End Sub)
+        Dim f As New frmRSSExplorer
+        f.Show()
+        Try
+            f.lvwFeeds.Items(0).Selected = True
+            CallPrivate(f, "lvwFeeds_MouseDoubleClick", f.lvwFeeds, New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0))
+            Assert.True(served.Wait(5000))
+            Assert.Equal({"Local News", "en", "http://127.0.0.1/", "News from the shop", "2"}, {f.lblFTitle.Text, f.lblFLanguage.Text, f.lblFLink.Text, f.lblFDescription.Text, f.lblFno.Text})
+            Assert.Equal({"Opening hours", "Sale"}, f.lvwNews.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            f.lvwNews.Items(0).Selected = True
+            Assert.Equal("Open 9-17 every day", f.txtContent.Text)
+        Finally
+            f.Close()
+            web.Close()
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t As Timer In m_Timers
             t.Stop()
@@ -342,6 +462,13 @@ Public Class DataWindowsTests
                    If box Is Nothing Then Return Nothing
                    Return AddressOf box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick
                End Function
+    End Function
+
+    Private Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
     End Function
 
     ' The lines of the report window that is open, which is then closed.
