@@ -15,6 +15,8 @@ Public Class DataWindowsTests
 
     Private Const SettingsKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Settings"
     Private ReadOnly m_Timers As New List(Of Timer)
+    ' Beside the program, where the server writes it (here the test host's folder).
+    Private ReadOnly ServerLog As String = Path.Combine(Application.StartupPath, "ServerLog.txt")
 
     <Fact>
     Public Sub DevicesListShowsTheDevicesOfTheDatabaseTheSettingsNameWithTheirClassByName()
@@ -409,6 +411,59 @@ Public Class DataWindowsTests
         Finally
             f.Close()
             web.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerShowsTheServerLogNewestFirstAndRefreshReadsNewLines()
+        File.WriteAllText(ServerLog, "12/14/2026 10:00:00: first" & vbCrLf & "12/14/2026 10:05:00: second" & vbCrLf)
+        Dim f As New frmLogViewer
+        f.Show()
+        Try
+            Assert.Equal({"12/14/2026 10:05:00: second", "12/14/2026 10:00:00: first"}, f.lstLog.Items.Cast(Of String))
+            Assert.Equal("True", f.lblLogFileExists.Text)
+            File.AppendAllText(ServerLog, "12/14/2026 10:10:00: third" & vbCrLf)
+            f.btnRefresh.PerformClick()
+            Assert.Equal("12/14/2026 10:10:00: third", f.lstLog.Items(0))
+            Assert.Equal(3, f.lstLog.Items.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerClearDeletesTheServerLogOnceAnsweredYes()
+        File.WriteAllText(ServerLog, "12/14/2026 10:00:00: first" & vbCrLf)
+        Dim f As New frmLogViewer
+        f.Show()
+        Try
+            Run(Answer("Yes"), Answer("OK"))
+            f.btnClearLog.PerformClick()
+            Assert.False(File.Exists(ServerLog))
+            Assert.Equal(0, f.lstLog.Items.Count)
+            Assert.Equal({"False", "0 MB"}, {f.lblLogFileExists.Text, f.lblLogFileLength.Text})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerLeavesALogOfAMegabyteUnreadUntilRefreshIsAnsweredYes()
+        ' Twenty long lines of blanks, quick to show.
+        File.WriteAllText(ServerLog, String.Concat(Enumerable.Repeat("12/14/2026 10:00:00: " & New String(" "c, 50000) & vbCrLf, 20)))
+        Dim f As New frmLogViewer
+        f.Show()
+        Try
+            Assert.Equal(0, f.lstLog.Items.Count)
+            Run(Answer("No"))
+            f.btnRefresh.PerformClick()
+            Assert.Equal(0, f.lstLog.Items.Count)
+            Run(Answer("Yes"))
+            f.btnRefresh.PerformClick()
+            Assert.Equal(20, f.lstLog.Items.Count)
+        Finally
+            f.Close()
+            File.Delete(ServerLog)
         End Try
     End Sub
 
