@@ -13,6 +13,7 @@ Imports Xunit
 Public Class DataWindowsTests
     Implements IDisposable
 
+    Private Const ReportsKey As String = "Software\LansaVik Co\BlueMarket pro\Reports"
     Private Const SettingsKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Settings"
     Private ReadOnly m_Timers As New List(Of Timer)
     ' Beside the program, where the server writes it (here the test host's folder).
@@ -467,6 +468,118 @@ Public Class DataWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LogViewerExtendedFiltersTheDiscoveryLogByDateAndDevicesFound()
+        Dim folder As String = NewServerFolder()
+        Dim today As Date = Date.Today
+        Dim sameMonth As Date = If(today.Day = 1, today.AddDays(1), today.AddDays(-1))
+        Exec(folder, "INSERT INTO tblBTLogD VALUES " & String.Join(",", {LogD(today, 5), LogD(sameMonth, 1), LogD(OtherMonth(), 8), LogD(today.AddYears(-1), 2)}))
+        Dim f As New frmLogViewerExtended
+        f.Show()
+        Try
+            Assert.Equal("1 2 5 8", Discovered(f, 0))
+            Assert.Equal("5", Discovered(f, 1))
+            Assert.Equal("1 5", Discovered(f, 2))
+            Assert.Equal("1 5 8", Discovered(f, 3))
+            f.dtpFrom.Value = If(sameMonth < today, sameMonth, today)
+            f.dtpTo.Value = If(sameMonth < today, today, sameMonth)
+            Assert.Equal("1 5", Discovered(f, 4))
+            Assert.Equal("5 8", Discovered(f, 0, ">", 4))
+            Assert.Equal("1 5", Discovered(f, 3, "<", 6))
+            Assert.Equal("2", f.lblListCountDis.Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerExtendedFiltersTheReceiveSendLogByDateTypeDeviceResultAndFile()
+        Dim folder As String = NewServerFolder()
+        Dim today As Date = Date.Today
+        Exec(folder, "INSERT INTO tblBTDevices (ID,Name,Class) VALUES ('" & Phones(0) & "','Nokia 6300',516)")
+        Exec(folder, "INSERT INTO tblBTLogRS VALUES " & String.Join(",", {LogRS(today, 4, Phones(0), "promo.jpg", 160), LogRS(today, 3, Phones(1), "card.vcf", 160),
+                                                                         LogRS(OtherMonth(), 4, Phones(1), "promo.jpg", 195), LogRS(today.AddYears(-1), 4, Phones(2), "new.jpg", 74)}))
+        Dim f As New frmLogViewerExtended
+        f.Show()
+        Try
+            Assert.Equal({"*ALL*", "promo.jpg", "card.vcf", "new.jpg"}, f.cboFileName.Items.Cast(Of String))
+            f.TabControl1.SelectedTab = f.TabPage2
+            Assert.Equal({"OK, Final", Phones(0), "Nokia 6300", "promo.jpg"}, TodaysSent(f))
+            f.cboRS.SelectedIndex = 1
+            Assert.Equal("0022334455FF card.vcf", ReceivedSent(f))
+            f.cboRS.SelectedIndex = 0
+            f.txtDevID.Text = "22334455"
+            Assert.Equal("0022334455FF card.vcf|0022334455FF promo.jpg", ReceivedSent(f))
+            f.cboResultRS.SelectedIndex = 2
+            Assert.Equal("0022334455FF promo.jpg", ReceivedSent(f))
+            f.cboResultRS.SelectedIndex = 0
+            f.cboFileName.SelectedItem = "promo.jpg"
+            Assert.Equal("0022334455FF promo.jpg", ReceivedSent(f))
+            f.txtDevID.Text = ""
+            f.cboDTrs.SelectedIndex = 3
+            Assert.Equal("001122AABBCC promo.jpg|0022334455FF promo.jpg", ReceivedSent(f))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerExtendedListsTheKnownDevicesWithClassByNameAndIgnoreFlag()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblBTDevices (ID,Name,Class,[Ignore]) VALUES ('" & Phones(1) & "','Samsung D900',524,1), ('" & Phones(0) & "','Nokia 6300',516,0)")
+        Dim f As New frmLogViewerExtended
+        f.Show()
+        Try
+            Assert.Equal({Phones(0) & " Nokia 6300 CellPhone False", Phones(1) & " Samsung D900 SmartPhone True"}, DevicesShown(f))
+            Exec(folder, "DELETE FROM tblBTDevices WHERE ID = '" & Phones(1) & "'")
+            f.TabControl1.SelectedTab = f.TabPage3
+            f.btnViewDevs.PerformClick()
+            Assert.Equal({Phones(0) & " Nokia 6300 CellPhone False"}, DevicesShown(f))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerExtendedReportsOpenWithTheFormulaOfTheFiltersAndTheTitlesOfTheSettings()
+        Dim folder As String = NewServerFolder()
+        ' As the Settings window stores the report titles.
+        Dim titles As RegistryKey = Registry.LocalMachine.CreateSubKey(ReportsKey)
+        titles.SetValue("Main title", "Shop Reports")
+        titles.SetValue("Discover title", "(Shop discoveries)")
+        Dim f As New frmLogViewerExtended
+        f.Show()
+        Try
+            f.cboSMSdate.SelectedIndex = 1
+            f.cboDevFound.SelectedItem = ">"
+            f.nudDevFound.Value = 2
+            f.btnReportD.PerformClick()
+            Assert.Equal({"Report: Discover_Report", "Table: tblBTLogD (" & Path.Combine(folder, "Database.mdb") & ")",
+                          "Selection formula: CStr({tblBTLogD.DateTime}) LIKE '" & Date.Today.ToString("dd.MM.yyyy") & "*' AND {tblBTLogD.DevFound} > 2",
+                          "Parameters:", "  Head1 = Shop Reports", "  Head2 = (Shop discoveries)", "  Total = Total:"}, ReportLines().Take(7))
+
+            f.TabControl1.SelectedTab = f.TabPage2
+            f.cboRS.SelectedIndex = 2
+            f.txtDevID.Text = "0022"
+            f.cboResultRS.SelectedIndex = 1
+            f.cboFileName.Items.Add("promo.jpg")
+            f.cboFileName.SelectedItem = "promo.jpg"
+            f.btnReportRS.PerformClick()
+            Assert.Equal({"Report: RS_Report", "Table: tblBTLogRS (" & Path.Combine(folder, "Database.mdb") & ")",
+                          "Selection formula: {tblBTLogRS.StatusID} = 4 AND {tblBTLogRS.DeviceID} LIKE '*0022*' AND ({tblBTLogRS.ObexStatus} = 32 OR {tblBTLogRS.ObexStatus} = 160) AND {tblBTLogRS.FileName} = 'promo.jpg'",
+                          "Parameters:", "  Head1 = Shop Reports", "  Head2 = (Receive/Send log)", "  Total = Total:"}, ReportLines().Take(7))
+
+            f.TabControl1.SelectedTab = f.TabPage3
+            f.btnReportDevs.PerformClick()
+            Assert.Equal({"Report: Devices_Report", "Table: tblBTDevices (" & Path.Combine(folder, "Database.mdb") & ")", "Selection formula: (all records)",
+                          "Parameters:", "  Head1 = Shop Reports", "  Head2 = (Devices log)", "  Total = Total:", "  DevID = Device address", "  DevName = Device name",
+                          "  DevIgnore = Ignore", "  Stats = Stats", "  MaxValue = Maximum", "  MinValue = Minimum"}, ReportLines())
+        Finally
+            f.Close()
+            DeleteRegKey(ReportsKey)
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t As Timer In m_Timers
             t.Stop()
@@ -524,6 +637,50 @@ Public Class DataWindowsTests
         l.Start()
         FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
         l.Stop()
+    End Function
+
+    ' A month of this year other than this one, whose "M.yyyy" text holds no other month's.
+    Private Function OtherMonth() As Date
+        Return New Date(Date.Today.Year, If(Date.Today.Month = 6, 7, 6), 15)
+    End Function
+
+    Private Function LogD(ByVal day As Date, ByVal found As Integer) As String
+        Return "('" & day.ToString("yyyy-MM-dd") & " 09:00:00',1," & found & ",0,0,'Discovery done',1,'BlueMarket Radio')"
+    End Function
+
+    Private Function LogRS(ByVal day As Date, ByVal status As Integer, ByVal device As String, ByVal file As String, ByVal obex As Integer) As String
+        Return "('" & day.ToString("yyyy-MM-dd") & " 09:00:00'," & status & ",'" & device & "','" & file & "',1000,'',"  & obex & ",'BlueMarket Radio')"
+    End Function
+
+    ' The devices found of the discoveries the Discovered tab displays with that date filter (and count filter).
+    Private Function Discovered(ByVal f As frmLogViewerExtended, ByVal dateFilter As Integer, Optional ByVal op As String = "", Optional ByVal count As Integer = 0) As String
+        f.cboSMSdate.SelectedIndex = dateFilter
+        f.cboDevFound.SelectedItem = op
+        f.nudDevFound.Value = count
+        f.btnViewD.PerformClick()
+        Return String.Join(" ", f.lvwLogD.Items.Cast(Of ListViewItem).Select(Function(i) CInt(i.SubItems(2).Text)).OrderBy(Function(n) n))
+    End Function
+
+    ' Device and file of the transfers the Received/Sent tab displays, in alphabetical order.
+    Private Function ReceivedSent(ByVal f As frmLogViewerExtended) As String
+        f.btnViewRS.PerformClick()
+        Return String.Join("|", f.lvwLogRS.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text & " " & i.SubItems(5).Text).OrderBy(Function(t) t))
+    End Function
+
+    ' Result, device, device name and file of today's one sent transfer; the filters are then reset.
+    Private Function TodaysSent(ByVal f As frmLogViewerExtended) As String()
+        f.cboDTrs.SelectedIndex = 1
+        f.cboRS.SelectedIndex = 2
+        f.btnViewRS.PerformClick()
+        Assert.Equal(1, f.lvwLogRS.Items.Count)
+        Dim row As ListViewItem = f.lvwLogRS.Items(0)
+        f.cboDTrs.SelectedIndex = 0
+        f.cboRS.SelectedIndex = 0
+        Return {row.SubItems(2).Text, row.SubItems(3).Text, row.SubItems(4).Text, row.SubItems(5).Text}
+    End Function
+
+    Private Function DevicesShown(ByVal f As frmLogViewerExtended) As String()
+        Return f.lvwLogDevs.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(" ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(x) x.Text))).ToArray()
     End Function
 
     ' The lines of the report window that is open, which is then closed.

@@ -80,7 +80,7 @@ Public Class frmLogViewerExtended
         Dim strReceiveSendTitleFromRegistry As Object
         Dim strDevicesTitleFromRegistry As Object
         Try
-            RegKeyMainTitle = RegKeyMainTitle.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Reports")
+            RegKeyMainTitle = RegKeyMainTitle.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Reports")
             strMainTitleFromRegistry = RegKeyMainTitle.GetValue("Main title")
             If strMainTitleFromRegistry <> "" Then
                 strTitleMain = strMainTitleFromRegistry
@@ -92,7 +92,7 @@ Public Class frmLogViewerExtended
         End Try
 
         Try
-            RegKeyDiscoverTitle = RegKeyDiscoverTitle.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Reports")
+            RegKeyDiscoverTitle = RegKeyDiscoverTitle.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Reports")
             strDiscoverTitleFromRegistry = RegKeyDiscoverTitle.GetValue("Discover title")
             If strDiscoverTitleFromRegistry <> "" Then
                 strTitleDiscover = strDiscoverTitleFromRegistry
@@ -104,7 +104,7 @@ Public Class frmLogViewerExtended
         End Try
 
         Try
-            RegKeyReceiveSendTitle = RegKeyReceiveSendTitle.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Reports")
+            RegKeyReceiveSendTitle = RegKeyReceiveSendTitle.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Reports")
             strReceiveSendTitleFromRegistry = RegKeyReceiveSendTitle.GetValue("ReceiveSend title")
             If strReceiveSendTitleFromRegistry <> "" Then
                 strTitleReceiveSend = strReceiveSendTitleFromRegistry
@@ -116,7 +116,7 @@ Public Class frmLogViewerExtended
         End Try
 
         Try
-            RegKeyDevicesTitle = RegKeyReceiveSendTitle.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Reports")
+            RegKeyDevicesTitle = RegKeyReceiveSendTitle.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Reports")
             strDevicesTitleFromRegistry = RegKeyReceiveSendTitle.GetValue("Devices title")
             If strDevicesTitleFromRegistry <> "" Then
                 strTitleDevices = strDevicesTitleFromRegistry
