@@ -580,6 +580,24 @@ Public Class DataWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TimerAndCampaignManagerOpenTheDatabaseTheSettingsName()
+        Dim folder As String = NewServerFolder()
+        Exec(folder, "INSERT INTO tblBTTimer (SendingPeriod,[DateTime],SendTo,DeviceID,SendingFileType,FileToSend) VALUES (1,'2026-12-20 12:00:00',0,'" & Phones(0) & "',0,'promo.jpg')")
+        Exec(folder, "INSERT INTO tblCampaigns (SendingPeriod,DateTimeStart,DateTimeStop,SendingType,FileToSend,Active) VALUES (0,'2026-12-20 09:00:00','2026-12-21 18:00:00',2,'promo.jpg',1)")
+        Dim timer As New frmTimer
+        Dim campaigns As New frmCampaignManager
+        timer.Show()
+        campaigns.Show()
+        Try
+            Assert.Equal("promo.jpg", timer.lvwBTtimer.Items(0).SubItems(5).Text)
+            Assert.Equal(1, campaigns.lvwCampaigns.Items.Count)
+        Finally
+            timer.Close()
+            campaigns.Close()
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t As Timer In m_Timers
             t.Stop()
