@@ -667,7 +667,7 @@ Public Class DataWindowsTests
     End Function
 
     Private Function LogRS(ByVal day As Date, ByVal status As Integer, ByVal device As String, ByVal file As String, ByVal obex As Integer) As String
-        Return "('" & day.ToString("yyyy-MM-dd") & " 09:00:00'," & status & ",'" & device & "','" & file & "',1000,'',"  & obex & ",'BlueMarket Radio')"
+        Return "('" & day.ToString("yyyy-MM-dd") & " 09:00:00'," & status & ",'" & device & "','" & file & "',1000,''," & obex & ",'BlueMarket Radio')"
     End Function
 
     ' The devices found of the discoveries the Discovered tab displays with that date filter (and count filter).
