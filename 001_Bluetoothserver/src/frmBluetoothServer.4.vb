@@ -34,6 +34,8 @@ Partial Public Class frmBluetoothServer
                 StatusChanged(eBTStatus.Receiving)
                 BTConnections.Receive.Open += 1S
                 UpdateLblROconns(BTConnections.Receive.Open)
+                ' GetContext gives Nothing once the listener is stopped: the loop ends, not an error.
+                If ctx Is Nothing Then Exit Do
 
                 Dim rq As ObexListenerRequest = ctx.Request
                 Dim rep As BluetoothEndPoint = ctx.Request.RemoteEndPoint

@@ -1,0 +1,138 @@
+Imports System.IO
+Imports Bluetooth_server
+Imports Microsoft.Win32
+Imports Xunit
+
+''' <summary>
+''' The server's listener as phones meet it: a file put under the stand-in's incoming\&lt;phone&gt;\
+''' folder is received, and what it says drives ordering, RSS, personal codes, chat and remote
+''' admin; the Admin Control window sends those commands.
+''' </summary>
+<Collection("Registry")>
+Public Class ReceivingTests
+    Implements IDisposable
+
+    Private Const ServerKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Server"
+    Private Const SettingsKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Settings"
+    Private ReadOnly folder As String = NewServerFolder()
+    Private ReadOnly inbox As String = Path.Combine(folder, "Inbox")
+    Private ReadOnly outbox As String = Path.Combine(folder, "Outbox")
+
+    Public Sub New()
+        Directory.CreateDirectory(inbox)
+        Directory.CreateDirectory(outbox)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DeleteRegKey(ServerKey)
+        DeleteRegKey(SettingsKey)
+        DeleteRegKey("Software\QuavoVel\BlueMarket pro\Server")
+    End Sub
+
+    ' The server's settings, with the Inbox and Outbox in the test folder.
+    Private Function Settings(ByVal f As frmBluetoothServer) As clsBT
+        Dim s As clsBT = CType(GetPrivate(f, "BTsettings"), clsBT)
+        s.InboxFolderPath = inbox
+        s.OutboxFolderPath = outbox
+        Return s
+    End Function
+
+    Private Shared Sub StartReceiving(ByVal f As frmBluetoothServer)
+        CallPrivate(f, "mnuBtRadioReceiveStart_Click", f.mnuBtRadioReceiveStart, EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub Done(ByVal f As frmBluetoothServer)
+        If f.mnuBtRadioReceiveStop.Enabled Then CallPrivate(f, "mnuBtRadioReceiveStop_Click", f.mnuBtRadioReceiveStop, EventArgs.Empty)
+        CloseServer(f)
+    End Sub
+
+    ' What a phone sends: a file in incoming\<phone>\.
+    Private Sub Send(ByVal phone As String, ByVal name As String, ByVal content As String)
+        Dim dir As String = Path.Combine(folder, "bluetooth", "incoming", phone)
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, name), content)
+    End Sub
+
+    ' Where a file the server pushes to a phone lands.
+    Private Function Pushed(ByVal phone As String, Optional ByVal name As String = "") As String
+        Return Path.Combine(folder, "bluetooth", phone, name)
+    End Function
+
+    ' Waits with the window's messages running: the listener reports through Invoke.
+    Private Shared Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return done()
+    End Function
+
+    ' True once n received files are wholly dealt with (the count goes up last).
+    Private Shared Function Handled(ByVal f As frmBluetoothServer, ByVal n As Integer) As Boolean
+        Return WaitFor(Function() f.lblFilesReceivedNo.Text = CStr(n))
+    End Function
+
+    <Fact>
+    Public Sub AFileAPhoneSendsIsTakenIntoTheInboxLoggedAndCountedUntilReceivingStops()
+        Dim name As String = "note" & Environment.TickCount & ".txt"
+        Dim f = OpenServer()
+        Try
+            Settings(f)
+            StartReceiving(f)
+            Assert.True(f.mnuBtRadioReceiveStop.Enabled)
+            Send(Phones(0), name, "hello")
+            Assert.True(Handled(f, 1))
+            Assert.Equal("hello", File.ReadAllText(Path.Combine(inbox, name)))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE StatusID = 3 AND DeviceID = '" & Phones(0) & "' AND FileName = '" & name & "'")))
+            Assert.Contains("Receiving, " & Phones(0) & ", " & name & " = OK", File.ReadAllText(CStr(GetPrivate(f, "strLogPath"))))
+            Assert.Equal("5", f.lblFilesReceivedSize.Text)
+
+            Dim worker As Threading.Thread = CType(GetPrivate(f, "thrListener"), Threading.Thread)
+            CallPrivate(f, "mnuBtRadioReceiveStop_Click", f.mnuBtRadioReceiveStop, EventArgs.Empty)
+            Assert.True(WaitFor(Function() Not worker.IsAlive))
+            Assert.True(f.mnuBtRadioReceiveStart.Enabled)
+            ' Stopping is no failed transfer.
+            Assert.Equal("0", f.lblFilesReceivedBadNo.Text)
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE Message = 'receiving error'")))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheReceiveLimitsHold()
+        ' No receive connection allowed: no listener starts, as the log says.
+        Registry.LocalMachine.CreateSubKey(ServerKey & "\Conns").SetValue("Connections receive max", "0")
+        Dim f = OpenServer()
+        Try
+            StartReceiving(f)
+            Assert.Equal("Device can not receive! Max receive connections set to 0!", CStr(f.lstLog.Items(0)).Substring(CStr(f.lstLog.Items(0)).IndexOf(": ") + 2))
+            Assert.True(f.mnuBtRadioReceiveStart.Enabled)
+        Finally
+            Done(f)
+        End Try
+
+        ' Two connections: two workers. A file over the size limit is refused and dropped; one
+        ' within it is kept under a name made unique by the time.
+        Registry.LocalMachine.CreateSubKey(ServerKey & "\Conns").SetValue("Connections receive max", "2")
+        f = OpenServer()
+        Try
+            Dim s As clsBT = Settings(f)
+            s.ReceiveFileSizeMax = 10
+            s.UniqueReceiving = True
+            StartReceiving(f)
+            Assert.NotNull(GetPrivate(f, "thrReceiving"))
+            Send(Phones(0), "big.txt", "01234567890")
+            Assert.True(WaitFor(Function() Not File.Exists(Path.Combine(folder, "bluetooth", "incoming", Phones(0), "big.txt"))))
+            Send(Phones(0), "small.txt", "0123456789")
+            Assert.True(Handled(f, 1))
+            Dim kept() As String = Directory.GetFiles(inbox)
+            Assert.Single(kept)
+            Assert.Matches("^\d{12}_small\.txt$", Path.GetFileName(kept(0)))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+End Class
