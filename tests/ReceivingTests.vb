@@ -135,4 +135,60 @@ Public Class ReceivingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnOrderedFileIsPushedBackFromTheOutbox()
+        Dim offer As String = Path.Combine(outbox, "offer.jpg")
+        File.WriteAllText(offer, "picture")
+        Dim f = OpenServer()
+        Try
+            Settings(f).OrderingFilesActive = True
+            StartReceiving(f)
+            Send(Phones(1), "order.txt", Path.GetFileNameWithoutExtension(offer))
+            Assert.True(Handled(f, 1))
+            Assert.Equal("picture", File.ReadAllText(Pushed(Phones(1), Path.GetFileName(offer))))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE StatusID = 4 AND DeviceID = '" & Phones(1) & "' AND FileName = '" & Path.GetFileName(offer) & "'")))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AKnownPersonalCodeGetsItsFileOnceAndAnUnknownOneNothing()
+        QueryScalar(folder, "INSERT INTO tblPersonalCodes (CodeID, FilePath) VALUES ('AB12CD34', 'coupon.jpg')")
+        File.WriteAllText(Path.Combine(outbox, "coupon.jpg"), "coupon")
+        Dim f = OpenServer()
+        Try
+            Dim s As clsBT = Settings(f)
+            s.OrderingFilesActive = True
+            s.PersonalSending = True
+            StartReceiving(f)
+            Send(Phones(1), "code.txt", "ZZ99ZZ99")
+            Assert.True(Handled(f, 1))
+            Assert.False(Directory.Exists(Pushed(Phones(1))))
+            Send(Phones(1), "code.txt", "AB12CD34")
+            Assert.True(Handled(f, 2))
+            Assert.Equal("coupon", File.ReadAllText(Pushed(Phones(1), "coupon.jpg")))
+            ' A code serves once.
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblPersonalCodes")))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AChatMessageAppearsInTheChatWindow()
+        Dim f = OpenServer()
+        Try
+            Settings(f).ChatActive = True
+            StartReceiving(f)
+            Dim chat As frmChatWindow = CType(GetPrivate(f, "formChatWindow"), frmChatWindow)
+            Send(Phones(0), "chat.txt", "Chat Hello there")
+            Assert.True(Handled(f, 1))
+            Assert.Equal("Nokia 6300", chat.lvwChat.Items(0).SubItems(1).Text)
+            Assert.Equal("Hello there", chat.lvwChat.Items(0).SubItems(2).Text)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
 End Class

@@ -210,7 +210,7 @@ Partial Public Class frmBluetoothServer
                                 End If
 
                             Case Else
-                                sKeyword = Directory.GetFiles(strAppPath & "\Outbox")
+                                sKeyword = Directory.GetFiles(BTsettings.OutboxFolderPath)
                                 For intI As Integer = 0 To sKeyword.Length - 1
                                     If sReverseText = Path.GetFileNameWithoutExtension(sKeyword.GetValue(intI)) Or sReverseText = Path.GetFileName(sKeyword.GetValue(intI)) Then
 
