@@ -175,6 +175,62 @@ Public Class ReceivingTests
         End Try
     End Sub
 
+    Private Const Feed As String = "<?xml version=""1.0""?><rss version=""2.0""><channel><title>Town</title><link>http://127.0.0.1/</link>" &
+        "<description>Town news</description><language>en</language><item><title>Harbour opens</title>" &
+        "<description>&lt;p&gt;The new &lt;b&gt;harbour&lt;/b&gt; opens today.&lt;/p&gt;</description></item></channel></rss>"
+
+    ' A local web server handing out Feed.
+    Private Shared Sub ServeFeed(ByVal result As IAsyncResult)
+        Dim web As Net.HttpListener = CType(result.AsyncState, Net.HttpListener)
+        Try
+            Dim ctx As Net.HttpListenerContext = web.EndGetContext(result)
+            Dim body() As Byte = Text.Encoding.UTF8.GetBytes(Feed)
+            ctx.Response.OutputStream.Write(body, 0, body.Length)
+            ctx.Response.Close()
+            web.BeginGetContext(AddressOf ServeFeed, web)
+        Catch
+        End Try
+    End Sub
+
+    ' The reply pushed to Phones(0) for the n-th received file, taken away once read.
+    Private Function Reply(ByVal f As frmBluetoothServer, ByVal n As Integer) As String
+        Assert.True(Handled(f, n))
+        Dim sent() As String = If(Directory.Exists(Pushed(Phones(0))), Directory.GetFiles(Pushed(Phones(0))), New String() {})
+        Assert.Single(sent)
+        Dim answer As String = File.ReadAllText(sent(0), Text.Encoding.Unicode)
+        File.Delete(sent(0))
+        Return answer
+    End Function
+
+    <Fact>
+    Public Sub AnRssRequestIsAnsweredWithTheMenuOrAnItemOfTheFeedFetchedFromTheWeb()
+        Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Server").SetValue("RSS menu name", "Menu")
+        QueryScalar(folder, "INSERT INTO tblRSSmenu (ID, Name, [Include]) VALUES ('News', 'Town news', 1)")
+        QueryScalar(folder, "INSERT INTO tblRSSfeeds (Title, URL, MenuID, [Include]) VALUES ('Town', 'http://127.0.0.1:2281/feed.xml', 'News', 1)")
+        Dim web As New Net.HttpListener
+        web.Prefixes.Add("http://127.0.0.1:2281/")
+        web.Start()
+        web.BeginGetContext(AddressOf ServeFeed, web)
+        Dim f = OpenServer()
+        Try
+            Dim s As clsBT = Settings(f)
+            s.OrderingFilesActive = True
+            s.RSSfeedsSending = True
+            StartReceiving(f)
+            Assert.True(WaitFor(Function() f.lstLog.Items.Cast(Of Object).Any(Function(l) l.ToString.EndsWith("Total channels: 1"))))
+            Send(Phones(0), "menu.txt", "Menu")
+            Assert.Equal("News - Town news" & vbCrLf, Reply(f, 1))
+            ' The channel holds more than its item; each request still gets the item.
+            For n As Integer = 2 To 3
+                Send(Phones(0), "news.txt", "News")
+                Assert.Equal("Harbour opens - The new harbour opens today.", Reply(f, n))
+            Next
+        Finally
+            Done(f)
+            web.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AChatMessageAppearsInTheChatWindow()
         Dim f = OpenServer()

@@ -290,15 +290,16 @@ Partial Public Class frmBluetoothServer
                                 For intI = 0 To xnRSS.ChildNodes.Count - 1
                                     If xnRSS.ChildNodes(intI).Name = "channel" Then xnCh = xnRSS.ChildNodes(intI)
                                 Next intI
-                                'read from xmlchannel 1 title and 1 description
-                                If xnCh.ChildNodes.Count > 1 Then
+                                'read from xmlchannel 1 title and 1 description, of a random item
+                                Dim xnItems As XmlNodeList = xnCh.SelectNodes("item")
+                                If xnItems.Count > 1 Then
                                     Randomize()
-                                    ii = Int(xnCh.ChildNodes.Count * Rnd())
+                                    ii = Int(xnItems.Count * Rnd())
                                 Else
                                     ii = 0
                                 End If
-                                If xnCh.ChildNodes(ii).Name = "item" Then
-                                    Dim xdR As XmlNode = xnCh.ChildNodes(ii)
+                                If xnItems.Count > 0 Then
+                                    Dim xdR As XmlNode = xnItems(ii)
                                     strRSSfeed = strRSSfeed & xdR.Item("title").InnerText & " - "
                                     strRSSfeed = strRSSfeed & StripHTML(xdR.Item("description").InnerText)
                                 End If
