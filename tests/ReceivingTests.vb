@@ -231,6 +231,115 @@ Public Class ReceivingTests
         End Try
     End Sub
 
+    ' Remote admin on, with Phones(2) as the admin's address.
+    Private Function Admin(ByVal f As frmBluetoothServer) As clsBT
+        Dim s As clsBT = Settings(f)
+        s.PPCActive = True
+        s.PPCAdminAddress = Phones(2)
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub ACommandFromTheAdminIsRunAndReadSettingsAnswersIt()
+        Dim f = OpenServer()
+        Try
+            Dim s As clsBT = Admin(f)
+            StartReceiving(f)
+            Send(Phones(2), "PPC_cmd.txt", "PPC:Command-SendingTypeSMART")
+            Assert.True(Handled(f, 1))
+            Assert.Equal(clsBT.eSendingType.Smart, s.SendingType)
+            Send(Phones(2), "PPC_cmd.txt", "PPC:ReadSettings")
+            Assert.True(Handled(f, 2))
+            Assert.Equal({"3", "60", "60", "16", "False", "False", "False", "False"}, File.ReadAllLines(Pushed(Phones(2), "ReadSettings.txt")))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE StatusID = 4 AND DeviceID = '" & Phones(2) & "' AND FileName = 'ReadSettings.txt'")))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SettingCommandsAreRunOnlyForTheAdminAddress()
+        Dim f = OpenServer()
+        Try
+            Dim s As clsBT = Admin(f)
+            StartReceiving(f)
+            Dim commands() As String = {"DiscoverDevsTimer:120", "RememberDevsTimer:10", "DiscoveryLenght:8", "Ordering:True", "PersonalSending:True", "Lottery:True", "Campaign:True"}
+            For i As Integer = 0 To commands.Length - 1
+                Send(Phones(2), "PPC_cmd.txt", "PPC:Command-" & commands(i))
+                Assert.True(Handled(f, i + 1))
+            Next
+            ' Read back from the registry in milliseconds.
+            Assert.Equal(120000, s.DiscoverDevicesTimer)
+            Assert.Equal(600000L, s.RememberDevicesTimer)
+            Assert.Equal(TimeSpan.FromSeconds(8), s.QueryLength)
+            Assert.True(s.OrderingFilesActive And s.PersonalSending And s.LottaryTicketActive And s.CampaignSending)
+
+            Send(Phones(0), "PPC_cmd.txt", "PPC:Command-Lottery:False")
+            Assert.True(Handled(f, commands.Length + 1))
+            Assert.True(s.LottaryTicketActive)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FilesGoToAndFromTheServerOnlyForTheAdmin()
+        File.WriteAllText(Path.Combine(outbox, "old.jpg"), "old")
+        Dim f = OpenServer()
+        ' DownloadSpc serves files beside the program.
+        Dim program As String = Path.Combine(CStr(GetPrivate(f, "strAppPath")), "spc" & Environment.TickCount & ".txt")
+        File.WriteAllText(program, "program")
+        Try
+            Admin(f)
+            StartReceiving(f)
+            Send(Phones(0), "Upload_stranger.txt", "x")
+            Assert.True(Handled(f, 1))
+            Assert.False(File.Exists(Path.Combine(outbox, "stranger.txt")))
+            Send(Phones(2), "Upload_offer.txt", "new offer")
+            Assert.True(Handled(f, 2))
+            Assert.Equal("new offer", File.ReadAllText(Path.Combine(outbox, "offer.txt")))
+
+            Send(Phones(0), "PPC_cmd.txt", "PPC:DownloadSpc-" & Path.GetFileName(program))
+            Assert.True(Handled(f, 3))
+            Assert.False(Directory.Exists(Pushed(Phones(0))))
+            Send(Phones(2), "PPC_cmd.txt", "PPC:DownloadSpc-" & Path.GetFileName(program))
+            Assert.True(Handled(f, 4))
+            Assert.Equal("program", File.ReadAllText(Pushed(Phones(2), Path.GetFileName(program))))
+
+            Send(Phones(2), "PPC_cmd.txt", "PPC:DeleteFile-old.jpg")
+            Assert.True(Handled(f, 5))
+            Assert.False(File.Exists(Path.Combine(outbox, "old.jpg")))
+        Finally
+            Done(f)
+            File.Delete(program)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RemoteSendingStartAndStopDriveTheServer()
+        Dim f = OpenServer()
+        Try
+            Dim s As clsBT = Admin(f)
+            StartReceiving(f)
+            Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStart")
+            Assert.True(Handled(f, 1))
+            Assert.False(f.mnuServerStart.Enabled)
+            ' Starting runs the exe-size check, which puts the settings back to their defaults
+            ' (remote admin off, Inbox beside the program): a stop sent now is not run...
+            s.ReReadSettingsValues()
+            Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStop")
+            Assert.True(Handled(f, 2))
+            Assert.False(f.mnuServerStart.Enabled)
+            ' ...until the stored server options are read again, as Server Options' OK does.
+            s.ReReadServerOptionsValues()
+            Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStop")
+            Assert.True(Handled(f, 3))
+            Assert.True(f.mnuServerStart.Enabled)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AChatMessageAppearsInTheChatWindow()
         Dim f = OpenServer()

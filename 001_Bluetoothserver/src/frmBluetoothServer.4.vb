@@ -1114,9 +1114,9 @@ Partial Public Class frmBluetoothServer
                                 End If
 
                                 Dim responseOB As ObexWebResponse = requestOB.GetResponse
-                                AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadFileList.txt", responseOB.StatusCode)
-                                AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadFileList.txt" & " = " & responseOB.StatusCode.ToString)
-                                AddBTLogRS(4, rep.Address.ToString, "ReadFileList.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadSettings.txt", responseOB.StatusCode)
+                                AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadSettings.txt" & " = " & responseOB.StatusCode.ToString)
+                                AddBTLogRS(4, rep.Address.ToString, "ReadSettings.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                 StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                 responseOB.Close()
                                 If BTsettings.PINrequest Then
