@@ -341,6 +341,69 @@ Public Class ReceivingTests
     End Sub
 
     <Fact>
+    Public Sub TheAdminControlWindowSendsCommandsAndShowsTheSettingsThatArrive()
+        Registry.LocalMachine.CreateSubKey(SettingsKey).SetValue("InboxFolderPath", inbox)
+        Dim flyer As String = Path.Combine(folder, "flyer.txt")
+        File.WriteAllText(flyer, "sale")
+        Dim a As New frmAdminControl
+        a.Show()
+        Try
+            a.cboServerAddress.Text = Phones(1)
+            a.cboSendingType.SelectedIndex = 3
+            CallPrivate(a, "LinkLblSendingType_Click", a.LinkLblSendingType, EventArgs.Empty)
+            Assert.Equal("SMART", a.cboSendingType.Text)
+            Assert.Equal("PPC:Command-SendingTypeSMART", File.ReadAllText(Pushed(Phones(1), "PPC_cmd.txt")))
+            a.txtFileUpload.Text = flyer
+            CallPrivate(a, "btnUpload_Click", a.btnUpload, EventArgs.Empty)
+            Assert.Equal("sale", File.ReadAllText(Pushed(Phones(1), "Upload_flyer.txt")))
+
+            CallPrivate(a, "btnSettingsDownload_Click", a.btnSettingsDownload, EventArgs.Empty)
+            Assert.Equal("PPC:ReadSettings", File.ReadAllText(Pushed(Phones(1), "PPC_cmd.txt")))
+            ' The server's answer arrives, and Refresh shows it.
+            Send(Phones(1), "ReadSettings.txt", String.Join(vbCrLf, {"4", "120", "10", "8", "True", "False", "True", "False"}))
+            Assert.True(WaitFor(Function() a.ToolStripStatusLabel1.Text = "Received file:ReadSettings.txt"))
+            CallPrivate(a, "btnSettingsRefresh_Click", a.btnSettingsRefresh, EventArgs.Empty)
+            Assert.Equal({"Single+Random", "120", "10", "8"}, {a.cboSendingType.Text, a.cboDiscoverDevsTimer.Text, a.cboRememberDevsTimer.Text, a.cboDiscoveryLength.Text})
+            Assert.Equal({True, False, True, False}, {a.chkOrdering.Checked, a.chkPersonalSend.Checked, a.chkLottery.Checked, a.chkCampaignSend.Checked})
+        Finally
+            a.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachSendLinkAndButtonOfTheAdminControlPushesItsCommandToTheSetServer()
+        Dim a As New frmAdminControl
+        a.Show()
+        a.cboServerAddress.Text = Phones(1)
+        CallPrivate(a, "btnServerSet_Click", a.btnServerSet, EventArgs.Empty)
+        a.Close()
+        ' The address set is the next window's server.
+        a = New frmAdminControl
+        a.Show()
+        Try
+            a.cboSendingType.SelectedIndex = 4
+            a.chkOrdering.Checked = True
+            a.txtDeleteFileName.Text = "old.jpg"
+            For Each click As String() In {
+                    ({"LinkLblSendingType_Click", "PPC:Command-SendingTypeSingleRandom"}),
+                    ({"LinkLblDiscoverDevsTimer_Click", "PPC:Command-DiscoverDevsTimer:60"}),
+                    ({"LinkLblRememberDevsTimer_Click", "PPC:Command-RememberDevsTimer:60"}),
+                    ({"LinkLblDiscoveryLength_Click", "PPC:Command-DiscoveryLenght:4"}),
+                    ({"LinkLblOrdering_Click", "PPC:Command-Ordering:True"}),
+                    ({"LinkLblPersonalSend_Click", "PPC:Command-PersonalSending:False"}),
+                    ({"LinkLblLottery_Click", "PPC:Command-Lottery:False"}),
+                    ({"LinkLblCampaignSend_Click", "PPC:Command-Campaign:False"}),
+                    ({"btnDownload_Click", "PPC:DownloadSpc-Database.mdb"}),
+                    ({"btnDeleteFile_Click", "PPC:DeleteFile-old.jpg"})}
+                CallPrivate(a, click(0), a, EventArgs.Empty)
+                Assert.Equal(click(1), File.ReadAllText(Pushed(Phones(1), "PPC_cmd.txt")))
+            Next
+        Finally
+            a.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AChatMessageAppearsInTheChatWindow()
         Dim f = OpenServer()
         Try

@@ -241,10 +241,10 @@ Public Class frmAdminControl
                 BeamFile("PPC:Command-SendingTypeMulti")
             Case 2 ' Random
                 BeamFile("PPC:Command-SendingTypeRandom")
-            Case 3 ' SingleRandom
-                BeamFile("PPC:Command-SendingTypeSingleRandom")
-            Case 4 ' SMART
+            Case 3 ' SMART
                 BeamFile("PPC:Command-SendingTypeSMART")
+            Case 4 ' SingleRandom
+                BeamFile("PPC:Command-SendingTypeSingleRandom")
         End Select
 
     End Sub
