@@ -18,7 +18,9 @@ Public Class ReceivingTests
     Private ReadOnly inbox As String = Path.Combine(folder, "Inbox")
     Private ReadOnly outbox As String = Path.Combine(folder, "Outbox")
 
+    ' Each test starts, and leaves, with no stored server options, as a fresh install.
     Public Sub New()
+        Dispose()
         Directory.CreateDirectory(inbox)
         Directory.CreateDirectory(outbox)
     End Sub
@@ -26,6 +28,7 @@ Public Class ReceivingTests
     Public Sub Dispose() Implements IDisposable.Dispose
         DeleteRegKey(ServerKey)
         DeleteRegKey(SettingsKey)
+        DeleteRegKey("Software\DORLALIA Software Co\BlueMarket pro\Admin")
         DeleteRegKey("Software\QuavoVel\BlueMarket pro\Server")
     End Sub
 
@@ -107,7 +110,7 @@ Public Class ReceivingTests
         Dim f = OpenServer()
         Try
             StartReceiving(f)
-            Assert.Equal("Device can not receive! Max receive connections set to 0!", CStr(f.lstLog.Items(0)).Substring(CStr(f.lstLog.Items(0)).IndexOf(": ") + 2))
+            Assert.EndsWith(": Device can not receive! Max receive connections set to 0!", CStr(f.lstLog.Items(0)))
             Assert.True(f.mnuBtRadioReceiveStart.Enabled)
         Finally
             Done(f)
@@ -170,6 +173,22 @@ Public Class ReceivingTests
             Assert.Equal("coupon", File.ReadAllText(Pushed(Phones(1), "coupon.jpg")))
             ' A code serves once.
             Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblPersonalCodes")))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AChatMessageAppearsInTheChatWindow()
+        Dim f = OpenServer()
+        Try
+            Settings(f).ChatActive = True
+            StartReceiving(f)
+            Dim chat As frmChatWindow = CType(GetPrivate(f, "formChatWindow"), frmChatWindow)
+            Send(Phones(0), "chat.txt", "Chat Hello there")
+            Assert.True(Handled(f, 1))
+            Assert.Equal("Nokia 6300", chat.lvwChat.Items(0).SubItems(1).Text)
+            Assert.Equal("Hello there", chat.lvwChat.Items(0).SubItems(2).Text)
         Finally
             Done(f)
         End Try
@@ -400,22 +419,6 @@ Public Class ReceivingTests
             Next
         Finally
             a.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub AChatMessageAppearsInTheChatWindow()
-        Dim f = OpenServer()
-        Try
-            Settings(f).ChatActive = True
-            StartReceiving(f)
-            Dim chat As frmChatWindow = CType(GetPrivate(f, "formChatWindow"), frmChatWindow)
-            Send(Phones(0), "chat.txt", "Chat Hello there")
-            Assert.True(Handled(f, 1))
-            Assert.Equal("Nokia 6300", chat.lvwChat.Items(0).SubItems(1).Text)
-            Assert.Equal("Hello there", chat.lvwChat.Items(0).SubItems(2).Text)
-        Finally
-            Done(f)
         End Try
     End Sub
 
