@@ -34,6 +34,8 @@ Partial Public Class frmBluetoothServer
                 StatusChanged(eBTStatus.Receiving)
                 BTConnections.Receive.Open += 1S
                 UpdateLblROconns(BTConnections.Receive.Open)
+                ' GetContext gives Nothing once the listener is stopped: the loop ends, not an error.
+                If ctx Is Nothing Then Exit Do
 
                 Dim rq As ObexListenerRequest = ctx.Request
                 Dim rep As BluetoothEndPoint = ctx.Request.RemoteEndPoint
@@ -208,7 +210,7 @@ Partial Public Class frmBluetoothServer
                                 End If
 
                             Case Else
-                                sKeyword = Directory.GetFiles(strAppPath & "\Outbox")
+                                sKeyword = Directory.GetFiles(BTsettings.OutboxFolderPath)
                                 For intI As Integer = 0 To sKeyword.Length - 1
                                     If sReverseText = Path.GetFileNameWithoutExtension(sKeyword.GetValue(intI)) Or sReverseText = Path.GetFileName(sKeyword.GetValue(intI)) Then
 
@@ -288,15 +290,16 @@ Partial Public Class frmBluetoothServer
                                 For intI = 0 To xnRSS.ChildNodes.Count - 1
                                     If xnRSS.ChildNodes(intI).Name = "channel" Then xnCh = xnRSS.ChildNodes(intI)
                                 Next intI
-                                'read from xmlchannel 1 title and 1 description
-                                If xnCh.ChildNodes.Count > 1 Then
+                                'read from xmlchannel 1 title and 1 description, of a random item
+                                Dim xnItems As XmlNodeList = xnCh.SelectNodes("item")
+                                If xnItems.Count > 1 Then
                                     Randomize()
-                                    ii = Int(xnCh.ChildNodes.Count * Rnd())
+                                    ii = Int(xnItems.Count * Rnd())
                                 Else
                                     ii = 0
                                 End If
-                                If xnCh.ChildNodes(ii).Name = "item" Then
-                                    Dim xdR As XmlNode = xnCh.ChildNodes(ii)
+                                If xnItems.Count > 0 Then
+                                    Dim xdR As XmlNode = xnItems(ii)
                                     strRSSfeed = strRSSfeed & xdR.Item("title").InnerText & " - "
                                     strRSSfeed = strRSSfeed & StripHTML(xdR.Item("description").InnerText)
                                 End If
@@ -1111,9 +1114,9 @@ Partial Public Class frmBluetoothServer
                                 End If
 
                                 Dim responseOB As ObexWebResponse = requestOB.GetResponse
-                                AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadFileList.txt", responseOB.StatusCode)
-                                AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadFileList.txt" & " = " & responseOB.StatusCode.ToString)
-                                AddBTLogRS(4, rep.Address.ToString, "ReadFileList.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadSettings.txt", responseOB.StatusCode)
+                                AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadSettings.txt" & " = " & responseOB.StatusCode.ToString)
+                                AddBTLogRS(4, rep.Address.ToString, "ReadSettings.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                 StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                 responseOB.Close()
                                 If BTsettings.PINrequest Then
