@@ -80,6 +80,79 @@ Public Class ServerJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SendPushesTheChosenFileToTheSelectedDeviceWithProgressCountersAndLogEachTime()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = IO.Path.Combine(folder, "clip.3gp")
+        IO.File.WriteAllBytes(file, New Byte(199999) {})
+        Dim f = OpenServer()
+        Try
+            f.btnDiscover.PerformClick()
+            f.cbDevices.SelectedIndex = 2
+            For sent As Integer = 1 To 2
+                Dim sending = SendManually(f, file)
+                Assert.True(WaitFor(Function() f.LinkLblAbort.Visible AndAlso f.progressRS.Value > 0, 5), "no progress shown in send " & sent)
+                Assert.Equal(200000, f.progressRS.Maximum)
+                Assert.True(WaitFor(Function() Not sending.IsAlive, 10), "send " & sent & " never ended")
+                Assert.Equal(CStr(sent), f.lblFilesSentNo.Text)
+            Next
+            Assert.Equal("400000", f.lblFilesSentSize.Text)
+            Assert.False(f.progressRS.Visible)
+            Assert.Equal(200000L, New IO.FileInfo(IO.Path.Combine(folder, "bluetooth", Phones(2), "clip.3gp")).Length)
+            Assert.Equal(2L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE StatusID = 4 AND DeviceID = '" & Phones(2) & "' AND FileName = 'clip.3gp' AND FileSize = 200000 AND ObexStatus = 160 AND Message = 'client'")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnAbortedSendAndASendToADeviceThatLeftEndInTheErrorPath()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = IO.Path.Combine(folder, "film.avi")
+        IO.File.WriteAllBytes(file, New Byte(3999999) {})
+        Dim f = OpenServer()
+        Try
+            f.btnDiscover.PerformClick()
+            Dim sending = SendManually(f, file)
+            Assert.True(WaitFor(Function() f.LinkLblAbort.Visible AndAlso f.progressRS.Value > 0, 5))
+            CallPrivate(f, "LinkLblAbort_Click", f.LinkLblAbort, EventArgs.Empty)
+            Assert.True(WaitFor(Function() Not sending.IsAlive, 5))
+            Assert.Equal("1", f.lblFilesErrorNo.Text)
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", Phones(0), "film.avi")))
+
+            ' The phone leaves the range between discovery and the push: its call goes unanswered.
+            IO.File.WriteAllText(IO.Path.Combine(folder, "bluetooth", "devices.txt"), "")
+            sending = SendManually(f, file)
+            Assert.True(WaitFor(Function() Not sending.IsAlive, 15))
+            Assert.Equal("2", f.lblFilesErrorNo.Text)
+            Assert.Equal("0", f.lblFilesSentNo.Text)
+            Assert.EndsWith("Error sending.", CStr(f.lstLog.Items(0)))
+            Assert.Equal(2L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE DeviceID = '" & Phones(0) & "' AND FileSize = 0 AND ObexStatus = 64 AND Message = 'client error sending'")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    ''' <summary>What btnSend_Click does once its file dialog returns the file.</summary>
+    Private Shared Function SendManually(ByVal f As frmBluetoothServer, ByVal file As String) As Threading.Thread
+        f.tRSprogress.Start()
+        Dim sending As New Threading.Thread(Sub() CallPrivate(f, "BtRadioSending"))
+        sending.Name = file
+        sending.Start()
+        Return sending
+    End Function
+
+    ''' <summary>Waits while the form handles the sending threads' calls, as its message loop would.</summary>
+    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition()
+            If Date.Now > until Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
     ''' <summary>The program writes ServerLog.txt to its own folder: here the test's folder.</summary>
     Private Shared Sub UseFolderAsProgramFolder(ByVal f As frmBluetoothServer, ByVal folder As String)
         Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic

@@ -652,9 +652,11 @@ Partial Public Class frmBluetoothServer
 
     Private Sub UpdateprogressRSMax(ByVal max As Integer)
 
-        If Me.progressRS.InvokeRequired Then
+        ' The form is asked, not the hidden bar: a control without a handle says no Invoke is
+        ' needed, and the bar and the abort link would get their handles on the sending thread.
+        If Me.InvokeRequired Then
             Dim d As New progressRSMaxCallback(AddressOf UpdateprogressRSMax)
-            Me.progressRS.Invoke(d, New Object() {max})
+            Me.Invoke(d, New Object() {max})
         Else
             ' Setting the maximum also shows the progress bar, both labels and the abort link, so
             ' this must run before the first value update.
