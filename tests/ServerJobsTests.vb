@@ -133,6 +133,91 @@ Public Class ServerJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StartPushesTheDemoImageToEachDeviceFoundOnceAndStopEndsTheCycleSoTheNextStartRunsAgain()
+        Dim folder As String = NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            For Each phone As String In Phones
+                Assert.Equal(37596L, New IO.FileInfo(IO.Path.Combine(folder, "bluetooth", phone, "RIA.jpg")).Length)
+            Next
+            Assert.Equal(0, f.lstActiveDevices.Items.Count)
+            Assert.Equal("3", f.lblFilesSentNo.Text)
+            Assert.Equal("112788", f.lblFilesSizeTotal.Text)
+            Assert.Equal(3L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE FileName = 'RIA.jpg' AND FileSize = 37596 AND ObexStatus = 160 AND Message = 'server single file'")))
+            Assert.Equal(3L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTDevices")))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogD WHERE DevFound = 3 AND DevActive = 3 AND Message = 'server'")))
+            Assert.Equal(3, Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(IO.Path.Combine(folder, "ServerLog.txt")), "Sending, \w{12}, RIA.jpg = OK, Final").Count)
+            Dim discovering As Threading.Thread = GetPrivate(f, "thrDiscovering")
+            Assert.True(f.tDiscoverDevices.Enabled And f.tDiscoverPause.Enabled And f.tRememberDevices.Enabled)
+            ' While the cycle sleeps, the pause bar counts down to the next inquiry.
+            Assert.True(WaitFor(Function() discovering.ThreadState = Threading.ThreadState.WaitSleepJoin, 5))
+            Dim pause As Integer = CInt(f.lblTdiscover.Text)
+            CallPrivate(f, "tDiscoverPause_Tick", f.tDiscoverPause, EventArgs.Empty)
+            Assert.Equal(pause - 1, f.pbDiscoverPause.Value)
+            Assert.Equal(60, f.pbDiscoverPause.Maximum)
+
+            f.mnuServerStop.PerformClick()
+            Assert.True(discovering.Join(5000))
+            Assert.False(f.tDiscoverDevices.Enabled Or f.tDiscoverPause.Enabled Or f.tRememberDevices.Enabled)
+            Assert.True(f.mnuServerStart.Enabled)
+
+            ' The next start runs a new cycle; the devices already served stay in the not-active list and get nothing.
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lblNoTotalDiscoveredDev.Text = "6" AndAlso f.lblNoNotActiveDev.Text = "3", 10))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogD WHERE DevInactive = 3")))
+            Assert.Equal(3L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnregisteredTheServerSendsOnlyTheDemoImageOfItsOwnSizeAndStopsPast500KB()
+        Dim folder As String = NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            IO.File.WriteAllBytes(IO.Path.Combine(folder, "RIA.jpg"), New Byte(999) {})
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstLog.Items.Count > 4 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.EndsWith("Demo version. Register to get full version!", CStr(f.lstLog.Items(0)))
+            Assert.False(IO.Directory.Exists(IO.Path.Combine(folder, "bluetooth", Phones(0))))
+            f.mnuServerStop.PerformClick()
+
+            IO.File.Copy(IO.Path.Combine(ProgramsFolder, "RIA.jpg"), IO.Path.Combine(folder, "RIA.jpg"), True)
+            Dim crowd As New List(Of String)(Phones)
+            For i As Integer = 1 To 17
+                crowd.Add("0011223344" & i.ToString("X2"))
+            Next
+            IO.File.WriteAllLines(IO.Path.Combine(folder, "bluetooth", "devices.txt"), crowd.ConvertAll(Function(p) p & ", Phone " & p & ", 5243404"))
+            f.mnuServerStart.PerformClick()
+            Dim discovering As Threading.Thread = GetPrivate(f, "thrDiscovering")
+            Dim refused As Func(Of String, Boolean) = Function(line) line.EndsWith("Demo version allow only 500KB of file transfer. Register to get full version!")
+            Assert.True(WaitFor(Function() f.lstLog.Items.Cast(Of String).Any(refused) AndAlso f.lblSOconns.Text = "0" AndAlso f.lstActiveDevices.Items.Count + f.lstNotActiveDevices.Items.Count = 20 AndAlso discovering.ThreadState = Threading.ThreadState.WaitSleepJoin, 20))
+            Dim served As Integer = crowd.FindAll(Function(p) IO.File.Exists(IO.Path.Combine(folder, "bluetooth", p, "RIA.jpg"))).Count
+            ' Each push starts only while the total is at most 500000 bytes; up to five run at once.
+            Assert.InRange(served, 14, 18)
+            Assert.Equal(CStr(served * 37596), f.lblFilesSizeTotal.Text)
+            Assert.Equal(CStr(served), f.lblFilesSentNo.Text)
+            Assert.Equal(CLng(served), CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE Message = 'server single file'")))
+            Assert.Equal(20 - served, f.lstActiveDevices.Items.Count)
+
+            ' A manual send is held to the same total.
+            f.cbDevices.SelectedIndex = 0
+            IO.File.WriteAllBytes(IO.Path.Combine(folder, "note.vcf"), New Byte(99) {})
+            Dim sending = SendManually(f, IO.Path.Combine(folder, "note.vcf"))
+            Assert.True(WaitFor(Function() Not sending.IsAlive, 5))
+            Assert.True(refused(CStr(f.lstLog.Items(0))))
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", crowd(0), "note.vcf")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
     ''' <summary>What btnSend_Click does once its file dialog returns the file.</summary>
     Private Shared Function SendManually(ByVal f As frmBluetoothServer, ByVal file As String) As Threading.Thread
         f.tRSprogress.Start()
@@ -153,8 +238,9 @@ Public Class ServerJobsTests
         Return True
     End Function
 
-    ''' <summary>The program writes ServerLog.txt to its own folder: here the test's folder.</summary>
+    ''' <summary>The program keeps its demo image and ServerLog.txt in its own folder: here the test's folder.</summary>
     Private Shared Sub UseFolderAsProgramFolder(ByVal f As frmBluetoothServer, ByVal folder As String)
+        IO.File.Copy(IO.Path.Combine(ProgramsFolder, "RIA.jpg"), IO.Path.Combine(folder, "RIA.jpg"))
         Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         f.GetType().GetField("strAppPath", flags).SetValue(f, folder)
         f.GetType().GetField("strLogPath", flags).SetValue(f, folder & "\ServerLog.txt")

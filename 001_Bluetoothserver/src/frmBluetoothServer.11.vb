@@ -796,28 +796,32 @@ Partial Public Class frmBluetoothServer
     ByVal oObexStatus As ObexStatusCode, _
     Optional ByVal msg As String = "")
 
-        Try
-            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-            Dim comInsert As OleDbCommand
-            comInsert = New OleDbCommand("INSERT INTO tblBTLogRS " & _
-                                "([DateTime],StatusID,DeviceID,FileName,FileSize,ObexStatus,Message,BtRadioName) " & _
-                                "VALUES (?,?,?,?,?,?,?,?)", _
-                                sqlConn)
-            comInsert.CommandType = CommandType.Text
-            comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
-            comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
-            comInsert.Parameters.AddWithValue("@DeviceID", If(Device, ""))
-            comInsert.Parameters.AddWithValue("@FileName", If(FileName, ""))
-            comInsert.Parameters.AddWithValue("@FileSize", CDbl(FileSize))
-            ' CByte throws for a status code above 255, and that exception skips the whole row.
-            comInsert.Parameters.AddWithValue("@ObexStatus", CByte(oObexStatus))
-            comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
-            comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
-            comInsert.ExecuteNonQuery()
-        Catch ex As Exception
-        Finally
-            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-        End Try
+        ' Each sending thread logs its transfer here on the one shared connection; taking turns
+        ' keeps one thread from closing it under another's insert, which lost that row.
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                Dim comInsert As OleDbCommand
+                comInsert = New OleDbCommand("INSERT INTO tblBTLogRS " & _
+                                    "([DateTime],StatusID,DeviceID,FileName,FileSize,ObexStatus,Message,BtRadioName) " & _
+                                    "VALUES (?,?,?,?,?,?,?,?)", _
+                                    sqlConn)
+                comInsert.CommandType = CommandType.Text
+                comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
+                comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
+                comInsert.Parameters.AddWithValue("@DeviceID", If(Device, ""))
+                comInsert.Parameters.AddWithValue("@FileName", If(FileName, ""))
+                comInsert.Parameters.AddWithValue("@FileSize", CDbl(FileSize))
+                ' CByte throws for a status code above 255, and that exception skips the whole row.
+                comInsert.Parameters.AddWithValue("@ObexStatus", CByte(oObexStatus))
+                comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
+                comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
+                comInsert.ExecuteNonQuery()
+            Catch ex As Exception
+            Finally
+                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+            End Try
+        End SyncLock
 
     End Sub
 

@@ -104,11 +104,14 @@ Partial Public Class frmBluetoothServer
   End Sub
 
   'logs messages to the log file
+  Private ReadOnly objLogLock As New Object
   Private Sub AddToLog(ByVal servicetype As eBTStatus, ByVal strText1 As String, Optional ByVal strText2 As String = "")
     ' A failed log write is skipped silently. If AppendText fails, sw stays Nothing and the
-    ' remaining lines fail and are skipped too.
+    ' remaining lines fail and are skipped too. Sending threads ending together write one at a
+    ' time, as the file refuses a second writer.
     On Error Resume Next
     Dim sw As StreamWriter
+    Monitor.Enter(objLogLock)
     sw = File.AppendText(strLogPath)
     ' eBTStatus.na leaves the type out of the log line.
     If servicetype = eBTStatus.na Then
@@ -118,6 +121,7 @@ Partial Public Class frmBluetoothServer
     sw.Flush()
     ' Closing releases the file so the next call can append to it.
     sw.Close()
+    Monitor.Exit(objLogLock)
   End Sub
 
   Delegate Sub StatusChangedCallback(ByVal state As eBTStatus)

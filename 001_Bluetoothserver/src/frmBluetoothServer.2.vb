@@ -30,14 +30,15 @@ Partial Public Class frmBluetoothServer
 
     ''' <summary>
     ''' A device's list membership drives how it is treated. These untyped lists accept any object,
-    ''' so casts happen wherever items are read.
+    ''' so casts happen wherever items are read. The sending threads move devices between them at
+    ''' the same moments, so each list does one call at a time.
     ''' </summary>
     Private BTsettings As New clsBT
-    Private alActiveBTdevices As New ArrayList       'All "Active" devices
-    Private alNotActiveBTdevices As New ArrayList    'All "NOT ACTIVE" devices
+    Private alActiveBTdevices As ArrayList = ArrayList.Synchronized(New ArrayList)       'All "Active" devices
+    Private alNotActiveBTdevices As ArrayList = ArrayList.Synchronized(New ArrayList)    'All "NOT ACTIVE" devices
     Private alIgnoreBTdevices As New ArrayList       'All "IGNORE" devices
-    Private alForbiddenBTdevices As New ArrayList    'All "LOCKED out" devices
-    Private alConnectedBTdevices As New ArrayList    'All connected devices at this time
+    Private alForbiddenBTdevices As ArrayList = ArrayList.Synchronized(New ArrayList)    'All "LOCKED out" devices
+    Private alConnectedBTdevices As ArrayList = ArrayList.Synchronized(New ArrayList)    'All connected devices at this time
 
 #End Region
 

@@ -27,7 +27,7 @@ Namespace Global.System.Data.OleDb
         Friend Const DateFormat As String = "yyyy-MM-dd HH:mm:ss"
 
         Private ReadOnly m_Text As String
-        Private ReadOnly m_Connection As OleDbConnection
+        Friend ReadOnly m_Connection As OleDbConnection
         Private ReadOnly m_Parameters As New OleDbParameterCollection
 
         Public Sub New(ByVal commandText As String, ByVal connection As OleDbConnection)
@@ -45,15 +45,19 @@ Namespace Global.System.Data.OleDb
         End Property
 
         Public Function ExecuteNonQuery() As Integer
-            Using cmd As SqliteCommand = MakeCommand()
-                Return cmd.ExecuteNonQuery()
-            End Using
+            SyncLock m_Connection.Gate
+                Using cmd As SqliteCommand = MakeCommand()
+                    Return cmd.ExecuteNonQuery()
+                End Using
+            End SyncLock
         End Function
 
         Public Function ExecuteScalar() As Object
-            Using cmd As SqliteCommand = MakeCommand()
-                Return cmd.ExecuteScalar()
-            End Using
+            SyncLock m_Connection.Gate
+                Using cmd As SqliteCommand = MakeCommand()
+                    Return cmd.ExecuteScalar()
+                End Using
+            End SyncLock
         End Function
 
         Public Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader

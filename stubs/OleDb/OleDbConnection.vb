@@ -10,6 +10,10 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Private ReadOnly m_Path As String
         Friend ReadOnly Sqlite As SqliteConnection
+        ' The program shares one connection between its threads. Jet answers a clash with an
+        ' exception; SQLite's handle, closed under a running statement, brings the process down.
+        ' So the calls on one connection take turns.
+        Friend ReadOnly Gate As New Object
 
         ' Only Data Source is taken from the Jet connection string. Password and mode have no
         ' counterpart in the SQLite file.
@@ -30,11 +34,15 @@ Namespace Global.System.Data.OleDb
         ' connection throws, as with Jet.
         Public Sub Open()
             If Not File.Exists(m_Path) Then Throw New OleDbException("Could not find file '" & m_Path & "'.")
-            Sqlite.Open()
+            SyncLock Gate
+                Sqlite.Open()
+            End SyncLock
         End Sub
 
         Public Sub Close()
-            Sqlite.Close()
+            SyncLock Gate
+                Sqlite.Close()
+            End SyncLock
         End Sub
     End Class
 

@@ -12,9 +12,11 @@ Namespace Global.System.Data.OleDb
         ' Adds the rows to the DataSet's table "Table" (made if missing), after any rows already
         ' there. A closed connection is opened for the fill and closed again.
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Using cmd As SqliteCommand = SelectCommand.MakeCommand(), adapter As New SqliteDataAdapter(cmd)
-                Return adapter.Fill(dataSet)
-            End Using
+            SyncLock SelectCommand.m_Connection.Gate
+                Using cmd As SqliteCommand = SelectCommand.MakeCommand(), adapter As New SqliteDataAdapter(cmd)
+                    Return adapter.Fill(dataSet)
+                End Using
+            End SyncLock
         End Function
 
         ' Writes each added row of table "Table" through InsertCommand, every parameter taking the
