@@ -218,6 +218,69 @@ Public Class ServerJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ADeviceDraggedToTheIgnoreListIsSkippedByTheNextCycleAndServedAgainOnceDraggedBack()
+        Dim folder As String = NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            f.mnuServerStop.PerformClick()
+            DragDevice(f, Phones(0), "lstNotActiveDevices", "lstIgnoreDevices")
+            Assert.Equal(New Object() {Phones(0)}, f.lstIgnoreDevices.Items.Cast(Of Object).ToArray())
+            ' The remember timer forgets the devices served, so the next cycle serves them again.
+            QueryScalar(folder, "INSERT INTO tblTMPClientSentList VALUES ('" & Phones(1) & "')")
+            CallPrivate(f, "tRememberDevices_Tick", f.tRememberDevices, EventArgs.Empty)
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblTMPClientSentList")))
+
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso f.lblSOconns.Text = "0" AndAlso f.lblNoIgnoredDev.Text = "1", 10))
+            Assert.Equal(5L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS")))
+            Assert.DoesNotContain(Phones(0), f.lstActiveDevices.Items.Cast(Of String))
+            f.mnuServerStop.PerformClick()
+
+            DragDevice(f, Phones(0), "lstIgnoreDevices", "lstActiveDevices")
+            Assert.Equal(0, f.lstIgnoreDevices.Items.Count)
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.Equal(2L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE DeviceID = '" & Phones(0) & "'")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADeviceStoredAsIgnoredIsSkippedAndTheDevicesListMenuReadsTheFlagAgain()
+        Dim folder As String = NewServerFolder()
+        QueryScalar(folder, "INSERT INTO tblBTDevices (ID, Name, Class, [Ignore]) VALUES ('" & Phones(1) & "', 'Samsung D900', 5243404, 1)")
+        Dim f = OpenServer()
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            Assert.Equal(New Object() {Phones(1)}, f.lstIgnoreDevices.Items.Cast(Of Object).ToArray())
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.False(IO.Directory.Exists(IO.Path.Combine(folder, "bluetooth", Phones(1))))
+            f.mnuServerStop.PerformClick()
+
+            ' What the Devices List window stores when the flag is taken off; Device(s) > List reads the flags again once it closes.
+            QueryScalar(folder, "UPDATE tblBTDevices SET [Ignore] = 0")
+            CallPrivate(f, "ReadIgnoreDevList")
+            Assert.Equal(0, f.lstIgnoreDevices.Items.Count)
+            f.mnuServerStart.PerformClick()
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", Phones(1), "RIA.jpg")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    ''' <summary>A mouse drag from one device list to another: the press on the source, the drop on the target.</summary>
+    Private Shared Sub DragDevice(ByVal f As frmBluetoothServer, ByVal address As String, ByVal source As String, ByVal target As String)
+        CallPrivate(f, source & "_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        CallPrivate(f, target & "_DragDrop", f, New DragEventArgs(New DataObject(DataFormats.Text, address), 1, 0, 0, DragDropEffects.All, DragDropEffects.Move))
+    End Sub
+
     ''' <summary>What btnSend_Click does once its file dialog returns the file.</summary>
     Private Shared Function SendManually(ByVal f As frmBluetoothServer, ByVal file As String) As Threading.Thread
         f.tRSprogress.Start()

@@ -260,7 +260,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -359,7 +359,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -451,7 +451,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -530,7 +530,7 @@ Partial Public Class frmBluetoothServer
             If lstIgnoreDevices.Items.Contains(strBTdev) = False Then
                 lstIgnoreDevices.Items.Add(strBTdev)
                 pc = New BluetoothDeviceInfo(BluetoothAddress.Parse(strBTdev))
-                alIgnoreBTdevices.Add(pc)
+                alIgnoreBTdevices.Add(strBTdev)
 
                 Select Case strDragDropCtrlName
                     Case "lstActiveDevices"
