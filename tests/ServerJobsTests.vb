@@ -140,7 +140,7 @@ Public Class ServerJobsTests
         Try
             UseFolderAsProgramFolder(f, folder)
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso SendsOpen(f) = 0, 10))
             For Each phone As String In Phones
                 Assert.Equal(37596L, New IO.FileInfo(IO.Path.Combine(folder, "bluetooth", phone, "RIA.jpg")).Length)
             Next
@@ -183,7 +183,7 @@ Public Class ServerJobsTests
             UseFolderAsProgramFolder(f, folder)
             IO.File.WriteAllBytes(IO.Path.Combine(folder, "RIA.jpg"), New Byte(999) {})
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstLog.Items.Count > 4 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstLog.Items.Count > 4 AndAlso SendsOpen(f) = 0, 10))
             Assert.EndsWith("Demo version. Register to get full version!", CStr(f.lstLog.Items(0)))
             Assert.False(IO.Directory.Exists(IO.Path.Combine(folder, "bluetooth", Phones(0))))
             f.mnuServerStop.PerformClick()
@@ -197,7 +197,7 @@ Public Class ServerJobsTests
             f.mnuServerStart.PerformClick()
             Dim discovering As Threading.Thread = GetPrivate(f, "thrDiscovering")
             Dim refused As Func(Of String, Boolean) = Function(line) line.EndsWith("Demo version allow only 500KB of file transfer. Register to get full version!")
-            Assert.True(WaitFor(Function() f.lstLog.Items.Cast(Of String).Any(refused) AndAlso f.lblSOconns.Text = "0" AndAlso f.lstActiveDevices.Items.Count + f.lstNotActiveDevices.Items.Count = 20 AndAlso discovering.ThreadState = Threading.ThreadState.WaitSleepJoin, 20))
+            Assert.True(WaitFor(Function() f.lstLog.Items.Cast(Of String).Any(refused) AndAlso SendsOpen(f) = 0 AndAlso f.lstActiveDevices.Items.Count + f.lstNotActiveDevices.Items.Count = 20 AndAlso discovering.ThreadState = Threading.ThreadState.WaitSleepJoin, 20))
             Dim served As Integer = crowd.FindAll(Function(p) IO.File.Exists(IO.Path.Combine(folder, "bluetooth", p, "RIA.jpg"))).Count
             ' Each push starts only while the total is at most 500000 bytes; up to five run at once.
             Assert.InRange(served, 14, 18)
@@ -225,7 +225,7 @@ Public Class ServerJobsTests
         Try
             UseFolderAsProgramFolder(f, folder)
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso SendsOpen(f) = 0, 10))
             f.mnuServerStop.PerformClick()
             DragDevice(f, Phones(0), "lstNotActiveDevices", "lstIgnoreDevices")
             Assert.Equal(New Object() {Phones(0)}, f.lstIgnoreDevices.Items.Cast(Of Object).ToArray())
@@ -235,7 +235,7 @@ Public Class ServerJobsTests
             Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblTMPClientSentList")))
 
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso f.lblSOconns.Text = "0" AndAlso f.lblNoIgnoredDev.Text = "1", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso SendsOpen(f) = 0 AndAlso f.lblNoIgnoredDev.Text = "1", 10))
             Assert.Equal(5L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS")))
             Assert.DoesNotContain(Phones(0), f.lstActiveDevices.Items.Cast(Of String))
             f.mnuServerStop.PerformClick()
@@ -243,7 +243,7 @@ Public Class ServerJobsTests
             DragDevice(f, Phones(0), "lstIgnoreDevices", "lstActiveDevices")
             Assert.Equal(0, f.lstIgnoreDevices.Items.Count)
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso SendsOpen(f) = 0, 10))
             Assert.Equal(2L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE DeviceID = '" & Phones(0) & "'")))
         Finally
             CloseServer(f)
@@ -259,7 +259,7 @@ Public Class ServerJobsTests
             UseFolderAsProgramFolder(f, folder)
             Assert.Equal(New Object() {Phones(1)}, f.lstIgnoreDevices.Items.Cast(Of Object).ToArray())
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 2 AndAlso SendsOpen(f) = 0, 10))
             Assert.False(IO.Directory.Exists(IO.Path.Combine(folder, "bluetooth", Phones(1))))
             f.mnuServerStop.PerformClick()
 
@@ -268,8 +268,31 @@ Public Class ServerJobsTests
             CallPrivate(f, "ReadIgnoreDevList")
             Assert.Equal(0, f.lstIgnoreDevices.Items.Count)
             f.mnuServerStart.PerformClick()
-            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso f.lblSOconns.Text = "0", 10))
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso SendsOpen(f) = 0, 10))
             Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", Phones(1), "RIA.jpg")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InTheTrayTheMenuOffersItsItemsAndADoubleClickShowsTheWindowWithoutStartingAgain()
+        Dim folder As String = NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            ' What minimizing to the tray leaves (a display without a window manager can't minimize).
+            f.ShowInTaskbar = False
+            CallPrivate(f, "NotifyIcon1_MouseDown", f.NotifyIcon1, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+            Assert.Same(f.ContextMenuStrip1, f.NotifyIcon1.ContextMenuStrip)
+            Assert.Equal(New String() {"Show", "Settings", "Server options", "I/O Explorer", "Log viewer", "Exit"},
+                         f.ContextMenuStrip1.Items.OfType(Of ToolStripMenuItem).Select(Function(item) item.Text).ToArray())
+            CallPrivate(f, "NotifyIcon1_DoubleClick", f.NotifyIcon1, EventArgs.Empty)
+            Application.DoEvents()
+            Assert.True(f.ShowInTaskbar)
+            Assert.True(f.Visible)
+            ' The window was made anew twice on the way, and the start-up did not run again.
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, "ServerLog.txt")))
         Finally
             CloseServer(f)
         End Try
@@ -280,6 +303,13 @@ Public Class ServerJobsTests
         CallPrivate(f, source & "_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         CallPrivate(f, target & "_DragDrop", f, New DragEventArgs(New DataObject(DataFormats.Text, address), 1, 0, 0, DragDropEffects.All, DragDropEffects.Move))
     End Sub
+
+    ''' <summary>The pushes under way, as the server counts them (its label may lag behind when several end at once).</summary>
+    Private Shared Function SendsOpen(ByVal f As frmBluetoothServer) As Integer
+        Dim connections As Object = GetPrivate(f, "BTConnections")
+        Dim send As Object = connections.GetType().GetField("Send").GetValue(connections)
+        Return CInt(send.GetType().GetField("Open").GetValue(send))
+    End Function
 
     ''' <summary>What btnSend_Click does once its file dialog returns the file.</summary>
     Private Shared Function SendManually(ByVal f As frmBluetoothServer, ByVal file As String) As Threading.Thread

@@ -244,7 +244,12 @@ Partial Public Class frmBluetoothServer
         objOrigImage.Dispose()
     End Sub
 
+    Private boolLoaded As Boolean = False
     Private Sub frmBluetoothServer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again each time the window is re-created, as the tray's ShowInTaskbar
+        ' changes do; the start-up below runs once, as under .NET.
+        If boolLoaded Then Exit Sub
+        boolLoaded = True
         Cursor.Current = Cursors.AppStarting
 
         ' The form stays hidden while the splash screen reports progress. It becomes visible only
