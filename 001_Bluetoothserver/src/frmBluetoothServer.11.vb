@@ -260,7 +260,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -359,7 +359,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -451,7 +451,7 @@ Partial Public Class frmBluetoothServer
 
                     Case "lstIgnoreDevices"
                         lstIgnoreDevices.Items.Remove(strBTdev)
-                        alIgnoreBTdevices.Remove(pc)
+                        alIgnoreBTdevices.Remove(strBTdev)
 
                 End Select
             End If
@@ -530,7 +530,7 @@ Partial Public Class frmBluetoothServer
             If lstIgnoreDevices.Items.Contains(strBTdev) = False Then
                 lstIgnoreDevices.Items.Add(strBTdev)
                 pc = New BluetoothDeviceInfo(BluetoothAddress.Parse(strBTdev))
-                alIgnoreBTdevices.Add(pc)
+                alIgnoreBTdevices.Add(strBTdev)
 
                 Select Case strDragDropCtrlName
                     Case "lstActiveDevices"
@@ -652,9 +652,11 @@ Partial Public Class frmBluetoothServer
 
     Private Sub UpdateprogressRSMax(ByVal max As Integer)
 
-        If Me.progressRS.InvokeRequired Then
+        ' The form is asked, not the hidden bar: a control without a handle says no Invoke is
+        ' needed, and the bar and the abort link would get their handles on the sending thread.
+        If Me.InvokeRequired Then
             Dim d As New progressRSMaxCallback(AddressOf UpdateprogressRSMax)
-            Me.progressRS.Invoke(d, New Object() {max})
+            Me.Invoke(d, New Object() {max})
         Else
             ' Setting the maximum also shows the progress bar, both labels and the abort link, so
             ' this must run before the first value update.
@@ -794,28 +796,32 @@ Partial Public Class frmBluetoothServer
     ByVal oObexStatus As ObexStatusCode, _
     Optional ByVal msg As String = "")
 
-        Try
-            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-            Dim comInsert As OleDbCommand
-            comInsert = New OleDbCommand("INSERT INTO tblBTLogRS " & _
-                                "([DateTime],StatusID,DeviceID,FileName,FileSize,ObexStatus,Message,BtRadioName) " & _
-                                "VALUES (?,?,?,?,?,?,?,?)", _
-                                sqlConn)
-            comInsert.CommandType = CommandType.Text
-            comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
-            comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
-            comInsert.Parameters.AddWithValue("@DeviceID", If(Device, ""))
-            comInsert.Parameters.AddWithValue("@FileName", If(FileName, ""))
-            comInsert.Parameters.AddWithValue("@FileSize", CDbl(FileSize))
-            ' CByte throws for a status code above 255, and that exception skips the whole row.
-            comInsert.Parameters.AddWithValue("@ObexStatus", CByte(oObexStatus))
-            comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
-            comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
-            comInsert.ExecuteNonQuery()
-        Catch ex As Exception
-        Finally
-            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-        End Try
+        ' Each sending thread logs its transfer here on the one shared connection; taking turns
+        ' keeps one thread from closing it under another's insert, which lost that row.
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                Dim comInsert As OleDbCommand
+                comInsert = New OleDbCommand("INSERT INTO tblBTLogRS " & _
+                                    "([DateTime],StatusID,DeviceID,FileName,FileSize,ObexStatus,Message,BtRadioName) " & _
+                                    "VALUES (?,?,?,?,?,?,?,?)", _
+                                    sqlConn)
+                comInsert.CommandType = CommandType.Text
+                comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
+                comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
+                comInsert.Parameters.AddWithValue("@DeviceID", If(Device, ""))
+                comInsert.Parameters.AddWithValue("@FileName", If(FileName, ""))
+                comInsert.Parameters.AddWithValue("@FileSize", CDbl(FileSize))
+                ' CByte throws for a status code above 255, and that exception skips the whole row.
+                comInsert.Parameters.AddWithValue("@ObexStatus", CByte(oObexStatus))
+                comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
+                comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
+                comInsert.ExecuteNonQuery()
+            Catch ex As Exception
+            Finally
+                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+            End Try
+        End SyncLock
 
     End Sub
 
