@@ -28,7 +28,7 @@ Public Class frmCampaignManager
 
         RegKey = Microsoft.Win32.Registry.LocalMachine
         Try
-            RegKey = RegKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
+            RegKey = RegKey.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             db_path = RegKey.GetValue("Database path")
             If db_path <> "" Then
                 Return db_path

@@ -1,0 +1,163 @@
+Imports System.Reflection
+Imports Bluetooth_server
+Imports Xunit
+
+''' <summary>
+''' Campaigns and the Campaign Manager, the lottery, the BT Timer window and timer sending. The server
+''' runs unregistered: its exe-size check resets the server options at every start, so campaign
+''' sending and the lottery are switched on in Server Options while it runs, as a user must.
+''' </summary>
+<Collection("Registry")>
+Public Class CampaignLotteryTimerTests
+    Private Const TimerKey As String = "Software\LansaVik Co\BlueMarket pro\Timer"
+
+    <Fact>
+    Public Sub TheCampaignManagerAddsChangesAndRemovesCampaignsFromTheMenuAndFromServerOptions()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = MakeImage(folder, "campaign.jpg")
+        Dim f = OpenServer()
+        Try
+            Dim refusal As String = Nothing
+            OpenDialog(Of frmCampaignManager)(f, "mnuCampaignManager_Click", Sub(cm)
+                WhenShown(Function(mb) mb.GetType().Name = "MessageBoxForm", Sub(mb)
+                    refusal = CStr(GetPrivate(mb, "msgbox_text"))
+                    mb.Close()
+                End Sub)
+                cm.btnAdd.PerformClick()
+                cm.cboSendingPeriod.SelectedIndex = 1
+                cm.cboSendingType.SelectedIndex = 2
+                cm.txtFileToSend.Text = file
+                cm.btnAdd.PerformClick()
+                cm.lvwCampaigns.Items(0).Selected = True
+                cm.cboSendingType.SelectedIndex = 1
+                cm.btnChange.PerformClick()
+                cm.btnOK.PerformClick()
+            End Sub)
+            Assert.Equal("Select the file to send.", refusal)
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblCampaigns")))
+            Assert.Equal("1|1|" & file & "|1", CStr(QueryScalar(folder, "SELECT SendingPeriod || '|' || SendingType || '|' || FileToSend || '|' || Active FROM tblCampaigns")))
+
+            ' Server Options opens it beside itself, showing the same campaign.
+            Dim shown As String = Nothing
+            OpenDialog(Of frmServerOptions)(f, "mnuServerOptions_Click", Sub(so)
+                CallPrivate(so, "LinkLblCampaignManager_LinkClicked", so, Nothing)
+                Dim cm = Application.OpenForms.OfType(Of frmCampaignManager)().Single()
+                shown = cm.lvwCampaigns.Items(0).SubItems(1).Text & ", " & cm.lvwCampaigns.Items(0).SubItems(4).Text
+                cm.lvwCampaigns.Items(0).Selected = True
+                cm.btnRemove.PerformClick()
+                cm.btnClose.PerformClick()
+                so.btnCancel.PerformClick()
+            End Sub)
+            Assert.Equal("Every day, Multi file", shown)
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblCampaigns")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Under the test host the program's folder would be the host's; the server here runs from the
+    ''' test's folder instead, so what it keeps beside itself (Outbox, Lottery, tmp files, its log)
+    ''' lands there.
+    ''' </summary>
+    Private Shared Function OpenServerIn(ByVal folder As String) As frmBluetoothServer
+        Dim f As New frmBluetoothServer
+        SetPrivate(f, "strAppPath", folder)
+        SetPrivate(f, "strLogPath", IO.Path.Combine(folder, "ServerLog.txt"))
+        SetPrivate(GetPrivate(f, "BTsettings"), "strAppPath", folder)
+        f.Show()
+        WaitUntil(Function() f.Visible)
+        Return f
+    End Function
+
+    ''' <summary>Server ▸ Options as the user uses it: the dialog is changed and closed with OK.</summary>
+    Private Shared Sub SetServerOptions(ByVal f As frmBluetoothServer, ByVal change As Action(Of frmServerOptions))
+        OpenDialog(Of frmServerOptions)(f, "mnuServerOptions_Click", Sub(so)
+            change(so)
+            so.btnOK.PerformClick()
+        End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Calls the handler that shows a modal dialog and runs action on the dialog once it is up. A
+    ''' failing action closes the dialog and fails the test.
+    ''' </summary>
+    Private Shared Sub OpenDialog(Of T As Form)(ByVal f As frmBluetoothServer, ByVal handler As String, ByVal action As Action(Of T))
+        Dim failure As Exception = Nothing
+        WhenShown(Function(fo) TypeOf fo Is T, Sub(fo)
+            Try
+                action(CType(fo, T))
+            Catch ex As Exception
+                failure = ex
+                fo.Close()
+            End Try
+        End Sub)
+        CallPrivate(f, handler, f, EventArgs.Empty)
+        If failure IsNot Nothing Then Throw New Exception("In " & GetType(T).Name & ": " & failure.ToString())
+    End Sub
+
+    ''' <summary>Runs action once on the first shown form that matches; gives up after 10 s.</summary>
+    Private Shared Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
+        Dim poll As New Windows.Forms.Timer With {.Interval = 50}
+        Dim until As Date = Date.Now.AddSeconds(10)
+        AddHandler poll.Tick, Sub()
+            Dim fo As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso match(x))
+            If fo Is Nothing And Date.Now < until Then Exit Sub
+            poll.Stop()
+            If fo IsNot Nothing Then action(fo)
+        End Sub
+        poll.Start()
+    End Sub
+
+    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition() Or Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Shared Function LogHas(ByVal f As frmBluetoothServer, ByVal text As String) As Boolean
+        Return LogCount(f, text) > 0
+    End Function
+
+    Private Shared Function LogCount(ByVal f As frmBluetoothServer, ByVal text As String) As Integer
+        Return f.lstLog.Items.Cast(Of Object).Count(Function(i) CStr(i).Contains(text))
+    End Function
+
+    Private Shared Sub AddTimerRow(ByVal folder As String, ByVal period As Integer, ByVal sendTo As Integer, ByVal device As String, ByVal fileType As Integer, ByVal file As String)
+        QueryScalar(folder, "INSERT INTO tblBTTimer (SendingPeriod,[DateTime],SendTo,DeviceID,SendingFileType,FileToSend) VALUES (" &
+                    period & ",'" & Text(Date.Now.AddMinutes(-1)) & "'," & sendTo & ",'" & device & "'," & fileType & ",'" & file & "')")
+    End Sub
+
+    ''' <summary>
+    ''' A JPEG that states its resolution (96 dpi in its JFIF header), as cameras and editors write
+    ''' them; the watermark copies the resolution over.
+    ''' </summary>
+    Private Shared Function MakeImage(ByVal folder As String, ByVal name As String) As String
+        Dim path As String = IO.Path.Combine(folder, name)
+        Using b As New Bitmap(160, 120)
+            Using g As Graphics = Graphics.FromImage(b)
+                g.Clear(Color.SteelBlue)
+            End Using
+            b.Save(path, Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim bytes() As Byte = IO.File.ReadAllBytes(path)
+        bytes(13) = 1 : bytes(15) = 96 : bytes(17) = 96
+        IO.File.WriteAllBytes(path, bytes)
+        Return path
+    End Function
+
+    ''' <summary>Dates are stored as text in whole seconds.</summary>
+    Private Shared Function Stored(ByVal d As Date) As Date
+        Return New Date(d.Year, d.Month, d.Day, d.Hour, d.Minute, d.Second)
+    End Function
+
+    Private Shared Function Text(ByVal d As Date) As String
+        Return d.ToString("yyyy-MM-dd HH:mm:ss")
+    End Function
+
+    Private Shared Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(target, value)
+    End Sub
+End Class
