@@ -55,6 +55,77 @@ Public Class CampaignLotteryTimerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ADueCampaignSwitchesTheSendingFileForItsPeriodRestoresItAfterAndStartsAgainAtItsNextRun()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = MakeImage(folder, "campaign.jpg")
+        Dim start As Date = Stored(Date.Now.AddMinutes(-1))
+        QueryScalar(folder, "INSERT INTO tblCampaigns (SendingPeriod,DateTimeStart,DateTimeStop,SendingType,FileToSend,Active) VALUES " &
+                    "(1,'" & Text(start) & "','" & Text(start.AddMinutes(2)) & "',2,'" & file & "',1)")
+        Dim settings As New clsBT
+        settings.CampaignSending = True
+        Dim f = OpenServer()
+        Try
+            CallPrivate(f, "ServerStart")
+            WaitUntil(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 3)
+            ' Behind the exe-size check the start switched campaign sending off again, and the demo
+            ' made its own image the welcome file.
+            Assert.False(f.tCampaign.Enabled)
+            Dim bt = CType(GetPrivate(f, "BTsettings"), clsBT)
+            Dim demoFile As String = bt.WelcomeFile
+            Assert.EndsWith("RIA.jpg", demoFile)
+            SetServerOptions(f, Sub(so) so.chkSendCampaign.Checked = True)
+            Assert.True(f.tCampaign.Enabled)
+
+            CallPrivate(f, "tCampaign_Tick", f, EventArgs.Empty)
+            Assert.Contains("Campaign started!", CStr(f.lstLog.Items(0)))
+            Assert.Equal(clsBT.eSendingType.Random, bt.SendingType)
+            Assert.Equal(file, bt.WelcomeFile)
+            Assert.Equal(120000, f.tCampaign.Interval)
+
+            ' The next tick falls at the campaign's end.
+            CallPrivate(f, "tCampaign_Tick", f, EventArgs.Empty)
+            Assert.Contains("Campaign finished!", CStr(f.lstLog.Items(0)))
+            Assert.Equal(clsBT.eSendingType.SingleFile, bt.SendingType)
+            Assert.Equal(demoFile, bt.WelcomeFile)
+            Assert.Equal(start.AddDays(1), CDate(QueryScalar(folder, "SELECT DateTimeStart FROM tblCampaigns")))
+
+            ' When its next run comes (here moved to now in the Campaign Manager), it starts again.
+            OpenDialog(Of frmCampaignManager)(f, "mnuCampaignManager_Click", Sub(cm)
+                cm.lvwCampaigns.Items(0).Selected = True
+                cm.dtpStart.Value = start
+                cm.dtpStop.Value = start.AddMinutes(2)
+                cm.btnChange.PerformClick()
+                cm.btnOK.PerformClick()
+            End Sub)
+            CallPrivate(f, "tCampaign_Tick", f, EventArgs.Empty)
+            Assert.Contains("Campaign started!", CStr(f.lstLog.Items(0)))
+            Assert.Equal(file, bt.WelcomeFile)
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACampaignThatIsOverMovesOnByItsOwnPeriodWhileAnEarlierOneRuns()
+        Dim folder As String = NewServerFolder()
+        Dim now As Date = Stored(Date.Now)
+        ' Ordered by start: a running one-off campaign, then a weekly one that ended half an hour ago.
+        QueryScalar(folder, "INSERT INTO tblCampaigns (SendingPeriod,DateTimeStart,DateTimeStop,SendingType,FileToSend,Active) VALUES " &
+                    "(0,'" & Text(now.AddHours(-2)) & "','" & Text(now.AddHours(2)) & "',0,'a.jpg',1), " &
+                    "(2,'" & Text(now.AddMinutes(-90)) & "','" & Text(now.AddMinutes(-30)) & "',0,'b.jpg',1)")
+        Dim f = OpenServer()
+        Try
+            CallPrivate(f, "ServerStart")
+            SetServerOptions(f, Sub(so) so.chkSendCampaign.Checked = True)
+            Assert.Equal(Text(now.AddMinutes(-90).AddDays(7)) & "|" & Text(now.AddMinutes(-30).AddDays(7)),
+                         CStr(QueryScalar(folder, "SELECT DateTimeStart || '|' || DateTimeStop FROM tblCampaigns WHERE FileToSend = 'b.jpg'")))
+            Assert.Equal(now.AddHours(-2), CDate(QueryScalar(folder, "SELECT DateTimeStart FROM tblCampaigns WHERE FileToSend = 'a.jpg'")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Under the test host the program's folder would be the host's; the server here runs from the
     ''' test's folder instead, so what it keeps beside itself (Outbox, Lottery, tmp files, its log)

@@ -61,6 +61,7 @@ Partial Public Class frmBluetoothServer
     Private Sub BtCampaignUpdateItem(ByVal iID As Integer, ByVal iSendingPeriod As Short)
         Try
             sqlConnT.Open()
+            Dim row As DataRow = dsBTcampaign.Tables(0).Select("ID = " & iID)(0)
             ' SendingPeriod 0 means run once, 1 daily, 2 weekly and 3 monthly. Any other value
             ' leaves the row unchanged.
             Select Case iSendingPeriod
@@ -76,10 +77,10 @@ Partial Public Class frmBluetoothServer
                 Case 1
                     Try
                         Dim sSQL As OleDbCommand = New OleDbCommand("UPDATE tblCampaigns SET [DateTimeStart] = ?, [DateTimeStop] = ? WHERE (ID = ?)", sqlConnT)
-                        ' The new dates are row 0's dates plus one day. Example: Monday
-                        ' 09:00-17:00 becomes Tuesday 09:00-17:00.
-                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(2)).AddDays(1)
-                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(3)).AddDays(1)
+                        ' The new dates are the campaign's own dates plus one day. Example:
+                        ' Monday 09:00-17:00 becomes Tuesday 09:00-17:00.
+                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(row.Item(2)).AddDays(1)
+                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(row.Item(3)).AddDays(1)
                         sSQL.Parameters.Add("@ID", OleDbType.Integer).Value = iID
                         sSQL.ExecuteNonQuery()
                     Catch ex As Exception
@@ -88,8 +89,8 @@ Partial Public Class frmBluetoothServer
                 Case 2
                     Try
                         Dim sSQL As OleDbCommand = New OleDbCommand("UPDATE tblCampaigns SET [DateTimeStart] = ?, [DateTimeStop] = ? WHERE (ID = ?)", sqlConnT)
-                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(2)).AddDays(7)
-                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(3)).AddDays(7)
+                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(row.Item(2)).AddDays(7)
+                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(row.Item(3)).AddDays(7)
                         sSQL.Parameters.Add("@ID", OleDbType.Integer).Value = iID
                         sSQL.ExecuteNonQuery()
                     Catch ex As Exception
@@ -100,8 +101,8 @@ Partial Public Class frmBluetoothServer
                         Dim sSQL As OleDbCommand = New OleDbCommand("UPDATE tblCampaigns SET [DateTimeStart] = ?, [DateTimeStop] = ? WHERE (ID = ?)", sqlConnT)
                         ' AddMonths clamps to the month's last day, so 31 January moves to 28 or
                         ' 29 February.
-                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(2)).AddMonths(1)
-                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(dsBTcampaign.Tables(0).Rows(0).Item(3)).AddMonths(1)
+                        sSQL.Parameters.Add("@DateTimeStart", OleDbType.Date).Value = CDate(row.Item(2)).AddMonths(1)
+                        sSQL.Parameters.Add("@DateTimeStop", OleDbType.Date).Value = CDate(row.Item(3)).AddMonths(1)
                         sSQL.Parameters.Add("@ID", OleDbType.Integer).Value = iID
                         sSQL.ExecuteNonQuery()
                     Catch ex As Exception
@@ -142,6 +143,7 @@ Partial Public Class frmBluetoothServer
                     ' These restore the settings saved when the campaign started.
                     BTsettings.SendingType = CType(tmpSendingType, clsBT.eSendingType)
                     BTsettings.WelcomeFile = tmpSendingFile
+                    intCampaignID = 0
                 Else
                     Try
                         alActiveBTdevices.Clear()
