@@ -126,6 +126,48 @@ Public Class CampaignLotteryTimerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheLotteryPushesTheWatermarkedPrizeToTheNthDeviceAndLogsTheWinner()
+        Dim folder As String = NewServerFolder()
+        ' Six phones in range, so a ticket five devices on falls in the next round.
+        Dim more() As String = {"00112233AA01", "00112233AA02", "00112233AA03"}
+        IO.File.AppendAllText(IO.Path.Combine(folder, "bluetooth", "devices.txt"), String.Join("", more.Select(Function(a) a & ", Nokia N95, 5243404" & vbLf)))
+        Dim prize As String = MakeImage(folder, "prize.jpg")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Lottery"))
+        Dim f = OpenServerIn(folder)
+        Dim discovering As Threading.Thread = Nothing
+        Try
+            CallPrivate(f, "ServerStart")
+            WaitUntil(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 6)
+            SetServerOptions(f, Sub(so)
+                so.chkLottaryTicket.Checked = True
+                so.nudLottaryDiscNo.Value = 5
+                so.txtLottaryWinFile.Text = prize
+                so.chkWatermarked.Checked = True
+                so.nudDiscoverTimer.Value = 5
+            End Sub)
+            ' The server's own discovery waits out the minute it was started with; the next rounds
+            ' run as it runs them, every 5 s now. The first round sets the ticket 5 devices on: the
+            ' fifth device of the round after it wins.
+            discovering = New Threading.Thread(Sub() CallPrivate(f, "BtDeviceDiscover"))
+            discovering.Start()
+            Dim won As String = IO.Path.Combine(folder, "bluetooth", more(1), "prize.jpg")
+            WaitUntil(Function() IO.Directory.GetFiles(IO.Path.Combine(folder, "Lottery")).Length > 0, 20)
+            Assert.Single(IO.Directory.GetFiles(IO.Path.Combine(folder, "bluetooth"), "prize.jpg", IO.SearchOption.AllDirectories))
+            ' What was pushed is the watermarked copy, kept afterwards in the Lottery folder.
+            Assert.NotEqual(IO.File.ReadAllBytes(prize), IO.File.ReadAllBytes(won))
+            Dim kept As String = IO.Directory.GetFiles(IO.Path.Combine(folder, "Lottery")).Single()
+            Assert.EndsWith("_prize.jpg", kept)
+            Assert.Equal(IO.File.ReadAllBytes(kept), IO.File.ReadAllBytes(won))
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, "tmpprize.jpg")))
+            Assert.Contains(f.lstLog.Items.Cast(Of Object), Function(i) CStr(i).Contains("Address:" & more(1) & " - File:prize.jpg- Lottery no:1"))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE DeviceID = '" & more(1) & "' AND FileName = 'prize.jpg' AND Message = 'lottary'")))
+        Finally
+            If discovering IsNot Nothing Then discovering.Abort()
+            CloseServer(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Under the test host the program's folder would be the host's; the server here runs from the
     ''' test's folder instead, so what it keeps beside itself (Outbox, Lottery, tmp files, its log)

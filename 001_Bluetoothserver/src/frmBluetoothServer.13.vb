@@ -239,7 +239,8 @@ Partial Public Class frmBluetoothServer
         grDest.Dispose()
 
         ''Here we save the file as the type that was determined earlier as ImageType
-        objOrigImage.Save(strAppPath & "\tmp" & Path.GetFileName(strOrigImage), ImageType)
+        ' Image.Save writes through the native imaging library, which takes no backslash paths.
+        objOrigImage.Save(Path.Combine(strAppPath, "tmp" & Path.GetFileName(strOrigImage)), ImageType)
         ''Dispose of the Image object
         objOrigImage.Dispose()
     End Sub

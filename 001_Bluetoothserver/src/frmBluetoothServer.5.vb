@@ -148,13 +148,13 @@ Partial Public Class frmBluetoothServer
                                 End If
                             Else
                                 'next time lottary win, will be sometimes in future
-                                iNextLottaryTicket = lLotaryTickets + BTsettings.LottaryNoDevDisc
+                                iNextLottaryTicket = lLotaryTickets
                             End If
                         Catch ex As Exception
                             ExLogger("frmBluetoothServer_BtDeviceDiscover_Lottery", Err, ex)
                         Finally
-                            ' Runs on every path, so after the reset in the else branch the ticket
-                            ' advances by this step once more.
+                            ' Runs on every path, so the next ticket is one step on from the winning
+                            ' one or, after the else branch, from the devices counted so far.
                             iNextLottaryTicket += BTsettings.LottaryNoDevDisc
                         End Try
                     End If
