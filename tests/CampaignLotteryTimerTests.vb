@@ -9,7 +9,15 @@ Imports Xunit
 ''' </summary>
 <Collection("Registry")>
 Public Class CampaignLotteryTimerTests
+    Implements IDisposable
     Private Const TimerKey As String = "Software\LansaVik Co\BlueMarket pro\Timer"
+    Private Const ServerKey As String = "Software\DORLALIA Software Co\BlueMarket pro\Server"
+
+    ''' <summary>The server options and the timer flag set here are not left to the next test.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DeleteRegKey(ServerKey)
+        DeleteRegKey(TimerKey)
+    End Sub
 
     <Fact>
     Public Sub TheCampaignManagerAddsChangesAndRemovesCampaignsFromTheMenuAndFromServerOptions()
@@ -168,6 +176,46 @@ Public Class CampaignLotteryTimerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheBTTimerWindowAddsAndRemovesScheduledSendsAndItsEnabledFlagStartsTheServersTimer()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = MakeImage(folder, "timer.jpg")
+        DeleteRegKey(TimerKey)
+        Dim f = OpenServer()
+        Try
+            Dim listed As Integer
+            OpenDialog(Of frmTimer)(f, "mnuBTtimer_Click", Sub(tw)
+                tw.cboSendingPeriod.SelectedIndex = 1
+                tw.dtpDateTime.Value = Date.Now.AddHours(1)
+                tw.txtDeviceID.Text = Phones(1)
+                tw.txtFileToSend.Text = file
+                tw.btnAdd.PerformClick()
+                tw.cboSendTo.SelectedIndex = 2
+                tw.txtFileToSend.Text = file
+                tw.btnAdd.PerformClick()
+                ' Selecting a row fills the inputs, and Delete removes the row they describe.
+                tw.lvwBTtimer.Items(0).Selected = True
+                tw.btnDelete.PerformClick()
+                tw.btnRefresh.PerformClick()
+                listed = tw.lvwBTtimer.Items.Count
+                tw.chkEnabled.Checked = True
+                tw.btnClose.PerformClick()
+            End Sub)
+            Assert.Equal(1, listed)
+            Assert.Equal("1|0|" & Phones(1) & "|0|" & file, CStr(QueryScalar(folder, "SELECT SendingPeriod || '|' || SendTo || '|' || DeviceID || '|' || SendingFileType || '|' || FileToSend FROM tblBTTimer")))
+            Assert.True(f.tBtTimer.Enabled)
+            Assert.Equal(1, f.lblActTimer.ImageIndex)
+
+            OpenDialog(Of frmTimer)(f, "mnuBTtimer_Click", Sub(tw)
+                tw.chkEnabled.Checked = False
+                tw.btnClose.PerformClick()
+            End Sub)
+            Assert.False(f.tBtTimer.Enabled)
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Under the test host the program's folder would be the host's; the server here runs from the
     ''' test's folder instead, so what it keeps beside itself (Outbox, Lottery, tmp files, its log)
@@ -238,9 +286,9 @@ Public Class CampaignLotteryTimerTests
         Return f.lstLog.Items.Cast(Of Object).Count(Function(i) CStr(i).Contains(text))
     End Function
 
-    Private Shared Sub AddTimerRow(ByVal folder As String, ByVal period As Integer, ByVal sendTo As Integer, ByVal device As String, ByVal fileType As Integer, ByVal file As String)
+    Private Shared Sub AddTimerRow(ByVal folder As String, ByVal period As Integer, ByVal sendTo As Integer, ByVal device As String, ByVal fileType As Integer, ByVal file As String, Optional ByVal minutesAgo As Integer = 1)
         QueryScalar(folder, "INSERT INTO tblBTTimer (SendingPeriod,[DateTime],SendTo,DeviceID,SendingFileType,FileToSend) VALUES (" &
-                    period & ",'" & Text(Date.Now.AddMinutes(-1)) & "'," & sendTo & ",'" & device & "'," & fileType & ",'" & file & "')")
+                    period & ",'" & Text(Date.Now.AddMinutes(-minutesAgo)) & "'," & sendTo & ",'" & device & "'," & fileType & ",'" & file & "')")
     End Sub
 
     ''' <summary>

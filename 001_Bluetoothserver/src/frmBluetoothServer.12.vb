@@ -211,7 +211,7 @@ Partial Public Class frmBluetoothServer
         'read the reg if the BT devices search timer is enabled (the scan process)
         Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
         Try
-            regKey = regKey.OpenSubKey("Software\QuavoVel\BlueMarket pro\Timer")
+            regKey = regKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Timer")
             ' This relies on implicit conversion of the Object to Boolean. A missing value
             ' converts to False.
             boolTimerEnabled = regKey.GetValue("Enabled")

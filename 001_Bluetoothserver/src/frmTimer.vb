@@ -26,7 +26,7 @@ Public Class frmTimer
 
         RegKey = Microsoft.Win32.Registry.LocalMachine
         Try
-            RegKey = RegKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
+            RegKey = RegKey.OpenSubKey("Software\DORLALIA Software Co\BlueMarket pro\Options")
             db_path = RegKey.GetValue("Database path")
             If db_path <> "" Then
                 Return db_path
