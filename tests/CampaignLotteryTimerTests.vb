@@ -216,6 +216,84 @@ Public Class CampaignLotteryTimerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AtTheirTimesTheServerPushesEachScheduledFileOnceToItsDevice()
+        Dim folder As String = NewServerFolder()
+        Dim file As String = MakeImage(folder, "timer.jpg")
+        AddTimerRow(folder, 0, 0, Phones(0), 0, file, 2)
+        AddTimerRow(folder, 0, 0, Phones(1), 0, file, 1)
+        Dim f = OpenServer()
+        Try
+            CallPrivate(f, "BtTimerCheck")
+            For Each phone As String In {Phones(0), Phones(1)}
+                CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
+                WaitUntil(Function() f.lblSOconns.Text = "0" And LogHas(f, phone & " - File:timer.jpg"))
+            Next
+            For Each phone As String In {Phones(0), Phones(1)}
+                Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(IO.Path.Combine(folder, "bluetooth", phone, "timer.jpg")))
+                Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE DeviceID = '" & phone & "' AND Message = 'timer single selected'")))
+            Next
+            Assert.False(IO.Directory.Exists(IO.Path.Combine(folder, "bluetooth", Phones(2))))
+            ' One-off entries are done once sent, and the timer stops with none left.
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")))
+            Assert.False(f.tBtTimer.Enabled)
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TimerRandomSendingPicksAmongAllOutboxFilesTheLastOneIncluded()
+        Dim folder As String = NewServerFolder()
+        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
+        IO.Directory.CreateDirectory(outbox)
+        IO.File.WriteAllText(IO.Path.Combine(outbox, "one.txt"), "one")
+        IO.File.WriteAllText(IO.Path.Combine(outbox, "two.txt"), "two")
+        Dim f = OpenServerIn(folder)
+        Try
+            SetServerOptions(f, Sub(so) so.rbSendRandom.Checked = True)
+            For i As Integer = 1 To 20
+                AddTimerRow(folder, 0, 0, Phones(0), 1, "")
+                CallPrivate(f, "BtTimerCheck")
+                CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
+                WaitUntil(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0)
+                Threading.Thread.Sleep(20)
+            Next
+            Assert.Equal(20L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE Message = 'timer single server random file'")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", Phones(0), "one.txt")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", Phones(0), "two.txt")))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TimerSingleAndRandomToAllDevicesSendsToEachDevice()
+        Dim folder As String = NewServerFolder()
+        Dim welcome As String = MakeImage(folder, "welcome.jpg")
+        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
+        IO.Directory.CreateDirectory(outbox)
+        IO.File.WriteAllText(IO.Path.Combine(outbox, "offer.txt"), "offer")
+        AddTimerRow(folder, 0, 2, "", 1, "")
+        Dim f = OpenServerIn(folder)
+        Try
+            SetServerOptions(f, Sub(so)
+                so.rbSendSingleRandom.Checked = True
+                so.txtWelcomeFile.Text = welcome
+            End Sub)
+            CallPrivate(f, "btnDiscover_Click", f, EventArgs.Empty)
+            CallPrivate(f, "BtTimerCheck")
+            CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
+            WaitUntil(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0, 15)
+            For Each phone As String In Phones
+                Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "welcome.jpg")), phone)
+                Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "offer.txt")), phone)
+            Next
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Under the test host the program's folder would be the host's; the server here runs from the
     ''' test's folder instead, so what it keeps beside itself (Outbox, Lottery, tmp files, its log)

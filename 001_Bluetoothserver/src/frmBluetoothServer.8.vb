@@ -318,8 +318,8 @@ Partial Public Class frmBluetoothServer
                     modErrorCatcher.ExLogger("frmBluetoothServer_tBtTimer_Tick", Err, ex)
                 End Try
 
-                ' Reloads the table, so row 0 is the next due entry and the timer restarts only if
-                ' entries remain.
+                ' Reloads the table and restarts the timer while entries remain. The send thread
+                ' reloads it again once it has updated its entry.
                 BtTimerCheck()
             End If
         Catch ex As Exception

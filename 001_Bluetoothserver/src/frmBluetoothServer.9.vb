@@ -167,7 +167,7 @@ Partial Public Class frmBluetoothServer
                                     ' The outbox is listed again on every run, so files added
                                     ' between runs are included.
                                     arrFilesInDir = Directory.GetFiles(BTsettings.OutboxFolderPath)
-                                    iUboundArray = arrFilesInDir.Length - 1
+                                    iUboundArray = arrFilesInDir.Length
                                     ' Randomize reseeds the generator from the system timer on
                                     ' each call.
                                     Randomize()  ' Initialize random-number generator.
@@ -490,7 +490,7 @@ Partial Public Class frmBluetoothServer
                                         ' The outbox is listed again for each device, so each
                                         ' active device gets its own pick.
                                         arrFilesInDir = Directory.GetFiles(BTsettings.OutboxFolderPath)
-                                        iUboundArray = arrFilesInDir.Length - 1
+                                        iUboundArray = arrFilesInDir.Length
                                         Randomize()  ' Initialize random-number generator.
                                         iPlaceInList = CInt(Int((iUboundArray * Rnd()) + 1))
                                         iPlaceInList -= 1
@@ -521,8 +521,7 @@ Partial Public Class frmBluetoothServer
                                         End Try
 
                                     ' The welcome file is followed by one random outbox file, as
-                                    ' in the single-device case. The URIs here also take their
-                                    ' host from the current thread's name.
+                                    ' in the single-device case.
                                     Case clsBT.eSendingType.SingleRandom ' SINGLE RANDOM
                                         Dim arrFilesInDir() As String
                                         Dim iUboundArray As Int32
@@ -532,7 +531,7 @@ Partial Public Class frmBluetoothServer
                                         Dim authRequest As BluetoothWin32Authentication = Nothing
 
                                         'Send Welcome File
-                                        uriRequest = New Uri("obex://" & Thread.CurrentThread.Name & "/" & Path.GetFileName(BTsettings.WelcomeFile))
+                                        uriRequest = New Uri("obex://" & btDevice.DeviceAddress.ToString & "/" & Path.GetFileName(BTsettings.WelcomeFile))
                                         request = New ObexWebRequest(uriRequest)
                                         request.Timeout = BTsettings.ConnectionTimeout * 1000
                                         request.ReadFile(BTsettings.WelcomeFile)
@@ -564,7 +563,7 @@ Partial Public Class frmBluetoothServer
                                                 'we do not have files other than welcome so send the welcome one...
                                                 iPlaceInList = 0
                                             End If
-                                            uriRequest = New Uri("obex://" & Thread.CurrentThread.Name & "/" & Path.GetFileName(arrFilesInDir(iPlaceInList)))
+                                            uriRequest = New Uri("obex://" & btDevice.DeviceAddress.ToString & "/" & Path.GetFileName(arrFilesInDir(iPlaceInList)))
                                             request = New ObexWebRequest(uriRequest)
                                             request.Timeout = BTsettings.ConnectionTimeout * 1000
                                             request.ReadFile(arrFilesInDir(iPlaceInList))
@@ -784,7 +783,7 @@ Partial Public Class frmBluetoothServer
                                         Dim iPlaceInList As Int32
                                         ' The outbox is listed again for each device.
                                         arrFilesInDir = Directory.GetFiles(BTsettings.OutboxFolderPath)
-                                        iUboundArray = arrFilesInDir.Length - 1
+                                        iUboundArray = arrFilesInDir.Length
                                         Randomize()  ' Initialize random-number generator.
                                         iPlaceInList = CInt(Int((iUboundArray * Rnd()) + 1))
                                         iPlaceInList -= 1
@@ -813,8 +812,7 @@ Partial Public Class frmBluetoothServer
                                                 BluetoothSecurity.RemoveDevice(btDevice.DeviceAddress)
                                             End If
                                         End Try
-                                    ' The welcome file is followed by one random outbox file. The
-                                    ' URIs take their host from the current thread's name.
+                                    ' The welcome file is followed by one random outbox file.
                                     Case clsBT.eSendingType.SingleRandom ' SINGLE RANDOM
                                         Dim arrFilesInDir() As String
                                         Dim iUboundArray As Int32
@@ -824,7 +822,7 @@ Partial Public Class frmBluetoothServer
                                         Dim authRequest As BluetoothWin32Authentication = Nothing
 
                                         'Send Welcome File
-                                        uriRequest = New Uri("obex://" & Thread.CurrentThread.Name & "/" & Path.GetFileName(BTsettings.WelcomeFile))
+                                        uriRequest = New Uri("obex://" & btDevice.DeviceAddress.ToString & "/" & Path.GetFileName(BTsettings.WelcomeFile))
                                         request = New ObexWebRequest(uriRequest)
                                         request.Timeout = BTsettings.ConnectionTimeout * 1000
                                         request.ReadFile(BTsettings.WelcomeFile)
@@ -856,7 +854,7 @@ Partial Public Class frmBluetoothServer
                                                 'we do not have files other than welcome so send the welcome one...
                                                 iPlaceInList = 0
                                             End If
-                                            uriRequest = New Uri("obex://" & Thread.CurrentThread.Name & "/" & Path.GetFileName(arrFilesInDir(iPlaceInList)))
+                                            uriRequest = New Uri("obex://" & btDevice.DeviceAddress.ToString & "/" & Path.GetFileName(arrFilesInDir(iPlaceInList)))
                                             request = New ObexWebRequest(uriRequest)
                                             request.Timeout = BTsettings.ConnectionTimeout * 1000
                                             request.ReadFile(arrFilesInDir(iPlaceInList))
@@ -983,6 +981,9 @@ Partial Public Class frmBluetoothServer
                     ' Exit Sub skips nothing in the cleanup, because the Finally still runs.
                     Exit Sub
             End Select
+            ' The tick read the entries again before this run updated its own, so they are read
+            ' once more on the form's thread; otherwise the next tick runs this entry again.
+            Me.BeginInvoke(New MethodInvoker(AddressOf BtTimerCheck))
         Catch
             ' The failure records carry fixed status codes and an empty address and file name, so
             ' they do not say which device or file failed.
