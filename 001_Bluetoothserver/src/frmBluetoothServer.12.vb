@@ -183,7 +183,7 @@ Partial Public Class frmBluetoothServer
         'default is NO
         boolMoveToTray = False
         Try
-            regKey = regKey.OpenSubKey("Software\QuavoVel\BlueMarket pro\Options")
+            regKey = regKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
             OSPVMpu = regKey.GetValue("Auto move to tray")
             ' CBool(Nothing) is False, so a missing value means do not move to tray. A non-boolean
             ' string throws and falls to the Catch.
@@ -197,7 +197,7 @@ Partial Public Class frmBluetoothServer
         Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
         Dim OSPVStart As Object
         Try
-            regKey = regKey.OpenSubKey("Software\QuavoVel\BlueMarket pro\Options")
+            regKey = regKey.OpenSubKey("Software\LansaVik Co\BlueMarket pro\Options")
             OSPVStart = regKey.GetValue("Start server")
             ' This has no default before the Try. A missing value still gives False through
             ' CBool(Nothing), and a bad value gives False through the Catch.

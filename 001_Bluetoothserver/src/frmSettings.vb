@@ -388,9 +388,6 @@ Public Class frmSettings
         sqlConn.Close()
         dsLogo = Nothing
         adapterLogo = Nothing
-        ' btnOK_Click runs before the form closes, so the settings are saved before this reference
-        ' is dropped.
-        BTsettings = Nothing
     End Sub
     '**************************************************************************************
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

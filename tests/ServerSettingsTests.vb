@@ -1,0 +1,114 @@
+Imports Bluetooth_server
+Imports Microsoft.Win32
+Imports Xunit
+
+''' <summary>
+''' Settings, Server Options, password protection, About/Register/Help, network sync and control
+''' link, deadlock recovery and the Scheduler and Recovery Monitor with the real server.
+''' </summary>
+<Collection("Registry")>
+Public Class ServerSettingsTests
+    Private Const Vendor As String = "Software\DORLALIA Software Co\BlueMarket pro\"
+    Private Const Options As String = "Software\LansaVik Co\BlueMarket pro\Options"
+    Private Const PassKey As String = "Software\Microsoft\.NETFramework\PP"
+    Private Const ErrorReporting As String = "SOFTWARE\Microsoft\PCHealth\ErrorReporting"
+
+    Public Sub New()
+        For Each k As String In New String() {Vendor & "Settings", Vendor & "Network", Vendor & "Server", Options, PassKey}
+            DeleteRegKey(k)
+        Next
+        ' Reporting already off, as after a first "Yes": the question would block every OK.
+        Registry.LocalMachine.CreateSubKey(ErrorReporting).SetValue("DoReport", 0)
+    End Sub
+
+    ''' <summary>Answers the dialogs the program opens, in order: each step gets the next modal form shown.</summary>
+    Private Shared Function Answer(ByVal ParamArray steps() As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of Form)
+        Dim titles As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms
+                                   If d.Visible AndAlso d.Modal AndAlso Not seen.Contains(d) Then
+                                       seen.Add(d) : titles.Add(d.Text)
+                                       If seen.Count = steps.Length Then t.Stop()
+                                       steps(seen.Count - 1)(d)
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return titles
+    End Function
+
+    Private Shared Sub Press(ByVal box As Form, ByVal text As String)
+        For Each c As Control In box.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then CType(c, Button).PerformClick() : Exit Sub
+        Next
+    End Sub
+
+    Private Shared Function Settings(ByVal f As frmBluetoothServer) As clsBT
+        Return CType(GetPrivate(f, "BTsettings"), clsBT)
+    End Function
+
+    <Fact>
+    Public Sub SettingsAreStoredAppliedToTheServerAndReadBackWhileCancelKeepsThem()
+        NewServerFolder()
+        Dim control As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 2651)
+        control.Start()
+        Dim f = OpenServer()
+        Try
+            Dim shown As String = ""
+            Answer(Sub(d)
+                       Dim s As frmSettings = CType(d, frmSettings)
+                       shown = s.txtRemoteHost.Text & "|" & s.nudRemotePort.Value & "|" & s.cboRecovery.Text & "|" & s.txtNetSyncRemoteDir.Text
+                       s.chkServerStart.Checked = True
+                       s.chkAutoRecovery.Checked = True
+                       s.cboRecovery.SelectedIndex = 3
+                       s.txtTitleMain.Text = "Shop reports"
+                       s.rbProtectionB.Checked = True
+                       s.nudRemotePort.Value = 2651
+                       s.chkNetStart.Checked = True
+                       s.txtNetSyncHostName.Text = "127.0.0.1:2621"
+                       s.txtNetSyncRemoteDir.Text = "promo/"
+                       s.txtNetSyncUserName.Text = "user"
+                       s.txtNetSyncPassword.Text = "pass"
+                       s.btnOK.PerformClick()
+                   End Sub)
+            CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+            Assert.Equal("127.0.0.1|1501|Low|/", shown)
+
+            ' Applied to the running server: the settings are read again and the control link is up.
+            Assert.True(Settings(f).AutoRecovery)
+            Assert.Equal(3, CInt(Settings(f).RecoveryType))
+            Assert.Equal("pass", Settings(f).NetSyncPassword)
+            Assert.Equal(7, CInt(f.AxWinsock1.State))
+            Assert.True(control.Pending())
+            ' Stored: the password only encrypted, "Start server" where the server reads it at its start.
+            Dim stored As String = CStr(Registry.LocalMachine.OpenSubKey(Vendor & "Network").GetValue("Network Sync Password"))
+            Assert.NotEqual("pass", stored)
+            Assert.Equal("pass", PrivateKey.Decrypt(stored))
+            Assert.Equal("promo", Registry.LocalMachine.OpenSubKey(Vendor & "Network").GetValue("Network Sync Remote Dir"))
+            CallPrivate(f, "ReadRegStartServer")
+            Assert.True(CBool(GetPrivate(f, "boolServerStart")))
+
+            ' Reopened: the stored values are shown; a change left with Cancel is not stored.
+            Answer(Sub(d)
+                       Dim s As frmSettings = CType(d, frmSettings)
+                       shown = s.chkServerStart.Checked & "|" & s.cboRecovery.Text & "|" & s.txtTitleMain.Text & "|" & s.rbProtectionB.Checked & "|" &
+                               s.nudRemotePort.Value & "|" & s.chkNetStart.Checked & "|" & s.txtNetSyncPassword.Text
+                       s.txtNetSyncUserName.Text = "other"
+                       s.chkNetStart.Checked = False
+                       s.btnCancel.PerformClick()
+                   End Sub)
+            CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+            Assert.Equal("True|Real-Time|Shop reports|True|2651|True|pass", shown)
+            Assert.Equal("user", Settings(f).NetSyncUserName)
+            Assert.Equal("user", Registry.LocalMachine.OpenSubKey(Vendor & "Network").GetValue("Network Sync User Name"))
+            Assert.Equal(7, CInt(f.AxWinsock1.State))
+        Finally
+            CloseServer(f)
+            control.Stop()
+        End Try
+    End Sub
+
+End Class
