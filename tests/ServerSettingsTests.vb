@@ -111,4 +111,92 @@ Public Class ServerSettingsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ServerOptionsAreStoredAppliedToTheServerAndDefaultAndCancelKeepTheStoredOnes()
+        NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            Dim shown As String = ""
+            Answer(Sub(d)
+                       Dim o As frmServerOptions = CType(d, frmServerOptions)
+                       shown = o.nudDiscoverTimer.Value & "|" & o.nudConnSend.Value & "|" & o.rbSendSingle.Checked
+                       o.nudDiscoverTimer.Value = 30
+                       o.nudRememberTimer.Value = 10
+                       o.nudConnSend.Value = 3
+                       o.nudConnReceive.Value = 2
+                       o.rbSendRandom.Checked = True
+                       o.chkChat.Checked = True
+                       o.txtChatText.Text = "Talk"
+                       o.btnOK.PerformClick()
+                   End Sub)
+            CallPrivate(f, "mnuServerOptions_Click", f.mnuServerOptions, EventArgs.Empty)
+            Assert.Equal("60|5|True", shown)
+            ' Applied to the running server: connection limits and timers.
+            Assert.Equal("3", f.lblSMconns.Text)
+            Assert.Equal("2", f.lblRMconns.Text)
+            Assert.Equal("30", f.lblTdiscover.Text)
+            Assert.Equal(600000, f.tRememberDevices.Interval)
+            Assert.Equal(clsBT.eSendingType.Random, Settings(f).SendingType)
+            Assert.Equal(30000, Registry.LocalMachine.OpenSubKey(Vendor & "Server").GetValue("DiscoverDevicesTimer"))
+
+            ' Reopened: the stored values are shown; Default puts the defaults in the dialog, Cancel keeps them out.
+            Dim defaults As String = ""
+            Answer(Sub(d)
+                       Dim o As frmServerOptions = CType(d, frmServerOptions)
+                       shown = o.nudDiscoverTimer.Value & "|" & o.nudRememberTimer.Value & "|" & o.nudConnSend.Value & "|" & o.rbSendRandom.Checked & "|" & o.txtChatText.Text
+                       o.btnDefault.PerformClick()
+                       defaults = o.nudDiscoverTimer.Value & "|" & o.nudRememberTimer.Value & "|" & o.nudConnSend.Value & "|" & o.rbSendSingle.Checked & "|" & o.txtChatText.Text
+                       o.btnCancel.PerformClick()
+                   End Sub)
+            CallPrivate(f, "mnuServerOptions_Click", f.mnuServerOptions, EventArgs.Empty)
+            Assert.Equal("30|10|3|True|Talk", shown)
+            Assert.Equal("60|60|5|True|Chat", defaults)
+            Assert.Equal(30000, Registry.LocalMachine.OpenSubKey(Vendor & "Server").GetValue("DiscoverDevicesTimer"))
+            Assert.Equal("3", f.lblSMconns.Text)
+
+            ' The exe-size check of a server start puts the defaults back in force (not in the registry).
+            CallPrivate(f, "ServerStart")
+            Assert.Equal("60", f.lblTdiscover.Text)
+            Assert.Equal(30000, Registry.LocalMachine.OpenSubKey(Vendor & "Server").GetValue("DiscoverDevicesTimer"))
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithAPasswordSetTheProtectedMenusAskForItAndRefuseAWrongOne()
+        NewServerFolder()
+        Registry.LocalMachine.CreateSubKey(PassKey).SetValue("Mpu", "admin")
+        Registry.LocalMachine.CreateSubKey(PassKey).SetValue("Mpp", "secret")
+        Registry.LocalMachine.CreateSubKey(Vendor & "Settings").SetValue("Protection level", 1)
+        Dim f = OpenServer()
+        Try
+            ' The exe-size check at the radio's start has put level A in force: Settings opens unasked.
+            Dim titles = Answer(Sub(d) CType(d, frmSettings).btnOK.PerformClick())
+            CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+            Assert.Equal({"Settings"}, titles)
+
+            ' Its OK has read level B back: now the menus ask, and a wrong password is refused.
+            titles = Answer(Sub(d)
+                                CType(d, frmPassword).txtUserName.Text = "admin"
+                                CType(d, frmPassword).txtPassword.Text = "guess"
+                                CType(d, frmPassword).btnOK.PerformClick()
+                            End Sub,
+                            Sub(box) box.Close())
+            CallPrivate(f, "mnuServerOptions_Click", f.mnuServerOptions, EventArgs.Empty)
+            Assert.Equal({"Password protection", "Password protection!"}, titles)
+
+            titles = Answer(Sub(d)
+                                CType(d, frmPassword).txtUserName.Text = "ADMIN"
+                                CType(d, frmPassword).txtPassword.Text = "secret"
+                                CType(d, frmPassword).btnOK.PerformClick()
+                            End Sub,
+                            Sub(d) CType(d, frmServerOptions).btnCancel.PerformClick())
+            CallPrivate(f, "mnuServerOptions_Click", f.mnuServerOptions, EventArgs.Empty)
+            Assert.Equal({"Password protection", "Server Options"}, titles)
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
 End Class

@@ -77,11 +77,6 @@ Public Class frmServerOptions
             ErrorLogger("frmServerOptions_ReadOutboxFiles", Err)
         End Try
     End Sub
-    Private Sub frmServerOptions_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Errors while dropping the settings reference are ignored so closing always proceeds.
-        On Error Resume Next
-        BTsettings = Nothing
-    End Sub
 
 #End Region
 
