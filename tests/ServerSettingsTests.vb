@@ -199,4 +199,28 @@ Public Class ServerSettingsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AboutShowsTheAssemblyValuesAndRegisterReachesTheMailClient()
+        NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            Dim shown As String = ""
+            Dim titles = Answer(Sub(d)
+                                    Dim a As frmAbout = CType(d, frmAbout)
+                                    shown = a.lblTitle.Text & "|" & a.lblVersion.Text & "|" & a.lblCopyright.Text & "|" & a.lblCompany.Text & "|" & a.lblDescription.Text
+                                    a.btnOK.PerformClick()
+                                End Sub)
+            CallPrivate(f, "mnuAbout_Click", f.mnuAbout, EventArgs.Empty)
+            Assert.Equal({"About BlueMarket pro"}, titles)
+            Assert.Equal("BlueMarket pro|Version 1.0.0.0|Copyright © QuavoVel|QuavoVel|Bluetooth marketing server", shown)
+
+            ' No mail client here: both Process.Start tries fail and the program says how to register.
+            titles = Answer(Sub(box) box.Close())
+            CallPrivate(f, "mnuRegister_Click", f.mnuRegister, EventArgs.Empty)
+            Assert.Equal({"Registration"}, titles)
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
 End Class
