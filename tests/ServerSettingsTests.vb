@@ -46,9 +46,93 @@ Public Class ServerSettingsTests
         Next
     End Sub
 
+    Private Shared Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(target, value)
+    End Sub
+
     Private Shared Function Settings(ByVal f As frmBluetoothServer) As clsBT
         Return CType(GetPrivate(f, "BTsettings"), clsBT)
     End Function
+
+    ''' <summary>A small FTP server on 127.0.0.1 over a folder, for user "user" / "pass": what the sync asks of one.</summary>
+    Private Class FtpFolder
+        Implements IDisposable
+        Private ReadOnly root As String
+        Private ReadOnly listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 2652)
+
+        Public Sub New(ByVal folder As String)
+            root = folder
+            listener.Start()
+            listener.BeginAcceptTcpClient(AddressOf Accepted, Nothing)
+        End Sub
+
+        Private Sub Accepted(ByVal ar As IAsyncResult)
+            Try
+                Dim client As Net.Sockets.TcpClient = listener.EndAcceptTcpClient(ar)
+                listener.BeginAcceptTcpClient(AddressOf Accepted, Nothing)
+                Dim t As New Threading.Thread(Sub() Serve(client))
+                t.IsBackground = True
+                t.Start()
+            Catch ' stopped
+            End Try
+        End Sub
+
+        Private Sub Serve(ByVal client As Net.Sockets.TcpClient)
+            Using client
+                Dim r As New IO.StreamReader(client.GetStream())
+                Dim w As New IO.StreamWriter(client.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                Dim dir As String = "", user As String = "", data As Net.Sockets.TcpListener = Nothing
+                w.WriteLine("220 ready")
+                Do
+                    Dim line As String = r.ReadLine()
+                    If line Is Nothing Then Exit Do
+                    Dim cmd As String = line.Split(" "c)(0).ToUpper()
+                    Dim arg As String = If(line.Length > cmd.Length, line.Substring(cmd.Length + 1), "")
+                    Dim rel As String = If(arg.StartsWith("/"), arg, dir & "/" & arg).Trim("/"c)
+                    Dim full As String = IO.Path.Combine(root, rel)
+                    Select Case cmd
+                        Case "USER" : user = arg : w.WriteLine("331 password")
+                        Case "PASS" : w.WriteLine(If(user = "user" And arg = "pass", "230 in", "530 no"))
+                        Case "PWD" : w.WriteLine("257 ""/" & dir & """")
+                        Case "CWD"
+                            If IO.Directory.Exists(full) Then dir = rel : w.WriteLine("250 ok") Else w.WriteLine("550 no")
+                        Case "PASV"
+                            data = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                            data.Start()
+                            Dim port As Integer = CType(data.LocalEndpoint, Net.IPEndPoint).Port
+                            w.WriteLine("227 Entering Passive Mode (127,0,0,1," & (port \ 256) & "," & (port Mod 256) & ")")
+                        Case "NLST", "RETR", "STOR"
+                            If cmd = "RETR" And Not IO.File.Exists(full) Then w.WriteLine("550 no file") : Continue Do
+                            w.WriteLine("150 data")
+                            Using c As Net.Sockets.TcpClient = data.AcceptTcpClient(), s As IO.Stream = c.GetStream()
+                                If cmd = "NLST" Then
+                                    For Each e As String In IO.Directory.GetFileSystemEntries(full)
+                                        Dim b() As Byte = Text.Encoding.ASCII.GetBytes(IO.Path.GetFileName(e) & vbCrLf)
+                                        s.Write(b, 0, b.Length)
+                                    Next
+                                ElseIf cmd = "RETR" Then
+                                    Dim b() As Byte = IO.File.ReadAllBytes(full)
+                                    s.Write(b, 0, b.Length)
+                                Else
+                                    Using fs As IO.FileStream = IO.File.Create(full)
+                                        s.CopyTo(fs)
+                                    End Using
+                                End If
+                            End Using
+                            data.Stop()
+                            w.WriteLine("226 done")
+                        Case "QUIT" : w.WriteLine("221 bye") : Exit Do
+                        Case "TYPE", "OPTS", "MODE", "STRU", "NOOP" : w.WriteLine("200 ok")
+                        Case Else : w.WriteLine("502 not here")
+                    End Select
+                Loop
+            End Using
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            listener.Stop()
+        End Sub
+    End Class
 
     <Fact>
     Public Sub SettingsAreStoredAppliedToTheServerAndReadBackWhileCancelKeepsThem()
@@ -220,6 +304,88 @@ Public Class ServerSettingsTests
             Assert.Equal({"Registration"}, titles)
         Finally
             CloseServer(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Without a radio the exe-size check does not run at load, so the stored Sync settings are in force
+    ''' there: the option says whether the load syncs. The menus sync and upload in any case.
+    ''' </summary>
+    <Fact>
+    Public Sub SyncFillsTheOutboxFromTheRemoteDirAtLoadAsTheOptionSaysAndUploadSendsTheLogsToBackup()
+        Dim folder As String = NewServerFolder()
+        IO.File.Delete(IO.Path.Combine(folder, "bluetooth", "radio.txt"))
+        Dim remote As String = IO.Path.Combine(folder, "ftp")
+        IO.Directory.CreateDirectory(IO.Path.Combine(remote, "promo", "Backup"))
+        IO.File.WriteAllText(IO.Path.Combine(remote, "promo", "offer.txt"), "offer")
+        IO.File.WriteAllText(IO.Path.Combine(remote, "promo", "logo.jpg"), "logo")
+        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
+        IO.Directory.CreateDirectory(outbox)
+        Registry.LocalMachine.CreateSubKey(Vendor & "Settings").SetValue("OutboxFolderPath", outbox)
+        Dim network As RegistryKey = Registry.LocalMachine.CreateSubKey(Vendor & "Network")
+        network.SetValue("Network Sync Host Name", "ftp://127.0.0.1:2652")
+        network.SetValue("Network Sync Remote Dir", "promo")
+        network.SetValue("Network Sync User Name", "user")
+        network.SetValue("Network Sync Password", PrivateKey.Encrypt("pass"))
+        network.SetValue("Network Sync Start", True)
+        Using New FtpFolder(remote)
+            For Each syncOption As Integer In {1, 0}
+                network.SetValue("Network Sync Option", syncOption)
+                Dim f = OpenServer()
+                CloseServer(f)
+                Assert.Equal(If(syncOption = 1, 0, 2), IO.Directory.GetFiles(outbox).Length)
+            Next
+            Assert.Equal("offer", IO.File.ReadAllText(IO.Path.Combine(outbox, "offer.txt")))
+
+            IO.File.Delete(IO.Path.Combine(outbox, "offer.txt"))
+            network.SetValue("Network Sync Start", False)
+            Dim s = OpenServer()
+            Try
+                Answer(Sub(box) Press(box, "Yes"))
+                CallPrivate(s, "mnuNetworkDownload_Click", s.mnuNetworkDownload, EventArgs.Empty)
+                Assert.True(IO.File.Exists(IO.Path.Combine(outbox, "offer.txt")))
+
+                SetPrivate(s, "strAppPath", folder)
+                IO.File.WriteAllText(IO.Path.Combine(folder, "ServerLog.txt"), "log")
+                Answer(Sub(box) Press(box, "Yes"))
+                CallPrivate(s, "mnuNetworkUpload_Click", s.mnuNetworkUpload, EventArgs.Empty)
+                Assert.Equal("log", IO.File.ReadAllText(IO.Path.Combine(remote, "promo", "Backup", "ServerLog.txt")))
+            Finally
+                CloseServer(s)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheControlLinkOpensAtLoadWithoutTheExeSizeResetAndClosesWhenTheNetworkIsSwitchedOff()
+        Dim folder As String = NewServerFolder()
+        Dim network As RegistryKey = Registry.LocalMachine.CreateSubKey(Vendor & "Network")
+        network.SetValue("Start", True)
+        network.SetValue("Remote port", 2653)
+        Dim control As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 2653)
+        control.Start()
+        Try
+            ' With a radio, the exe-size check resets "Start" before the load reaches the network.
+            Dim f = OpenServer()
+            Assert.Equal(0, CInt(f.AxWinsock1.State))
+            CloseServer(f)
+
+            IO.File.Delete(IO.Path.Combine(folder, "bluetooth", "radio.txt"))
+            f = OpenServer()
+            Try
+                Assert.Equal(7, CInt(f.AxWinsock1.State))
+                Assert.True(control.Pending())
+                Answer(Sub(d)
+                           CType(d, frmSettings).chkNetStart.Checked = False
+                           CType(d, frmSettings).btnOK.PerformClick()
+                       End Sub)
+                CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+                Assert.Equal(0, CInt(f.AxWinsock1.State))
+            Finally
+                CloseServer(f)
+            End Try
+        Finally
+            control.Stop()
         End Try
     End Sub
 
