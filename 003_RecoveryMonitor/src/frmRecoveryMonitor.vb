@@ -166,6 +166,7 @@ Public Class frmRecoveryMonitor
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Settings")
         regKey.SetValue("Recovered", recovered)
+        regKey.Flush()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
