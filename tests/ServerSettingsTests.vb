@@ -50,6 +50,55 @@ Public Class ServerSettingsTests
         target.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(target, value)
     End Sub
 
+    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal ms As Integer) As Boolean
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        Do Until condition()
+            If Date.Now > until Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>Programs started from this folder that another process finds under the server's name.</summary>
+    Private Shared Function Servers() As Process()
+        Return Process.GetProcessesByName("BlueMarket pro").Where(Function(p) CommandLine(p.Id).Contains(ProgramsFolder)).ToArray()
+    End Function
+
+    ''' <summary>Whether a child of this process runs the given program; its id is left in pid.</summary>
+    Private Shared Function Children(ByVal exe As String, ByRef pid As Integer) As Boolean
+        For Each d As String In IO.Directory.GetDirectories("/proc")
+            If Integer.TryParse(IO.Path.GetFileName(d), pid) AndAlso CommandLine(pid).Contains(exe) Then
+                Try
+                    If IO.File.ReadAllText(d & "/stat").Split(")"c).Last().Split(" "c)(2) = CStr(Process.GetCurrentProcess().Id) Then Return True
+                Catch ' gone
+                End Try
+            End If
+        Next
+        Return False
+    End Function
+
+    Private Shared Function CommandLine(ByVal pid As Integer) As String
+        Try
+            Return IO.File.ReadAllText("/proc/" & pid & "/cmdline").Replace(ControlChars.NullChar, " ").Replace("\", "/")
+        Catch
+            Return ""
+        End Try
+    End Function
+
+    Private Shared Function LogSince(ByVal log As String, ByVal start As Long) As String
+        Using fs As New IO.FileStream(log, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            fs.Seek(start, IO.SeekOrigin.Begin)
+            Return New IO.StreamReader(fs).ReadToEnd()
+        End Using
+    End Function
+
+    ''' <summary>Under Mono a registry change reaches the files (and so another program) only seconds later.</summary>
+    Private Shared Sub FlushServerKeys()
+        Registry.LocalMachine.OpenSubKey(OptionsKey, True).Flush()
+        Registry.LocalMachine.OpenSubKey("Software\QuavoVel\BlueMarket pro\Settings", True).Flush()
+    End Sub
+
     Private Shared Function Settings(ByVal f As frmBluetoothServer) As clsBT
         Return CType(GetPrivate(f, "BTsettings"), clsBT)
     End Function
@@ -386,6 +435,120 @@ Public Class ServerSettingsTests
             End Try
         Finally
             control.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The exe-size check of every server start resets the settings in force before the start reads
+    ''' them, so with a rebuilt exe neither the own check nor the Recovery Monitor is ever started.
+    ''' </summary>
+    <Fact>
+    Public Sub TheExeSizeCheckOfAServerStartTurnsAutoRecoveryOffWhateverItsType()
+        NewServerFolder()
+        Dim f = OpenServer()
+        Try
+            For Each type As Integer In {2, 3}
+                Answer(Sub(d)
+                           CType(d, frmSettings).chkAutoRecovery.Checked = True
+                           CType(d, frmSettings).cboRecovery.SelectedIndex = type
+                           CType(d, frmSettings).btnOK.PerformClick()
+                       End Sub)
+                CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+                Assert.True(Settings(f).AutoRecovery)
+                CallPrivate(f, "ServerStart")
+                Assert.False(f.mnuServerStart.Enabled)
+                Assert.False(Settings(f).AutoRecovery)
+                Assert.False(f.tCpuMemUsage.Enabled)
+                Assert.DoesNotContain(f.lstLog.Items.Cast(Of String)(), Function(l) l.EndsWith("Auto recovery started."))
+                Assert.Equal("True", Registry.LocalMachine.OpenSubKey(Vendor & "Settings").GetValue("Auto recovery"))
+                CallPrivate(f, "ServerStop")
+            Next
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSchedulerMenuStartsTheSchedulerAndRefusesASecondOne()
+        NewServerFolder()
+        Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Scheduler")
+        key.SetValue("Enabled", False)
+        key.Flush()
+        Dim f = OpenServer()
+        SetPrivate(f, "strAppPath", ProgramsFolder)
+        Dim scheduler As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Scheduler.exe"))
+        Try
+            Dim titles = Answer(Sub(box) box.Close())
+            CallPrivate(f, "mnuScheduler_Click", f.mnuScheduler, EventArgs.Empty)
+            Assert.Equal({"Can NOT start scheduler"}, titles)
+            scheduler.Kill()
+            scheduler.WaitForExit()
+
+            ' This test host runs without the launch shim: the started copy lives only briefly (see README).
+            Dim started As Integer = 0
+            CallPrivate(f, "mnuScheduler_Click", f.mnuScheduler, EventArgs.Empty)
+            Assert.True(WaitFor(Function() Children("BlueMarket Scheduler.exe", started), 5000))
+            Try
+                Process.GetProcessById(started).Kill()
+            Catch ' already gone
+            End Try
+        Finally
+            If Not scheduler.HasExited Then scheduler.Kill()
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSchedulerStartsTheRealServerAtItsStartTimeAndEndsItAtItsStopTime()
+        NewServerFolder()
+        FlushServerKeys()
+        Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Scheduler")
+        key.SetValue("Enabled", True)
+        key.SetValue("Start", Date.Now.AddSeconds(3).ToString("HH:mm:ss"))
+        key.SetValue("Stop", Date.Now.AddSeconds(9).ToString("HH:mm:ss"))
+        key.Flush()
+        Environment.SetEnvironmentVariable("LD_PRELOAD", IO.Path.Combine(ProgramsFolder, "libnamedrun.so"))
+        Dim scheduler As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Scheduler.exe"))
+        Try
+            Assert.True(WaitFor(Function() Servers().Length > 0, 10000))
+            Assert.True(WaitFor(Function() Servers().Length = 0, 12000))
+        Finally
+            Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
+            For Each p As Process In Servers()
+                p.Kill()
+            Next
+            scheduler.Kill()
+            key.SetValue("Enabled", False)
+            key.Flush()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Round trip with the real server: under Mono it never "responds", so after 30 ticks the
+    ''' monitor ends it and starts it again, and the new server starts itself as the Recovered flag says.
+    ''' </summary>
+    <Fact>
+    Public Sub TheRecoveryMonitorEndsTheRealServerAndTheRestartedServerStartsItself()
+        NewServerFolder()
+        FlushServerKeys()
+        Dim log As String = IO.Path.Combine(ProgramsFolder, "ServerLog.txt")
+        Dim before As Long = If(IO.File.Exists(log), New IO.FileInfo(log).Length, 0)
+        Environment.SetEnvironmentVariable("LD_PRELOAD", IO.Path.Combine(ProgramsFolder, "libnamedrun.so"))
+        Dim server As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket pro.exe"))
+        Dim monitor As Process = Nothing
+        Try
+            Assert.True(WaitFor(Function() LogSince(log, before).Contains("loaded!"), 15000))
+            monitor = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Recovery Monitor.exe"))
+            Assert.True(server.WaitForExit(45000))
+            Assert.True(WaitFor(Function() LogSince(log, before).Contains("Auto recovery: Server restarted!"), 20000))
+            Assert.Single(Servers())
+        Finally
+            Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
+            If Not server.HasExited Then server.Kill()
+            For Each p As Process In Servers()
+                p.Kill()
+            Next
+            If monitor IsNot Nothing Then monitor.Kill()
         End Try
     End Sub
 
