@@ -3,17 +3,14 @@
  * program's runtime copy, so it bears the starter's name, and its folder is read from the path with
  * the backslash, so it finds neither its libraries nor its files. Preloaded (LD_PRELOAD) into the
  * programs, this runs such a start on the runtime copy named after the program, beside it, with the
- * path written with slashes. A middle process waits for it, so the starter does not take it for its
- * own child (Mono then names a child after the starter's runtime).
+ * path written with slashes. A shell in between waits for it, so the starter does not take it for its
+ * own child (Mono names a child after the starter's runtime).
  */
 #define _GNU_SOURCE
 #include <dlfcn.h>
-#include <errno.h>
 #include <limits.h>
-#include <signal.h>
 #include <stdio.h>
 #include <string.h>
-#include <sys/wait.h>
 #include <unistd.h>
 
 int execve(const char *path, char *const argv[], char *const envp[])
@@ -36,18 +33,13 @@ int execve(const char *path, char *const argv[], char *const envp[])
 
     size_t argc = 0;
     while (argv[argc]) argc++;
-    char *args[argc + 1];
-    memcpy(args, argv, (argc + 1) * sizeof *args);
-    args[0] = named;
-    args[1] = exe;
-    signal(SIGCHLD, SIG_DFL);
-    pid_t pid = fork();
-    if (pid == 0)
-        return real(named, args, envp);
-    if (pid < 0)
-        return real(named, args, envp);
-    int status = 0;
-    while (waitpid(pid, &status, 0) < 0 && errno == EINTR)
-        ;
-    _exit(WIFEXITED(status) ? WEXITSTATUS(status) : 1);
+    char *args[argc + 5];
+    args[0] = "sh";
+    args[1] = "-c";
+    args[2] = "\"$@\"; exit $?";
+    args[3] = "sh";
+    args[4] = named;
+    args[5] = exe;
+    memcpy(args + 6, argv + 2, (argc - 1) * sizeof *args);
+    return real("/bin/sh", args, envp);
 }
