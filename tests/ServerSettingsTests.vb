@@ -484,7 +484,7 @@ Public Class ServerSettingsTests
             scheduler.Kill()
             scheduler.WaitForExit()
 
-            ' This test host runs without the launch shim: the started copy lives only briefly (see README).
+            ' This test host runs without the launch shim, so the copy it starts finds no libraries and ends soon.
             Dim started As Integer = 0
             CallPrivate(f, "mnuScheduler_Click", f.mnuScheduler, EventArgs.Empty)
             Assert.True(WaitFor(Function() Children("BlueMarket Scheduler.exe", started), 5000))
