@@ -8,17 +8,24 @@ Imports Xunit
 ''' </summary>
 <Collection("Registry")>
 Public Class ServerSettingsTests
+    Implements IDisposable
     Private Const Vendor As String = "Software\DORLALIA Software Co\BlueMarket pro\"
     Private Const Options As String = "Software\LansaVik Co\BlueMarket pro\Options"
     Private Const PassKey As String = "Software\Microsoft\.NETFramework\PP"
     Private Const ErrorReporting As String = "SOFTWARE\Microsoft\PCHealth\ErrorReporting"
 
     Public Sub New()
-        For Each k As String In New String() {Vendor & "Settings", Vendor & "Network", Vendor & "Server", Options, PassKey}
-            DeleteRegKey(k)
-        Next
+        Dispose()
         ' Reporting already off, as after a first "Yes": the question would block every OK.
         Registry.LocalMachine.CreateSubKey(ErrorReporting).SetValue("DoReport", 0)
+    End Sub
+
+    ''' <summary>What the tests store is taken away again, so no other test starts with it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each k As String In New String() {Vendor & "Settings", Vendor & "Network", Vendor & "Server", Options, PassKey, ErrorReporting}
+            DeleteRegKey(k)
+        Next
+        Registry.LocalMachine.CreateSubKey(Vendor & "Options").DeleteValue("Protection level", False)
     End Sub
 
     ''' <summary>Answers the dialogs the program opens, in order: each step gets the next modal form shown.</summary>
@@ -301,7 +308,7 @@ Public Class ServerSettingsTests
         NewServerFolder()
         Registry.LocalMachine.CreateSubKey(PassKey).SetValue("Mpu", "admin")
         Registry.LocalMachine.CreateSubKey(PassKey).SetValue("Mpp", "secret")
-        Registry.LocalMachine.CreateSubKey(Vendor & "Settings").SetValue("Protection level", 1)
+        Registry.LocalMachine.CreateSubKey(Vendor & "Options").SetValue("Protection level", 1)
         Dim f = OpenServer()
         Try
             ' The exe-size check at the radio's start has put level A in force: Settings opens unasked.
