@@ -192,7 +192,9 @@ Public Class ServerSettingsTests
 
     <Fact>
     Public Sub SettingsAreStoredAppliedToTheServerAndReadBackWhileCancelKeepsThem()
-        NewServerFolder()
+        Dim folder As String = NewServerFolder()
+        Dim logo As String = IO.Path.Combine(folder, "shoplogo.png")
+        IO.File.WriteAllBytes(logo, New Byte() {137, 80, 78, 71, 1, 2, 3})
         Dim control As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 2651)
         control.Start()
         Dim f = OpenServer()
@@ -212,6 +214,7 @@ Public Class ServerSettingsTests
                        s.txtNetSyncRemoteDir.Text = "promo/"
                        s.txtNetSyncUserName.Text = "user"
                        s.txtNetSyncPassword.Text = "pass"
+                       CallPrivate(s, "SaveLogo", logo)
                        s.btnOK.PerformClick()
                    End Sub)
             CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
@@ -235,13 +238,14 @@ Public Class ServerSettingsTests
             Answer(Sub(d)
                        Dim s As frmSettings = CType(d, frmSettings)
                        shown = s.chkServerStart.Checked & "|" & s.cboRecovery.Text & "|" & s.txtTitleMain.Text & "|" & s.rbProtectionB.Checked & "|" &
-                               s.nudRemotePort.Value & "|" & s.chkNetStart.Checked & "|" & s.txtNetSyncPassword.Text
+                               s.nudRemotePort.Value & "|" & s.chkNetStart.Checked & "|" & s.txtNetSyncPassword.Text & "|" & s.lblLogoName.Text
                        s.txtNetSyncUserName.Text = "other"
                        s.chkNetStart.Checked = False
                        s.btnCancel.PerformClick()
                    End Sub)
             CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
-            Assert.Equal("True|Real-Time|Shop reports|True|2651|True|pass", shown)
+            Assert.Equal("True|Real-Time|Shop reports|True|2651|True|pass|shoplogo.png", shown)
+            Assert.Equal(7L, CLng(QueryScalar(folder, "SELECT LENGTH(oPicture) FROM tblLogos WHERE Type = 'ReportsLogo'")))
             Assert.Equal("user", Settings(f).NetSyncUserName)
             Assert.Equal("user", Registry.LocalMachine.OpenSubKey(Vendor & "Network").GetValue("Network Sync User Name"))
             Assert.Equal(7, CInt(f.AxWinsock1.State))
