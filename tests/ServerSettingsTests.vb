@@ -234,16 +234,20 @@ Public Class ServerSettingsTests
             CallPrivate(f, "ReadRegStartServer")
             Assert.True(CBool(GetPrivate(f, "boolServerStart")))
 
-            ' Reopened: the stored values are shown; a change left with Cancel is not stored.
+            ' Reopened: the stored values are shown; Default resets the tab shown; Cancel stores nothing.
+            Dim defaults As String = ""
             Answer(Sub(d)
                        Dim s As frmSettings = CType(d, frmSettings)
                        shown = s.chkServerStart.Checked & "|" & s.cboRecovery.Text & "|" & s.txtTitleMain.Text & "|" & s.rbProtectionB.Checked & "|" &
                                s.nudRemotePort.Value & "|" & s.chkNetStart.Checked & "|" & s.txtNetSyncPassword.Text & "|" & s.lblLogoName.Text
                        s.txtNetSyncUserName.Text = "other"
-                       s.chkNetStart.Checked = False
+                       s.TabControl1.SelectedIndex = 6
+                       s.btnDefault.PerformClick()
+                       defaults = s.txtNetSyncHostName.Text & "|" & s.nudRemotePort.Value & "|" & s.chkNetStart.Checked & "|" & s.cboRecovery.Text
                        s.btnCancel.PerformClick()
                    End Sub)
             CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
+            Assert.Equal("ftp://ftp.|1501|False|Real-Time", defaults)
             Assert.Equal("True|Real-Time|Shop reports|True|2651|True|pass|shoplogo.png", shown)
             Assert.Equal(7L, CLng(QueryScalar(folder, "SELECT LENGTH(oPicture) FROM tblLogos WHERE Type = 'ReportsLogo'")))
             Assert.Equal("user", Settings(f).NetSyncUserName)
