@@ -217,7 +217,7 @@ Public Class DataImportExportTests
             Assert.Equal("All files & settings prepared for your next event!", shown(1))
 
             Assert.Equal(File.ReadAllBytes(DataFile(folder, "blank_Database.mdb")), File.ReadAllBytes(Path.Combine(folder, "Database.mdb")))
-            Assert.Equal("", TableRows(folder))
+            Assert.Equal("tblLogos:ReportsLogo||" & vbLf, TableRows(folder))
             Assert.False(File.Exists(Path.Combine(folder, "ServerLog.txt")))
             Assert.False(File.Exists(Path.Combine(folder, "ErrorLog.txt")))
             Assert.Contains(ErrorLogLines().Skip(logged), Function(l) l.Contains("frmDataImportExport_ImportSettings: 53 System.IO.FileNotFoundException"))
@@ -261,7 +261,7 @@ Public Class DataImportExportTests
                 "INSERT INTO tblBTLogRS VALUES ('2024-03-05 10:05:00',4,'001122AABBCC','promo.jpg',12345,'Sent',160,'BlueMarket Radio');" &
                 "INSERT INTO tblBTTimer (SendingPeriod,[DateTime],SendTo,DeviceID,SendingFileType,FileToSend) VALUES (1,'2024-04-01 12:00:00',0,'001122AABBCC',0,'promo.jpg');" &
                 "INSERT INTO tblBTRadio VALUES ('0010DC112233','BlueMarket Radio',260,65535,1,65535,2,0,1);" &
-                "INSERT INTO tblLogos (Type,sFilePath,oPicture) VALUES ('ReportsLogo','C:\logo.png',X'89504E470D0A1A0A');" &
+                "UPDATE tblLogos SET sFilePath = 'C:\logo.png', oPicture = X'89504E470D0A1A0A' WHERE Type = 'ReportsLogo';" &
                 "INSERT INTO tblRSSmenu VALUES ('news','News',1);" &
                 "INSERT INTO tblRSSfeeds VALUES ('Local news','http://127.0.0.1:2580/rss.xml','news',1);" &
                 "INSERT INTO tblPersonalCodes VALUES ('AB12CD34','gift.jpg');" &

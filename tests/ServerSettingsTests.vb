@@ -256,6 +256,7 @@ Public Class ServerSettingsTests
         Finally
             CloseServer(f)
             control.Stop()
+            DeleteRegKey("Software\LansaVik Co\BlueMarket pro\Reports")
         End Try
     End Sub
 
