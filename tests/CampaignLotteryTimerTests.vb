@@ -75,7 +75,7 @@ Public Class CampaignLotteryTimerTests
         Dim f = OpenServer()
         Try
             CallPrivate(f, "ServerStart")
-            WaitUntil(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 3)
+            WaitFor(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 3)
             ' Behind the exe-size check the start switched campaign sending off again, and the demo
             ' made its own image the welcome file.
             Assert.False(f.tCampaign.Enabled)
@@ -146,7 +146,7 @@ Public Class CampaignLotteryTimerTests
         Dim discovering As Threading.Thread = Nothing
         Try
             CallPrivate(f, "ServerStart")
-            WaitUntil(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 6)
+            WaitFor(Function() f.lblSOconns.Text = "0" And LogCount(f, "Demo version") >= 6)
             SetServerOptions(f, Sub(so)
                 so.chkLottaryTicket.Checked = True
                 so.nudLottaryDiscNo.Value = 5
@@ -160,7 +160,7 @@ Public Class CampaignLotteryTimerTests
             discovering = New Threading.Thread(Sub() CallPrivate(f, "BtDeviceDiscover"))
             discovering.Start()
             Dim won As String = IO.Path.Combine(folder, "bluetooth", more(1), "prize.jpg")
-            WaitUntil(Function() IO.Directory.GetFiles(IO.Path.Combine(folder, "Lottery")).Length > 0, 20)
+            WaitFor(Function() IO.Directory.GetFiles(IO.Path.Combine(folder, "Lottery")).Length > 0, 20)
             Assert.Single(IO.Directory.GetFiles(IO.Path.Combine(folder, "bluetooth"), "prize.jpg", IO.SearchOption.AllDirectories))
             ' What was pushed is the watermarked copy, kept afterwards in the Lottery folder.
             Assert.NotEqual(IO.File.ReadAllBytes(prize), IO.File.ReadAllBytes(won))
@@ -227,7 +227,7 @@ Public Class CampaignLotteryTimerTests
             CallPrivate(f, "BtTimerCheck")
             For Each phone As String In {Phones(0), Phones(1)}
                 CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
-                WaitUntil(Function() f.lblSOconns.Text = "0" And LogHas(f, phone & " - File:timer.jpg"))
+                WaitFor(Function() f.lblSOconns.Text = "0" And LogHas(f, phone & " - File:timer.jpg"))
             Next
             For Each phone As String In {Phones(0), Phones(1)}
                 Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(IO.Path.Combine(folder, "bluetooth", phone, "timer.jpg")))
@@ -256,7 +256,7 @@ Public Class CampaignLotteryTimerTests
                 AddTimerRow(folder, 0, 0, Phones(0), 1, "")
                 CallPrivate(f, "BtTimerCheck")
                 CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
-                WaitUntil(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0)
+                WaitFor(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0)
                 Threading.Thread.Sleep(20)
             Next
             Assert.Equal(20L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS WHERE Message = 'timer single server random file'")))
@@ -284,7 +284,7 @@ Public Class CampaignLotteryTimerTests
             CallPrivate(f, "btnDiscover_Click", f, EventArgs.Empty)
             CallPrivate(f, "BtTimerCheck")
             CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
-            WaitUntil(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0, 15)
+            WaitFor(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0, 15)
             For Each phone As String In Phones
                 Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "welcome.jpg")), phone)
                 Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "offer.txt")), phone)
@@ -305,7 +305,7 @@ Public Class CampaignLotteryTimerTests
         SetPrivate(f, "strLogPath", IO.Path.Combine(folder, "ServerLog.txt"))
         SetPrivate(GetPrivate(f, "BTsettings"), "strAppPath", folder)
         f.Show()
-        WaitUntil(Function() f.Visible)
+        WaitFor(Function() f.Visible)
         Return f
     End Function
 
@@ -348,14 +348,6 @@ Public Class CampaignLotteryTimerTests
         poll.Start()
     End Sub
 
-    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until condition() Or Date.Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     Private Shared Function LogHas(ByVal f As frmBluetoothServer, ByVal text As String) As Boolean
         Return LogCount(f, text) > 0
     End Function
@@ -395,8 +387,4 @@ Public Class CampaignLotteryTimerTests
     Private Shared Function Text(ByVal d As Date) As String
         Return d.ToString("yyyy-MM-dd HH:mm:ss")
     End Function
-
-    Private Shared Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(target, value)
-    End Sub
 End Class

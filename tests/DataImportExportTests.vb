@@ -270,10 +270,7 @@ Public Class DataImportExportTests
     End Function
 
     Private Sub Exec(ByVal folder As String, ByVal sql As String)
-        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "Database.mdb"))
-            conn.Open()
-            Call New Mono.Data.Sqlite.SqliteCommand(sql, conn).ExecuteNonQuery()
-        End Using
+        QueryScalar(folder, sql)
     End Sub
 
     ' The window as mnuIO_Click makes it, told that the program's folder is the test's server folder
@@ -343,10 +340,6 @@ Public Class DataImportExportTests
         Dim log As String = Path.Combine(Application.StartupPath, "ErrorLog.txt")
         Return If(File.Exists(log), File.ReadAllLines(log).ToList, New List(Of String))
     End Function
-
-    Private Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(target, value)
-    End Sub
 
     Private Function DataFile(ByVal folder As String, ByVal name As String) As String
         Return Path.Combine(folder, "Data", name)

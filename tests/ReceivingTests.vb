@@ -62,15 +62,6 @@ Public Class ReceivingTests
     End Function
 
     ' Waits with the window's messages running: the listener reports through Invoke.
-    Private Shared Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until done() OrElse Date.Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return done()
-    End Function
-
     ' True once n received files are wholly dealt with (the count goes up last).
     Private Shared Function Handled(ByVal f As frmBluetoothServer, ByVal n As Integer) As Boolean
         Return WaitFor(Function() f.lblFilesReceivedNo.Text = CStr(n))

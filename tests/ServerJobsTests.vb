@@ -321,16 +321,6 @@ Public Class ServerJobsTests
     End Function
 
     ''' <summary>Waits while the form handles the sending threads' calls, as its message loop would.</summary>
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until condition()
-            If Date.Now > until Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return True
-    End Function
-
     ''' <summary>The program keeps its demo image and ServerLog.txt in its own folder: here the test's folder.</summary>
     Private Shared Sub UseFolderAsProgramFolder(ByVal f As frmBluetoothServer, ByVal folder As String)
         IO.File.Copy(IO.Path.Combine(ProgramsFolder, "RIA.jpg"), IO.Path.Combine(folder, "RIA.jpg"))

@@ -53,20 +53,6 @@ Public Class ServerSettingsTests
         Next
     End Sub
 
-    Private Shared Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(target, value)
-    End Sub
-
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal ms As Integer) As Boolean
-        Dim until As Date = Date.Now.AddMilliseconds(ms)
-        Do Until condition()
-            If Date.Now > until Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return True
-    End Function
-
     ''' <summary>Programs started from this folder that another process finds under the server's name.</summary>
     Private Shared Function Servers() As Process()
         Return Process.GetProcessesByName("BlueMarket pro").Where(Function(p) CommandLine(p.Id).Contains(ProgramsFolder)).ToArray()
@@ -503,7 +489,7 @@ Public Class ServerSettingsTests
             ' This test host runs without the launch shim, so the copy it starts finds no libraries and ends soon.
             Dim started As Integer = 0
             CallPrivate(f, "mnuScheduler_Click", f.mnuScheduler, EventArgs.Empty)
-            Assert.True(WaitFor(Function() Children("BlueMarket Scheduler.exe", started), 5000))
+            Assert.True(WaitFor(Function() Children("BlueMarket Scheduler.exe", started), 5))
             Try
                 Process.GetProcessById(started).Kill()
             Catch ' already gone
@@ -526,8 +512,8 @@ Public Class ServerSettingsTests
         Environment.SetEnvironmentVariable("LD_PRELOAD", IO.Path.Combine(ProgramsFolder, "libnamedrun.so"))
         Dim scheduler As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Scheduler.exe"))
         Try
-            Assert.True(WaitFor(Function() Servers().Length > 0, 10000))
-            Assert.True(WaitFor(Function() Servers().Length = 0, 12000))
+            Assert.True(WaitFor(Function() Servers().Length > 0, 10))
+            Assert.True(WaitFor(Function() Servers().Length = 0, 12))
         Finally
             Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
             For Each p As Process In Servers()
@@ -553,10 +539,10 @@ Public Class ServerSettingsTests
         Dim server As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket pro.exe"))
         Dim monitor As Process = Nothing
         Try
-            Assert.True(WaitFor(Function() LogSince(log, before).Contains("loaded!"), 15000))
+            Assert.True(WaitFor(Function() LogSince(log, before).Contains("loaded!"), 15))
             monitor = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Recovery Monitor.exe"))
             Assert.True(server.WaitForExit(45000))
-            Assert.True(WaitFor(Function() LogSince(log, before).Contains("Auto recovery: Server restarted!"), 20000))
+            Assert.True(WaitFor(Function() LogSince(log, before).Contains("Auto recovery: Server restarted!"), 20))
             Assert.Single(Servers())
         Finally
             Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
