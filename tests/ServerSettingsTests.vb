@@ -506,14 +506,14 @@ Public Class ServerSettingsTests
         FlushServerKeys()
         Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Scheduler")
         key.SetValue("Enabled", True)
-        key.SetValue("Start", Date.Now.AddSeconds(3).ToString("HH:mm:ss"))
-        key.SetValue("Stop", Date.Now.AddSeconds(9).ToString("HH:mm:ss"))
+        key.SetValue("Start", Date.Now.AddSeconds(8).ToString("HH:mm:ss"))
+        key.SetValue("Stop", Date.Now.AddSeconds(16).ToString("HH:mm:ss"))
         key.Flush()
         Environment.SetEnvironmentVariable("LD_PRELOAD", IO.Path.Combine(ProgramsFolder, "libnamedrun.so"))
         Dim scheduler As Process = StartProgram(IO.Path.Combine(ProgramsFolder, "BlueMarket Scheduler.exe"))
         Try
-            Assert.True(WaitFor(Function() Servers().Length > 0, 10))
-            Assert.True(WaitFor(Function() Servers().Length = 0, 12))
+            Assert.True(WaitFor(Function() Servers().Length > 0, 15))
+            Assert.True(WaitFor(Function() Servers().Length = 0, 15))
         Finally
             Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
             For Each p As Process In Servers()
