@@ -128,6 +128,20 @@ Public Class DataImportExportTests
     End Sub
 
     <Fact>
+    Public Sub ABackupOfANewDatabaseTakesItsEmptyLogoWithoutAnError()
+        Dim folder As String = NewServerFolder()
+        Dim f As frmDataImportExport = OpenWindow(folder)
+        Try
+            Dim logged As Integer = ErrorLogLines().Count
+            CallPrivate(f, "btnBackup_Click", f, EventArgs.Empty)
+            Assert.DoesNotContain(ErrorLogLines().Skip(logged), Function(l) l.Contains("ObtainPhoto"))
+            Assert.Equal(0L, New FileInfo(Path.Combine(folder, "Data", "Backup", "ReportsLogo")).Length)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ABackupWithCompressionZipsTheNamedFilesWithTheLogoAsStoredAndRestoreTakesThatZip()
         Dim folder As String = NewFilledFolder()
         Dim rows As String = TableRows(folder)

@@ -387,6 +387,7 @@ Public Class DataWindowsTests
         Dim web As New Net.HttpListener
         web.Prefixes.Add("http://127.0.0.1:" & port & "/")
         web.Start()
+        Exec(folder, "INSERT INTO tblRSSfeeds VALUES ('Gone','http://127.0.0.1:" & port & "/gone.xml','news',1)")
         Dim served As Task = Task.Run(Sub()
                                           Dim c As Net.HttpListenerContext = web.GetContext()
                                           Dim body() As Byte = Text.Encoding.UTF8.GetBytes(
@@ -409,6 +410,19 @@ Public Class DataWindowsTests
             Assert.Equal({"Opening hours", "Sale"}, f.lvwNews.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
             f.lvwNews.Items(0).Selected = True
             Assert.Equal("Open 9-17 every day", f.txtContent.Text)
+
+            ' A feed that can't be had shows nothing of the one before.
+            f.lvwFeeds.Items(0).Selected = False
+            f.lvwFeeds.Items(1).Selected = True
+            Dim gone As Task = Task.Run(Sub()
+                                            Dim c As Net.HttpListenerContext = web.GetContext()
+                                            c.Response.StatusCode = 404
+                                            c.Response.Close()
+                                        End Sub)
+            CallPrivate(f, "lvwFeeds_MouseDoubleClick", f.lvwFeeds, New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0))
+            Assert.True(gone.Wait(5000))
+            Assert.Equal({"", "", "", "", "0"}, {f.lblFTitle.Text, f.lblFLanguage.Text, f.lblFLink.Text, f.lblFDescription.Text, f.lblFno.Text})
+            Assert.Equal(0, f.lvwNews.Items.Count)
         Finally
             f.Close()
             web.Close()

@@ -235,6 +235,24 @@ Public Class ReceivingTests
                 Send(Phones(0), "news.txt", "News")
                 Assert.Equal("Harbour opens - The new harbour opens today.", Reply(f, n))
             Next
+            ' A vNote reply carries the time it was made.
+            Dim asked As Date = Date.Now.AddSeconds(-1)
+            Send(Phones(0), "news.vnt", "BEGIN:VNOTE" & vbCrLf & "BODY:News" & vbCrLf & "END:VNOTE" & vbCrLf)
+            Assert.True(Handled(f, 4))
+            Dim note As String = Directory.GetFiles(Pushed(Phones(0)))(0)
+            Dim made As String = File.ReadAllLines(note).Single(Function(l) l.StartsWith("DCREATED:")).Substring(9)
+            Assert.InRange(Date.ParseExact(made, "yyyyMMdd\THHmmss", Nothing), asked, Date.Now)
+            File.Delete(note)
+
+            ' A menu renamed in the RSS Explorer is answered once the receiver restarts, as the window asks.
+            Dim explorer As New frmRSSExplorer
+            explorer.Show()
+            explorer.txtMenuName.Text = "Topics"
+            explorer.btnClose.PerformClick()
+            CallPrivate(f, "mnuBtRadioReceiveStop_Click", f.mnuBtRadioReceiveStop, EventArgs.Empty)
+            StartReceiving(f)
+            Send(Phones(0), "menu.txt", "Topics")
+            Assert.Equal("News - Town news" & vbCrLf, Reply(f, 5))
         Finally
             Done(f)
             web.Close()
@@ -322,6 +340,27 @@ Public Class ReceivingTests
         Finally
             Done(f)
             File.Delete(program)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RestartReceivingFromTheAdminLeavesOneReceivingThreadAndALiveChatWindow()
+        Dim f = OpenServer()
+        Try
+            Admin(f).ChatActive = True
+            StartReceiving(f)
+            Dim before As Threading.Thread = CType(GetPrivate(f, "thrListener"), Threading.Thread)
+            Send(Phones(2), "PPC_cmd.txt", "PPC:RestartReceiving")
+            Assert.True(WaitFor(Function() f.lstLog.Items.Cast(Of Object).Count(Function(l) l.ToString.EndsWith("Listener activated.")) = 2, 15))
+            Assert.True(before.Join(5000))
+            ' The new Chat Window belongs to the window's thread, where it paints and takes input.
+            Dim chat As frmChatWindow = CType(GetPrivate(f, "formChatWindow"), frmChatWindow)
+            Assert.False(chat.InvokeRequired)
+            Send(Phones(0), "chat.txt", "Chat Hello there")
+            Assert.True(Handled(f, 2))
+            Assert.Equal("Hello there", chat.lvwChat.Items(0).SubItems(2).Text)
+        Finally
+            Done(f)
         End Try
     End Sub
 

@@ -176,6 +176,25 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
+    Public Sub InClientModeOneCycleServingThreePhonesRecordsEachInTheSentListAndTheTransferLog()
+        Dim folder As String = NewServerFolder()
+        Dim f = OpenServer()
+        Dim settings As clsBT = CType(GetPrivate(f, "BTsettings"), clsBT)
+        Try
+            UseFolderAsProgramFolder(f, folder)
+            f.mnuServerStart.PerformClick()
+            ' The start put the default working type in force; the cycle waits on this thread, so it runs as a client.
+            settings.WorkingType = clsBT.eWorkingType.Client
+            Assert.True(WaitFor(Function() f.lstNotActiveDevices.Items.Count = 3 AndAlso SendsOpen(f) = 0, 10))
+            Assert.Equal(3L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblTMPClientSentList")))
+            Assert.Equal(3L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogRS")))
+        Finally
+            settings.WorkingType = clsBT.eWorkingType.Server
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnregisteredTheServerSendsOnlyTheDemoImageOfItsOwnSizeAndStopsPast500KB()
         Dim folder As String = NewServerFolder()
         Dim f = OpenServer()

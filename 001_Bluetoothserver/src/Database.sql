@@ -20,7 +20,7 @@ CREATE TABLE tblPersonalCodes (CodeID TEXT, FilePath TEXT);
 CREATE TABLE tblRSSmenu (ID TEXT, Name TEXT, [Include] BOOLEAN DEFAULT 0);
 CREATE TABLE tblRSSfeeds (Title TEXT, URL TEXT, MenuID TEXT, [Include] BOOLEAN DEFAULT 0);
 CREATE TABLE tblLogos (ID INTEGER PRIMARY KEY AUTOINCREMENT, Type TEXT, sFilePath TEXT, oPicture BLOB);
--- Settings only updates the report logo's row, so the database comes with it.
-INSERT INTO tblLogos (Type) VALUES ('ReportsLogo');
+-- Settings only updates the report logo's row, so the database comes with it: no file yet, an empty picture.
+INSERT INTO tblLogos (Type, sFilePath, oPicture) VALUES ('ReportsLogo', '', X'');
 CREATE TABLE tblBluePrints (ID INTEGER PRIMARY KEY AUTOINCREMENT, DeviceType TEXT, DeviceID TEXT);
 CREATE TABLE tblTMPClientSentList (DeviceAddress TEXT);

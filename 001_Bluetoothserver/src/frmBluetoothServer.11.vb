@@ -694,35 +694,37 @@ Partial Public Class frmBluetoothServer
         ' being dropped like the insert errors below.
         Device.Refresh()
 
-        Try
-            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-            Dim comInsert As OleDbCommand
-            ' OleDb ignores these parameter names and binds values by position to the ? marks, so
-            ' the AddWithValue calls must stay in the same order as the column list.
-            comInsert = New OleDbCommand("INSERT INTO tblBTDevices " & _
-                                "(ID,Name,Class,LastSeen,LastUsed,Remembered,Authenticated,Connected) " & _
-                                "VALUES (?,?,?,?,?,?,?,?)", _
-                                sqlConn)
-            comInsert.CommandType = CommandType.Text
-            comInsert.Parameters.AddWithValue("@ID", Device.DeviceAddress.ToString)
-            ' If(..., "") keeps Nothing out of the parameter value, so a device with no name is
-            ' stored as an empty string.
-            comInsert.Parameters.AddWithValue("@Name", If(Device.DeviceName, ""))
-            comInsert.Parameters.AddWithValue("@Class", CInt(Device.ClassOfDevice.Device))
-            ' LastSeen and LastUsed are stored as text in the current culture's format, so
-            ' whatever reads them back must parse them with the same culture.
-            comInsert.Parameters.AddWithValue("@LastSeen", Device.LastSeen.ToString)
-            comInsert.Parameters.AddWithValue("@LastUsed", Device.LastUsed.ToString)
-            comInsert.Parameters.AddWithValue("@Remembered", Device.Remembered)
-            comInsert.Parameters.AddWithValue("@Authenticated", Device.Authenticated)
-            comInsert.Parameters.AddWithValue("@Connected", Device.Connected)
-            comInsert.ExecuteNonQuery()
-        Catch
-        Finally
-            ' Every call leaves the connection closed, so each insert opens it anew. Any failure
-            ' inside the Try is dropped without a trace and the row is lost.
-            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-        End Try
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                Dim comInsert As OleDbCommand
+                ' OleDb ignores these parameter names and binds values by position to the ? marks, so
+                ' the AddWithValue calls must stay in the same order as the column list.
+                comInsert = New OleDbCommand("INSERT INTO tblBTDevices " & _
+                                    "(ID,Name,Class,LastSeen,LastUsed,Remembered,Authenticated,Connected) " & _
+                                    "VALUES (?,?,?,?,?,?,?,?)", _
+                                    sqlConn)
+                comInsert.CommandType = CommandType.Text
+                comInsert.Parameters.AddWithValue("@ID", Device.DeviceAddress.ToString)
+                ' If(..., "") keeps Nothing out of the parameter value, so a device with no name is
+                ' stored as an empty string.
+                comInsert.Parameters.AddWithValue("@Name", If(Device.DeviceName, ""))
+                comInsert.Parameters.AddWithValue("@Class", CInt(Device.ClassOfDevice.Device))
+                ' LastSeen and LastUsed are stored as text in the current culture's format, so
+                ' whatever reads them back must parse them with the same culture.
+                comInsert.Parameters.AddWithValue("@LastSeen", Device.LastSeen.ToString)
+                comInsert.Parameters.AddWithValue("@LastUsed", Device.LastUsed.ToString)
+                comInsert.Parameters.AddWithValue("@Remembered", Device.Remembered)
+                comInsert.Parameters.AddWithValue("@Authenticated", Device.Authenticated)
+                comInsert.Parameters.AddWithValue("@Connected", Device.Connected)
+                comInsert.ExecuteNonQuery()
+            Catch
+            Finally
+                ' Every call leaves the connection closed, so each insert opens it anew. Any failure
+                ' inside the Try is dropped without a trace and the row is lost.
+                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+            End Try
+        End SyncLock
 
     End Sub
 
@@ -760,31 +762,33 @@ Partial Public Class frmBluetoothServer
     ByVal Success As Boolean, _
     Optional ByVal msg As String = "")
 
-        Try
-            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-            Dim comInsert As OleDbCommand
-            comInsert = New OleDbCommand("INSERT INTO tblBTLogD " & _
-                                "([DateTime],StatusID,DevFound,DevActive,DevInactive,Success,Message,BtRadioName) " & _
-                                "VALUES (?,?,?,?,?,?,?,?)", _
-                                sqlConn)
-            comInsert.CommandType = CommandType.Text
-            ' The brackets in the column list keep DateTime from being read as a keyword. The
-            ' value is the local time as text in the current culture's format.
-            comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
-            comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
-            comInsert.Parameters.AddWithValue("@DevFound", DevFound)
-            comInsert.Parameters.AddWithValue("@DevActive", DevActive)
-            comInsert.Parameters.AddWithValue("@DevInactive", DevInactive)
-            comInsert.Parameters.AddWithValue("@Success", Success)
-            comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
-            ' br must be set here. If it is Nothing, the exception is caught and the row is never
-            ' written.
-            comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
-            comInsert.ExecuteNonQuery()
-        Catch ex As Exception
-        Finally
-            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-        End Try
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                Dim comInsert As OleDbCommand
+                comInsert = New OleDbCommand("INSERT INTO tblBTLogD " & _
+                                    "([DateTime],StatusID,DevFound,DevActive,DevInactive,Success,Message,BtRadioName) " & _
+                                    "VALUES (?,?,?,?,?,?,?,?)", _
+                                    sqlConn)
+                comInsert.CommandType = CommandType.Text
+                ' The brackets in the column list keep DateTime from being read as a keyword. The
+                ' value is the local time as text in the current culture's format.
+                comInsert.Parameters.AddWithValue("@DateTime", CStr(Date.Now))
+                comInsert.Parameters.AddWithValue("@StatusID", RadioStatus)
+                comInsert.Parameters.AddWithValue("@DevFound", DevFound)
+                comInsert.Parameters.AddWithValue("@DevActive", DevActive)
+                comInsert.Parameters.AddWithValue("@DevInactive", DevInactive)
+                comInsert.Parameters.AddWithValue("@Success", Success)
+                comInsert.Parameters.AddWithValue("@Message", If(msg, ""))
+                ' br must be set here. If it is Nothing, the exception is caught and the row is never
+                ' written.
+                comInsert.Parameters.AddWithValue("@BtRadioName", If(br.Name, ""))
+                comInsert.ExecuteNonQuery()
+            Catch ex As Exception
+            Finally
+                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+            End Try
+        End SyncLock
 
     End Sub
 
@@ -827,22 +831,24 @@ Partial Public Class frmBluetoothServer
 
     Private Sub AddBTdevInSentList(ByVal BTdevAddress As BluetoothAddress)
 
-        Try
-            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-            Dim comInsert As OleDbCommand
-            comInsert = New OleDbCommand("INSERT INTO tblTMPClientSentList " & _
-                                "(DeviceAddress) " & _
-                                "VALUES (?)", _
-                                sqlConn)
-            comInsert.CommandType = CommandType.Text
-            ' Each call adds one row. Nothing here checks whether the address is already in the
-            ' table.
-            comInsert.Parameters.AddWithValue("@DeviceAddress", BTdevAddress.ToString)
-            comInsert.ExecuteNonQuery()
-        Catch
-        Finally
-            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-        End Try
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                Dim comInsert As OleDbCommand
+                comInsert = New OleDbCommand("INSERT INTO tblTMPClientSentList " & _
+                                    "(DeviceAddress) " & _
+                                    "VALUES (?)", _
+                                    sqlConn)
+                comInsert.CommandType = CommandType.Text
+                ' Each call adds one row. Nothing here checks whether the address is already in the
+                ' table.
+                comInsert.Parameters.AddWithValue("@DeviceAddress", BTdevAddress.ToString)
+                comInsert.ExecuteNonQuery()
+            Catch
+            Finally
+                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+            End Try
+        End SyncLock
 
     End Sub
 

@@ -17,28 +17,30 @@ Partial Public Class frmBluetoothServer
     ''' </summary>
     Private Function BTdevInSentList(ByVal BTdevAddress As BluetoothAddress) As Boolean
         'check if a particular Bluetooth device is in the sent list table
-        Try
-            If sqlConn.State = ConnectionState.Closed Then 'open dB connection
-                sqlConn.Open()
-            End If
-            ' OLE DB binds "?" placeholders by position, not by name, so parameter order must
-            ' follow the order of "?" in the SQL.
-            Dim sqlCMD As New OleDbCommand("SELECT DeviceAddress FROM tblTMPClientSentList WHERE (DeviceAddress = ?)", sqlConn)
-            sqlCMD.CommandType = System.Data.CommandType.Text
-            ' The address is matched as text. PopulateNotActiveList parses the same column with
-            ' BluetoothAddress.Parse, so stored values must be in a form that Parse accepts.
-            sqlCMD.Parameters.AddWithValue("?", BTdevAddress.ToString)
-            ' The shared adapter keeps this SelectCommand until another method replaces it.
-            aClientSentList.SelectCommand = sqlCMD
-            ' Cleared before the fill so rows from an earlier query are not counted as a match.
-            dsClientSentList.Clear()
-            aClientSentList.Fill(dsClientSentList)
-        Catch
-        Finally
-            If sqlConn.State = ConnectionState.Open Then
-                sqlConn.Close()
-            End If
-        End Try
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then 'open dB connection
+                    sqlConn.Open()
+                End If
+                ' OLE DB binds "?" placeholders by position, not by name, so parameter order must
+                ' follow the order of "?" in the SQL.
+                Dim sqlCMD As New OleDbCommand("SELECT DeviceAddress FROM tblTMPClientSentList WHERE (DeviceAddress = ?)", sqlConn)
+                sqlCMD.CommandType = System.Data.CommandType.Text
+                ' The address is matched as text. PopulateNotActiveList parses the same column with
+                ' BluetoothAddress.Parse, so stored values must be in a form that Parse accepts.
+                sqlCMD.Parameters.AddWithValue("?", BTdevAddress.ToString)
+                ' The shared adapter keeps this SelectCommand until another method replaces it.
+                aClientSentList.SelectCommand = sqlCMD
+                ' Cleared before the fill so rows from an earlier query are not counted as a match.
+                dsClientSentList.Clear()
+                aClientSentList.Fill(dsClientSentList)
+            Catch
+            Finally
+                If sqlConn.State = ConnectionState.Open Then
+                    sqlConn.Close()
+                End If
+            End Try
+        End SyncLock
 
         Try
             ' If table 0 does not exist yet, the exception is caught and the result is False.
@@ -53,22 +55,24 @@ Partial Public Class frmBluetoothServer
     End Function
 
     Private Sub ClearBTdevSentList()
-        Try
-            If sqlConn.State = ConnectionState.Closed Then 'open dB connection
-                sqlConn.Open()
-            End If
-            ' "DELETE *" is Access/Jet SQL syntax. This removes every device, so all of them count
-            ' as not yet sent.
-            Dim sqlDeleteAllSentList As New OleDbCommand("DELETE * FROM tblTMPClientSentList", sqlConn)
-            sqlDeleteAllSentList.CommandType = CommandType.Text
-            sqlDeleteAllSentList.ExecuteNonQuery()
-        Catch
-            ErrorLogger("frmBluetoothServer_ClearBTdevSentList", Err)
-        Finally
-            If sqlConn.State = ConnectionState.Open Then
-                sqlConn.Close()
-            End If
-        End Try
+        SyncLock sqlConn
+            Try
+                If sqlConn.State = ConnectionState.Closed Then 'open dB connection
+                    sqlConn.Open()
+                End If
+                ' "DELETE *" is Access/Jet SQL syntax. This removes every device, so all of them count
+                ' as not yet sent.
+                Dim sqlDeleteAllSentList As New OleDbCommand("DELETE * FROM tblTMPClientSentList", sqlConn)
+                sqlDeleteAllSentList.CommandType = CommandType.Text
+                sqlDeleteAllSentList.ExecuteNonQuery()
+            Catch
+                ErrorLogger("frmBluetoothServer_ClearBTdevSentList", Err)
+            Finally
+                If sqlConn.State = ConnectionState.Open Then
+                    sqlConn.Close()
+                End If
+            End Try
+        End SyncLock
     End Sub
 
     Private Sub PopulateNotActiveList()

@@ -53,6 +53,8 @@ Partial Public Class frmBluetoothServer
                 dsRSSmenu.Clear()
                 dsRSSfeeds.Clear()
                 alRSSfeedsCategory.Clear()
+                ' The RSS Explorer may have renamed the menu since the program started.
+                ReadRegMenuName()
 
                 Try
                     If sqlConn.State = ConnectionState.Closed Then
@@ -145,6 +147,7 @@ Partial Public Class frmBluetoothServer
         formChatWindow.Close()
 
         ol.Stop()
+        thrListener.Abort()
         thrListener = Nothing
         thrReceiving.Abort()
         thrReadRSSfeeds.Abort()

@@ -138,18 +138,20 @@ Partial Public Class frmBluetoothServer
                                 'SMART sending
                                 Dim blnSubFold As Boolean = False
                                 Dim ds As New DataSet
-                                Try
-                                    If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-                                    Dim myCommand As New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
-                                    myCommand.CommandType = CommandType.Text
-                                    myCommand.Parameters.AddWithValue("@DeviceID", rep.Address.ToString.Substring(0, 6))
-                                    Me.aTypeDevs.SelectCommand = myCommand
-                                    Me.aTypeDevs.Fill(ds)
-                                Catch
-                                    ErrorLogger("frmBluetoothServer_BtObexReceiving_Smart", Err)
-                                Finally
-                                    If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-                                End Try
+                                SyncLock sqlConn
+                                    Try
+                                        If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                                        Dim myCommand As New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
+                                        myCommand.CommandType = CommandType.Text
+                                        myCommand.Parameters.AddWithValue("@DeviceID", rep.Address.ToString.Substring(0, 6))
+                                        Me.aTypeDevs.SelectCommand = myCommand
+                                        Me.aTypeDevs.Fill(ds)
+                                    Catch
+                                        ErrorLogger("frmBluetoothServer_BtObexReceiving_Smart", Err)
+                                    Finally
+                                        If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+                                    End Try
+                                End SyncLock
                                 Dim intI As Short
                                 If ds.Tables(0).Rows.Count > 0 Then
                                     For intI = 0 To ds.Tables(0).Rows.Count - 1
@@ -325,7 +327,7 @@ Partial Public Class frmBluetoothServer
                                     SRout.WriteLine("VERSION:1.1")
                                     SRout.WriteLine("BODY;ENCODING=QUOTED-PRINTABLE:" & strRSSfeed)
                                     SRout.WriteLine("X-IRMC-LUID:1")
-                                    SRout.WriteLine("DCREATED:" & Format(Today, "yyyyMMdd") & "T" & Format(Today.ToLongTimeString, "HHmmss"))
+                                    SRout.WriteLine("DCREATED:" & Format(Today, "yyyyMMdd") & "T" & Format(Now, "HHmmss"))
                                     SRout.WriteLine("END:VNOTE")
                                     SRout.Close()
                                 Case ".pwi"
@@ -786,18 +788,20 @@ Partial Public Class frmBluetoothServer
                     'personal codes
                     If BTsettings.PersonalSending Then
                         dsPersonalSending.Clear()
-                        Try
-                            If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-                            Dim myCommand As New OleDbCommand("SELECT CodeID,FilePath FROM tblPersonalCodes WHERE CodeID = ?", sqlConn)
-                            myCommand.CommandType = CommandType.Text
-                            myCommand.Parameters.AddWithValue("@CodeID", sReverseText)
-                            Me.aPersonalSending.SelectCommand = myCommand
-                            Me.aPersonalSending.Fill(dsPersonalSending)
-                        Catch
-                            ErrorLogger("frmBluetoothServer_BtListenerActive_PersonalSending", Err)
-                        Finally
-                            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-                        End Try
+                        SyncLock sqlConn
+                            Try
+                                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                                Dim myCommand As New OleDbCommand("SELECT CodeID,FilePath FROM tblPersonalCodes WHERE CodeID = ?", sqlConn)
+                                myCommand.CommandType = CommandType.Text
+                                myCommand.Parameters.AddWithValue("@CodeID", sReverseText)
+                                Me.aPersonalSending.SelectCommand = myCommand
+                                Me.aPersonalSending.Fill(dsPersonalSending)
+                            Catch
+                                ErrorLogger("frmBluetoothServer_BtListenerActive_PersonalSending", Err)
+                            Finally
+                                If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+                            End Try
+                        End SyncLock
                         If dsPersonalSending.Tables(0).Rows.Count > 0 Then
                             Dim dev As BluetoothDeviceInfo = Nothing
                             Dim strPersonalFile As String = BTsettings.OutboxFolderPath + "/" + dsPersonalSending.Tables(0).Rows(0).Item(1).ToString
@@ -818,17 +822,19 @@ Partial Public Class frmBluetoothServer
 
                             Dim responseOB As ObexWebResponse = requestOB.GetResponse
                             If responseOB.StatusCode = 160 Or responseOB.StatusCode = Bluetooth.Net.ObexStatusCode.Ok Then
-                                Try
-                                    If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-                                    Dim myCommand As New OleDbCommand("DELETE FROM tblPersonalCodes WHERE CodeID = ?", sqlConn)
-                                    myCommand.CommandType = CommandType.Text
-                                    myCommand.Parameters.AddWithValue("@CodeID", sReverseText)
-                                    myCommand.ExecuteNonQuery()
-                                Catch
-                                    ErrorLogger("frmBluetoothServer_BtListenerActive_PersonalSending2", Err)
-                                Finally
-                                    If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-                                End Try
+                                SyncLock sqlConn
+                                    Try
+                                        If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                                        Dim myCommand As New OleDbCommand("DELETE FROM tblPersonalCodes WHERE CodeID = ?", sqlConn)
+                                        myCommand.CommandType = CommandType.Text
+                                        myCommand.Parameters.AddWithValue("@CodeID", sReverseText)
+                                        myCommand.ExecuteNonQuery()
+                                    Catch
+                                        ErrorLogger("frmBluetoothServer_BtListenerActive_PersonalSending2", Err)
+                                    Finally
+                                        If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
+                                    End Try
+                                End SyncLock
                             End If
                             AddToList("Sending to... Name:" & dev.DeviceName.ToString & " - Address:" & dev.DeviceAddress.ToString & " - File:" & Path.GetFileName(strPersonalFile), responseOB.StatusCode)
                             AddToLog(eBTStatus.Sending, dev.DeviceAddress.ToString, Path.GetFileName(strPersonalFile) & " = " & responseOB.StatusCode.ToString)
@@ -1035,7 +1041,8 @@ Partial Public Class frmBluetoothServer
                                 'restart receiving
                                 AddToList("Received new admin command: Restart receiving!", Bluetooth.Net.ObexStatusCode.NoContent)
                                 AddToLog(eBTStatus.na, "Received new admin command: Restart receiving!")
-                                RestartListener()
+                                ' The form's thread restarts it, so this receiving thread ends with its listener.
+                                Me.BeginInvoke(New MethodInvoker(AddressOf RestartListener))
 
                             Case sReverseText.Contains("PPC:SendingStart")
                                 'start sending

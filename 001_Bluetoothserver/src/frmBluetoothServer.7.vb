@@ -420,39 +420,41 @@ Partial Public Class frmBluetoothServer
                     Dim fInfo() As String = Nothing
                     Dim flag_sad As Boolean = False
                     Dim DSBTm As New DataSet
-                    Try
-                        If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
-                        ' OleDb binds parameters by position to the ? markers, so the name given
-                        ' to the parameter does not affect the query.
-                        Dim SQLine As String = "SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?"
-
-                        Dim oComm As OleDbCommand = New OleDbCommand(SQLine, sqlConn)
-                        oComm.CommandType = CommandType.Text
-                        ' Devices are matched on the first six characters of the address text.
-                        oComm.Parameters.AddWithValue("@DeviceID", btdiddy.DeviceAddress.ToString.Substring(0, 6))
-                        aTypeDevs.SelectCommand = oComm
-                        aTypeDevs.Fill(DSBTm)
-                    Catch ex As Exception
-                        ' The lookup is retried once after 500 ms. If both attempts fail, only the
-                        ' first exception is logged.
+                    SyncLock sqlConn
                         Try
-                            Thread.Sleep(500)
                             If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                            ' OleDb binds parameters by position to the ? markers, so the name given
+                            ' to the parameter does not affect the query.
                             Dim SQLine As String = "SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?"
 
                             Dim oComm As OleDbCommand = New OleDbCommand(SQLine, sqlConn)
                             oComm.CommandType = CommandType.Text
+                            ' Devices are matched on the first six characters of the address text.
                             oComm.Parameters.AddWithValue("@DeviceID", btdiddy.DeviceAddress.ToString.Substring(0, 6))
                             aTypeDevs.SelectCommand = oComm
                             aTypeDevs.Fill(DSBTm)
-                        Catch ex2 As Exception
-                            ExLogger("frmBluetoothServer_frmBluetoothServer_BtRadioServerWelcomeSending_Smart", Err, ex)
+                        Catch ex As Exception
+                            ' The lookup is retried once after 500 ms. If both attempts fail, only the
+                            ' first exception is logged.
+                            Try
+                                Thread.Sleep(500)
+                                If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
+                                Dim SQLine As String = "SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?"
+
+                                Dim oComm As OleDbCommand = New OleDbCommand(SQLine, sqlConn)
+                                oComm.CommandType = CommandType.Text
+                                oComm.Parameters.AddWithValue("@DeviceID", btdiddy.DeviceAddress.ToString.Substring(0, 6))
+                                aTypeDevs.SelectCommand = oComm
+                                aTypeDevs.Fill(DSBTm)
+                            Catch ex2 As Exception
+                                ExLogger("frmBluetoothServer_frmBluetoothServer_BtRadioServerWelcomeSending_Smart", Err, ex)
+                            End Try
+                        Finally
+                            ' Closes the shared connection whenever it is open at this point,
+                            ' including when it was already open before the lookup.
+                            If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
                         End Try
-                    Finally
-                        ' Closes the shared connection whenever it is open at this point,
-                        ' including when it was already open before the lookup.
-                        If sqlConn.State = ConnectionState.Open Then sqlConn.Close()
-                    End Try
+                    End SyncLock
 
                     ' Each DeviceType row names a subfolder of the outbox. The first subfolder
                     ' that exists and holds at least one file is used.

@@ -279,31 +279,33 @@ Partial Public Class frmBluetoothServer
                                     Dim DevDirFound As Boolean = False
                                     Dim dsTypeDevs As New DataSet
                                     Dim adoComm As OleDb.OleDbCommand
-                                    Try
-                                        ' The connection is opened only when it is closed, and the
-                                        ' Finally closes it whenever it is open. It is therefore
-                                        ' left closed after this step even if it was open on
-                                        ' entry.
-                                        If sqlConn.State = ConnectionState.Closed Then
-                                            sqlConn.Open()
-                                        End If
-                                        ' OleDb binds ? placeholders by position, so the order of
-                                        ' Parameters matters and the "@DeviceID" name does not.
-                                        adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
-                                        ' The lookup key is the first six characters of the
-                                        ' address text, so every phone sharing that prefix gets
-                                        ' the same type rows.
-                                        adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
-                                        adoComm.CommandType = CommandType.Text
-                                        aTypeDevs.SelectCommand = adoComm
-                                        aTypeDevs.Fill(dsTypeDevs)
-                                    Catch
-                                        ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
-                                    Finally
-                                        If sqlConn.State = ConnectionState.Open Then
-                                            sqlConn.Close()
-                                        End If
-                                    End Try
+                                    SyncLock sqlConn
+                                        Try
+                                            ' The connection is opened only when it is closed, and the
+                                            ' Finally closes it whenever it is open. It is therefore
+                                            ' left closed after this step even if it was open on
+                                            ' entry.
+                                            If sqlConn.State = ConnectionState.Closed Then
+                                                sqlConn.Open()
+                                            End If
+                                            ' OleDb binds ? placeholders by position, so the order of
+                                            ' Parameters matters and the "@DeviceID" name does not.
+                                            adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
+                                            ' The lookup key is the first six characters of the
+                                            ' address text, so every phone sharing that prefix gets
+                                            ' the same type rows.
+                                            adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
+                                            adoComm.CommandType = CommandType.Text
+                                            aTypeDevs.SelectCommand = adoComm
+                                            aTypeDevs.Fill(dsTypeDevs)
+                                        Catch
+                                            ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
+                                        Finally
+                                            If sqlConn.State = ConnectionState.Open Then
+                                                sqlConn.Close()
+                                            End If
+                                        End Try
+                                    End SyncLock
 
                                     If dsTypeDevs.Tables(0).Rows.Count > 0 Then
                                         ' Rows are tried in query order. The first type whose
@@ -590,24 +592,26 @@ Partial Public Class frmBluetoothServer
                                         Dim DevDirFound As Boolean = False
                                         Dim dsTypeDevs As New DataSet
                                         Dim adoComm As OleDb.OleDbCommand
-                                        Try
-                                            If sqlConn.State = ConnectionState.Closed Then
-                                                sqlConn.Open()
-                                            End If
-                                            adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
-                                            ' The key is the first six characters of this device's
-                                            ' address text.
-                                            adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
-                                            adoComm.CommandType = CommandType.Text
-                                            aTypeDevs.SelectCommand = adoComm
-                                            aTypeDevs.Fill(dsTypeDevs)
-                                        Catch
-                                            ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
-                                        Finally
-                                            If sqlConn.State = ConnectionState.Open Then
-                                                sqlConn.Close()
-                                            End If
-                                        End Try
+                                        SyncLock sqlConn
+                                            Try
+                                                If sqlConn.State = ConnectionState.Closed Then
+                                                    sqlConn.Open()
+                                                End If
+                                                adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
+                                                ' The key is the first six characters of this device's
+                                                ' address text.
+                                                adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
+                                                adoComm.CommandType = CommandType.Text
+                                                aTypeDevs.SelectCommand = adoComm
+                                                aTypeDevs.Fill(dsTypeDevs)
+                                            Catch
+                                                ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
+                                            Finally
+                                                If sqlConn.State = ConnectionState.Open Then
+                                                    sqlConn.Close()
+                                                End If
+                                            End Try
+                                        End SyncLock
 
                                         ' The first type folder that holds files wins; otherwise
                                         ' the outbox top level is used, then the welcome file.
@@ -880,22 +884,24 @@ Partial Public Class frmBluetoothServer
                                         Dim DevDirFound As Boolean = False
                                         Dim dsTypeDevs As New DataSet
                                         Dim adoComm As OleDb.OleDbCommand
-                                        Try
-                                            If sqlConn.State = ConnectionState.Closed Then
-                                                sqlConn.Open()
-                                            End If
-                                            adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
-                                            adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
-                                            adoComm.CommandType = CommandType.Text
-                                            aTypeDevs.SelectCommand = adoComm
-                                            aTypeDevs.Fill(dsTypeDevs)
-                                        Catch
-                                            ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
-                                        Finally
-                                            If sqlConn.State = ConnectionState.Open Then
-                                                sqlConn.Close()
-                                            End If
-                                        End Try
+                                        SyncLock sqlConn
+                                            Try
+                                                If sqlConn.State = ConnectionState.Closed Then
+                                                    sqlConn.Open()
+                                                End If
+                                                adoComm = New OleDbCommand("SELECT DeviceType FROM tblBluePrints WHERE DeviceID = ?", sqlConn)
+                                                adoComm.Parameters.AddWithValue("@DeviceID", btDevice.DeviceAddress.ToString.Substring(0, 6))
+                                                adoComm.CommandType = CommandType.Text
+                                                aTypeDevs.SelectCommand = adoComm
+                                                aTypeDevs.Fill(dsTypeDevs)
+                                            Catch
+                                                ErrorLogger("frmBluetoothServer_BtRadioServerSending_Smart", Err)
+                                            Finally
+                                                If sqlConn.State = ConnectionState.Open Then
+                                                    sqlConn.Close()
+                                                End If
+                                            End Try
+                                        End SyncLock
 
                                         ' The first type folder that holds files wins; otherwise
                                         ' the outbox top level is used, then the welcome file.

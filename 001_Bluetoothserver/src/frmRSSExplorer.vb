@@ -418,6 +418,8 @@ Public Class frmRSSExplorer
         ' A DOCTYPE in the feed is skipped rather than processed.
         rssReader.DtdProcessing = System.Xml.DtdProcessing.Ignore
         rssDoc = New System.Xml.XmlDocument
+        ' Read from the new, still empty document, so a feed that fails to load shows nothing of the one before.
+        nodeRss = rssDoc : nodeChannel = rssDoc
         rssDoc.Load(rssReader)
 
         Dim n, i As Integer
