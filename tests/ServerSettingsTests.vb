@@ -362,22 +362,63 @@ Public Class ServerSettingsTests
     ''' Without a radio the exe-size check does not run at load, so the stored Sync settings are in force
     ''' there: the option says whether the load syncs. The menus sync and upload in any case.
     ''' </summary>
-    <Fact>
-    Public Sub SyncFillsTheOutboxFromTheRemoteDirAtLoadAsTheOptionSaysAndUploadSendsTheLogsToBackup()
-        Dim folder As String = NewServerFolder()
+    ''' <summary>
+    ''' A server folder with no radio (so the exe-size check leaves the settings alone at load) that
+    ''' syncs its Outbox with the FTP folder's "promo" dir, which holds offer.txt and a Backup folder.
+    ''' </summary>
+    Private Shared Function SyncFromFtpFolder(ByVal folder As String) As RegistryKey
         IO.File.Delete(IO.Path.Combine(folder, "bluetooth", "radio.txt"))
-        Dim remote As String = IO.Path.Combine(folder, "ftp")
-        IO.Directory.CreateDirectory(IO.Path.Combine(remote, "promo", "Backup"))
-        IO.File.WriteAllText(IO.Path.Combine(remote, "promo", "offer.txt"), "offer")
-        IO.File.WriteAllText(IO.Path.Combine(remote, "promo", "logo.jpg"), "logo")
-        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
-        IO.Directory.CreateDirectory(outbox)
-        Registry.LocalMachine.CreateSubKey(Vendor & "Settings").SetValue("OutboxFolderPath", outbox)
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "ftp", "promo", "Backup"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "ftp", "promo", "offer.txt"), "offer")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Outbox"))
+        Registry.LocalMachine.CreateSubKey(Vendor & "Settings").SetValue("OutboxFolderPath", IO.Path.Combine(folder, "Outbox"))
         Dim network As RegistryKey = Registry.LocalMachine.CreateSubKey(Vendor & "Network")
         network.SetValue("Network Sync Host Name", "ftp://127.0.0.1:2652")
         network.SetValue("Network Sync Remote Dir", "promo")
         network.SetValue("Network Sync User Name", "user")
         network.SetValue("Network Sync Password", PrivateKey.Encrypt("pass"))
+        Return network
+    End Function
+
+    <Fact>
+    Public Sub ASignalFromTheControlPlatformRunsTheSyncUnlessTheOptionIsOnSoftwareLoad()
+        Dim folder As String = NewServerFolder()
+        Dim offer As String = IO.Path.Combine(folder, "Outbox", "offer.txt")
+        Dim network As RegistryKey = SyncFromFtpFolder(folder)
+        network.SetValue("Start", True)
+        network.SetValue("Remote port", 2654)
+        network.SetValue("Network Sync Option", 1)
+        ' A listener on this machine plays the Control Platform.
+        Dim platform As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 2654)
+        platform.Start()
+        Using New FtpFolder(IO.Path.Combine(folder, "ftp"))
+            Dim f = OpenServer()
+            Try
+                Using link As Net.Sockets.TcpClient = platform.AcceptTcpClient()
+                    Dim signal() As Byte = Text.Encoding.ASCII.GetBytes("SYNC" & vbCrLf)
+                    link.GetStream().Write(signal, 0, signal.Length)
+                    Assert.True(WaitFor(Function() IO.File.Exists(offer)))
+                    Assert.Contains(f.lstLog.Items.Cast(Of Object), Function(l) l.ToString.EndsWith("Network sync done, 1 files downloaded."))
+
+                    IO.File.Delete(offer)
+                    Settings(f).NetSyncOption = 0
+                    link.GetStream().Write(signal, 0, signal.Length)
+                    Assert.False(WaitFor(Function() IO.File.Exists(offer), 3))
+                End Using
+            Finally
+                CloseServer(f)
+                platform.Stop()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SyncFillsTheOutboxFromTheRemoteDirAtLoadAsTheOptionSaysAndUploadSendsTheLogsToBackup()
+        Dim folder As String = NewServerFolder()
+        Dim remote As String = IO.Path.Combine(folder, "ftp")
+        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
+        Dim network As RegistryKey = SyncFromFtpFolder(folder)
+        IO.File.WriteAllText(IO.Path.Combine(remote, "promo", "logo.jpg"), "logo")
         network.SetValue("Network Sync Start", True)
         Using New FtpFolder(remote)
             For Each syncOption As Integer In {1, 0}

@@ -10,27 +10,31 @@ Partial Public Class frmBluetoothServer
 #Region "Network (control link and web sync)"
 
     ''' <summary>
-    ''' Opens the control link (Settings > Network > Control) on AxWinsock1. With a remote host set,
-    ''' the link connects to it on the remote port; with none, it listens on the local port.
+    ''' Opens the control link (Settings > Network > Control) on AxWinsock1: it connects to the Control
+    ''' Platform at the remote host (127.0.0.1 when none is set) on the remote port.
     ''' </summary>
     Private Sub BTnetworkStart()
         Try
             AxWinsock1.RemoteHost = BTsettings.RemoteHost
             AxWinsock1.RemotePort = BTsettings.RemotePort
-            AxWinsock1.LocalPort = BTsettings.LocalPort
-            If BTsettings.RemoteHost.Trim() <> "" Then
-                AxWinsock1.Connect()
-                AddToList("Network connected to " & BTsettings.RemoteHost & ":" & BTsettings.RemotePort, ObexStatusCode.NoContent)
-                AddToLog(eBTStatus.Connected, "Network connected: ", BTsettings.RemoteHost & ":" & BTsettings.RemotePort)
-            Else
-                AxWinsock1.Listen()
-                AddToList("Network listening on port " & BTsettings.LocalPort, ObexStatusCode.NoContent)
-                AddToLog(eBTStatus.Connecting, "Network listening on port: ", CStr(BTsettings.LocalPort))
-            End If
+            AxWinsock1.Connect()
+            AddToList("Network connected to " & BTsettings.RemoteHost & ":" & BTsettings.RemotePort, ObexStatusCode.NoContent)
+            AddToLog(eBTStatus.Connected, "Network connected: ", BTsettings.RemoteHost & ":" & BTsettings.RemotePort)
         Catch ex As Exception
             AddToList("Network start failed!", ObexStatusCode.NoContent)
             ExLogger("frmBluetoothServer_BTnetworkStart", Err, ex)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' What the Control Platform sends on the control link is its signal: with the sync option
+    ''' "from Control Platform" (1) or "* soft load/CP *" (2) it runs the network sync; with "on
+    ''' software load" (0) it does nothing.
+    ''' </summary>
+    Private Sub AxWinsock1_DataArrival(ByVal sender As Object, ByVal e As AxMSWinsockLib.DMSWinsockControlEvents_DataArrivalEvent) Handles AxWinsock1.DataArrival
+        Dim strSignal As Object = ""
+        AxWinsock1.GetData(strSignal)
+        If BTsettings.NetSyncOption <> 0 Then BTnetworkSyncContents()
     End Sub
 
     Private Sub BTnetworkStop()
