@@ -811,10 +811,11 @@ Public Class clsBT
         ' CreateSubKey creates the subkey when it is absent and opens it for writing. Writing
         ' under HKLM needs write access there. There is no Try, so a failure here reaches whoever
         ' set the property.
-        Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket pro\Settings")
-        ' Stores the path as given, with no check that the folder exists. An empty string is
-        ' stored as is and reads back as the default.
-        key.SetValue("InboxFolderPath", path)
+        Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\DORLALIA Software Co\BlueMarket pro\Settings")
+            ' Stores the path as given, with no check that the folder exists. An empty string is
+            ' stored as is and reads back as the default.
+            key.SetValue("InboxFolderPath", path)
+        End Using
     End Sub
     '----  OutboxFolderPath --------------
     Private Function fReadOutboxFolderPath() As String
