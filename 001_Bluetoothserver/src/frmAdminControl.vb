@@ -20,7 +20,7 @@ Public Class frmAdminControl
     ''' </summary>
     Private Sub BeamFile(ByVal command As String)
 
-        If btListener.IsListening = False Then
+        If btListener Is Nothing OrElse btListener.IsListening = False Then
             UpdateStatusBar("Bluetooth dongle not connected!")
             Exit Sub
         End If
@@ -276,7 +276,7 @@ Public Class frmAdminControl
 
     Private Sub btnServerFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnServerFind.Click
 
-        If btListener.IsListening = False Then
+        If btListener Is Nothing OrElse btListener.IsListening = False Then
             UpdateStatusBar("Bluetooth dongle not connected!")
             Exit Sub
         End If
@@ -291,14 +291,14 @@ Public Class frmAdminControl
     End Sub
 
     Private Sub btnSelectUploadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectUploadFile.Click
-        If btListener.IsListening = False Then
+        If btListener Is Nothing OrElse btListener.IsListening = False Then
             UpdateStatusBar("Bluetooth dongle not connected!")
             Exit Sub
         End If
 
         Dim dialog1 As New OpenFileDialog
         With dialog1
-            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
+            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
             ' FilterIndex is 1-based, so 5 selects "All files".
             .FilterIndex = 5
         End With
@@ -316,7 +316,7 @@ Public Class frmAdminControl
 
     Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
 
-        If btListener.IsListening = False Then
+        If btListener Is Nothing OrElse btListener.IsListening = False Then
             UpdateStatusBar("Bluetooth dongle not connected!")
             Exit Sub
         End If
@@ -380,12 +380,14 @@ Public Class frmAdminControl
             chkPersonalSend.Checked = CBool(strFromFile.ReadLine())
             chkLottery.Checked = CBool(strFromFile.ReadLine())
             chkCampaignSend.Checked = CBool(strFromFile.ReadLine())
+            UpdateStatusBar("New settings read!")
 
         Catch
             UpdateStatusBar("Error in reading!")
         Finally
-            strFromFile.Close()
-            UpdateStatusBar("New settings read!")
+            If strFromFile IsNot Nothing Then
+                strFromFile.Close()
+            End If
         End Try
     End Sub
 
