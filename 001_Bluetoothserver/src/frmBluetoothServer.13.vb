@@ -95,6 +95,7 @@ Partial Public Class frmBluetoothServer
         ' image wins. For example, on a 300 px wide image, 320 px at 28 and 290 px at 26 gives 26.
         ' If none fits, f is left at size 4.
         For i As Integer = 0 To 12
+            If f IsNot Nothing Then f.Dispose()
             f = New Font("arial", iCopyright2Size(i), FontStyle.Regular)
             fs = grDest.MeasureString(strCopyright2, f)
             If CUShort(fs.Width) < CUShort(intWidth) Then
@@ -147,6 +148,7 @@ Partial Public Class frmBluetoothServer
         ' This is the same fitting rule for the top line, measured on its own, so the two lines
         ' can end up with different font sizes.
         For i As Integer = 0 To 12
+            If f1 IsNot Nothing Then f1.Dispose()
             f1 = New Font("arial", iCopyright1Size(i), FontStyle.Regular)
             fs1 = grDest.MeasureString(strCopyright1, f1)
             If CUShort(fs1.Width) < CUShort(intWidth) Then
@@ -232,11 +234,17 @@ Partial Public Class frmBluetoothServer
         End If
 
         ''Replace our original image with the watermarked bitmap
+        objOrigImage.Dispose()
         objOrigImage = bmDest
 
         ' grDest may be disposed only after bmDest was copied from bmSource, since everything was
         ' drawn through it.
         grDest.Dispose()
+        bmSource.Dispose()
+        f.Dispose()
+        f1.Dispose()
+        Brush.Dispose()
+        BrushShadow.Dispose()
 
         ''Here we save the file as the type that was determined earlier as ImageType
         ' Image.Save writes through the native imaging library, which takes no backslash paths.
