@@ -76,7 +76,9 @@ Partial Public Class frmBluetoothServer
     Catch x As Exception
       AddToList("Error in devices discover!", ObexStatusCode.NoContent)
       AddToLog(eBTStatus.Searching, "Error in devices discover!")
-      AddBTLogD(2, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
+      Dim intFound As Integer = 0
+      If bdi IsNot Nothing Then intFound = bdi.Length
+      AddBTLogD(2, intFound, alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
                 "client discover button click")
       StatusChanged(eBTStatus.Connected)
       modErrorCatcher.ErrorLogger("frmBluetoothServer_btnDiscover_Click", Err)
@@ -127,19 +129,19 @@ Partial Public Class frmBluetoothServer
   Delegate Sub StatusChangedCallback(ByVal state As eBTStatus)
   Private Sub StatusChanged(ByVal state As eBTStatus)
     On Error Resume Next
-    Select Case state
-      Case eBTStatus.Searching : sbpRadioStatus.Text = "Searching for devices..."
-      Case eBTStatus.Receiving : sbpRadioStatus.Text = "...Receiving"
-      Case eBTStatus.Sending : sbpRadioStatus.Text = "Sending..."
-      Case eBTStatus.Connected : sbpRadioStatus.Text = "Connected"
-      Case eBTStatus.NotConnected : sbpRadioStatus.Text = "Not Connected"
-    End Select
     ' Recorded before marshalling, so BTRadioStatus is already current on the calling thread.
     BTRadioStatus = state
     If pboBt.InvokeRequired Then
       Dim d As New StatusChangedCallback(AddressOf StatusChanged)
       pboBt.Invoke(d, New Object() {state})
     Else
+      Select Case state
+        Case eBTStatus.Searching : sbpRadioStatus.Text = "Searching for devices..."
+        Case eBTStatus.Receiving : sbpRadioStatus.Text = "...Receiving"
+        Case eBTStatus.Sending : sbpRadioStatus.Text = "Sending..."
+        Case eBTStatus.Connected : sbpRadioStatus.Text = "Connected"
+        Case eBTStatus.NotConnected : sbpRadioStatus.Text = "Not Connected"
+      End Select
       ' The eBTStatus value is used directly as the image index, so ImageList1 must list its
       ' images in enum order.
       pboBt.Image = ImageList1.Images(BTRadioStatus)
@@ -255,7 +257,7 @@ Partial Public Class frmBluetoothServer
       With ofdSend
         .AddExtension = True
         .CheckFileExists = True
-        .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
+        .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
         ' Filter indices start at 1, so 5 selects "All files".
         .FilterIndex = 5
         .InitialDirectory = Directory.GetCurrentDirectory
