@@ -32,7 +32,7 @@ Partial Public Class frmBluetoothServer
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 100000000 Then 'if cpu=100 or mem>100mb
                         ' The labels still hold the previous tick's reading, so a limit must be
                         ' passed on two ticks in a row before anything happens.
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 100000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 100000000 Then
                             ' The first double breach only cycles the window from minimized back
                             ' to normal. A later one, while the flag is still set, restarts the
                             ' program.
@@ -43,14 +43,15 @@ Partial Public Class frmBluetoothServer
                     End If
                 Else
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 100000000 Then 'if cpu=100 or mem>100mb
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 100000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 100000000 Then
                             ' The recovery flag is written before the restart so that it already
                             ' exists when the new copy starts.
                             Call WritteAutoRecovered(True)
                             ' The new copy is started before this one closes. Style 1 opens it as
                             ' a normal, focused window.
-                            Shell(Me.strAppPath & "\" & Application.ProductName & ".exe", 1) 'open again
-                            Me.Close()  'kill this instance once opened again
+                            If TryRestartInstance() Then 'open again
+                                Me.Close()  'kill this instance once opened again
+                            End If
                         End If
                     End If
                 End If
@@ -58,7 +59,7 @@ Partial Public Class frmBluetoothServer
             Case 1      'BestBalance
                 If Not bRecoveredAlready Then
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 75000000 Then 'if cpu=100 or mem>75mb
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 75000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 75000000 Then
                             Me.WindowState = FormWindowState.Minimized  'restore back from minimize
                             Me.WindowState = FormWindowState.Normal
                             bRecoveredAlready = True
@@ -66,10 +67,11 @@ Partial Public Class frmBluetoothServer
                     End If
                 Else
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 75000000 Then 'if cpu=100 or mem>75mb
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 75000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 75000000 Then
                             Call WritteAutoRecovered(True)
-                            Shell(Me.strAppPath & "\" & Application.ProductName & ".exe", 1) 'open again
-                            Me.Close()  'kill this instance once opened again
+                            If TryRestartInstance() Then 'open again
+                                Me.Close()  'kill this instance once opened again
+                            End If
                         End If
                     End If
                 End If
@@ -77,7 +79,7 @@ Partial Public Class frmBluetoothServer
             Case 2      'ConservativeRecovery
                 If Not bRecoveredAlready Then
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 50000000 Then 'if cpu=100 or mem>50mb
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 50000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 50000000 Then
                             Me.WindowState = FormWindowState.Minimized  'restore back from minimize
                             Me.WindowState = FormWindowState.Normal
                             bRecoveredAlready = True
@@ -85,10 +87,11 @@ Partial Public Class frmBluetoothServer
                     End If
                 Else
                     If bCPUusgVal = 100 Or pMemUsg.PrivateMemorySize64 > 50000000 Then 'if cpu=100 or mem>50mb
-                        If CDbl(sbpCPUusage.Text) = 100 Or CDbl(sbpMEMusage.Text) > 50000000 Then
+                        If Val(sbpCPUusage.Text) = 100 Or Val(sbpMEMusage.Text) > 50000000 Then
                             Call WritteAutoRecovered(True)
-                            Shell(Me.strAppPath & "\" & Application.ProductName & ".exe", 1) 'open again
-                            Me.Close()  'kill this instance once opened again
+                            If TryRestartInstance() Then 'open again
+                                Me.Close()  'kill this instance once opened again
+                            End If
                         End If
                     End If
                 End If
@@ -106,6 +109,15 @@ Partial Public Class frmBluetoothServer
         sbpCPUusage.Text = CStr(bCPUusgVal) 'display cpu usage
         sbpMEMusage.Text = CStr(pMemUsg.PrivateMemorySize64) 'display mem usage
     End Sub
+
+    Private Function TryRestartInstance() As Boolean
+        Try
+            Shell(Me.strAppPath & "\" & Application.ProductName & ".exe", 1)
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
 
     Private Sub tCpuMemUsage_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tCpuMemUsage.Tick
         CheckCpuMemUsage()
