@@ -103,7 +103,7 @@ Partial Public Class frmBluetoothServer
                         thrSendHack.Start()
                         BTConnections.Send.Open += 1
                         UpdateLblSOconns(BTConnections.Send.Open)
-                        alConnectedBTdevices.Add(br.Name)
+                        alConnectedBTdevices.Add(DirectCast(cbDevices.Items(tmpdev), BluetoothDeviceInfo).DeviceAddress.ToString)
                     End If
                 End If
                 If BTsettings.LottaryTicketActive Then
@@ -431,6 +431,7 @@ LoopAround:
         StatusChanged(eBTStatus.Sending)
         Dim di As New BluetoothDeviceInfo(dev_address)
         Dim sFileName As String = Path.GetFileName(file_path)
+        Dim AllowedDevice As BluetoothWin32Authentication = Nothing
         Try
             Try
                 ' Balanced by the decrement in the outer Finally, so a failed send still frees its
@@ -446,7 +447,6 @@ LoopAround:
                 ' 30000.
                 request.Timeout = BTsettings.ConnectionTimeout * 1000
                 request.ReadFile(file_path)
-                Dim AllowedDevice As BluetoothWin32Authentication = Nothing
                 If BTsettings.PINrequest Then
                     ' The PIN responder must exist before GetResponse, since the transfer may
                     ' trigger pairing.
@@ -477,6 +477,7 @@ LoopAround:
                 If bdi IsNot Nothing Then
                     AddBTLogRS(4, di.DeviceAddress.ToString, sFileName, 0, ObexStatusCode.BadRequest, "client error sending")
                 End If
+                If AllowedDevice IsNot Nothing Then AllowedDevice.Dispose()
                 ExLogger("frmBluetoothServer_BTsending", Err, ex)
             End Try
         Finally
