@@ -108,6 +108,10 @@ Partial Public Class frmBluetoothServer
                            0, ObexStatusCode.BadRequest, "client error sending")
             End If
             ExLogger("frmBluetoothServer_BtRadioSending", Err, ex)
+            If Not bt Is Nothing Then
+                bt.Dispose()
+                Bluetooth.Net.Bluetooth.BluetoothSecurity.RemoveDevice(bdi(cbDevices.SelectedIndex).DeviceAddress)
+            End If
         Finally
             BTConnections.Send.Open -= 1
             UpdateLblSOconns(BTConnections.Send.Open)
