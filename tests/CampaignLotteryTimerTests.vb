@@ -225,6 +225,14 @@ Public Class CampaignLotteryTimerTests
         Dim f = OpenServer()
         Try
             CallPrivate(f, "BtTimerCheck")
+            ' While a discovery runs, a due entry waits for a later tick and the window stays free.
+            SetDiscovering(f, 1)
+            Dim discoveryEnds As Task = Task.Delay(4000).ContinueWith(Sub(t) SetDiscovering(f, 0))
+            Dim watch As Stopwatch = Stopwatch.StartNew()
+            CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
+            Assert.InRange(watch.ElapsedMilliseconds, 0, 2000)
+            Assert.True(f.tBtTimer.Enabled)
+            discoveryEnds.Wait()
             For Each phone As String In {Phones(0), Phones(1)}
                 CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
                 WaitFor(Function() f.lblSOconns.Text = "0" And LogHas(f, phone & " - File:timer.jpg"))
@@ -355,6 +363,13 @@ Public Class CampaignLotteryTimerTests
     Private Shared Function LogCount(ByVal f As frmBluetoothServer, ByVal text As String) As Integer
         Return f.lstLog.Items.Cast(Of Object).Count(Function(i) CStr(i).Contains(text))
     End Function
+
+    ' Sets the count of running discoveries, as a discovery's start and end do.
+    Private Shared Sub SetDiscovering(ByVal f As frmBluetoothServer, ByVal open As Short)
+        Dim connections As frmBluetoothServer.sConnections = GetPrivate(f, "BTConnections")
+        connections.Discover.Open = open
+        SetPrivate(f, "BTConnections", connections)
+    End Sub
 
     Private Shared Sub AddTimerRow(ByVal folder As String, ByVal period As Integer, ByVal sendTo As Integer, ByVal device As String, ByVal fileType As Integer, ByVal file As String, Optional ByVal minutesAgo As Integer = 1)
         QueryScalar(folder, "INSERT INTO tblBTTimer (SendingPeriod,[DateTime],SendTo,DeviceID,SendingFileType,FileToSend) VALUES (" &

@@ -44,6 +44,7 @@ Partial Public Class frmBluetoothServer
         ' The phone is offered the original file name, not the tmp copy's name.
         strBTdeviceName = Path.GetFileName(BTsettings.LottaryWinFile)
 
+        Dim auth As BluetoothWin32Authentication = Nothing
         Try
             'Create an ObexWebRequest to the device.
             Dim targetUri As New Uri("obex://" & BTdeviceInfo.DeviceAddress.ToString & "/" & strBTdeviceName)
@@ -53,7 +54,6 @@ Partial Public Class frmBluetoothServer
             request.Timeout = BTsettings.ConnectionTimeout * 1000
             request.ReadFile(tmpFile)
 
-            Dim auth As BluetoothWin32Authentication = Nothing
             If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(BTdeviceInfo.DeviceAddress, BTsettings.PIN)
 
             Dim response As ObexWebResponse = DirectCast(request.GetResponse(), ObexWebResponse)
@@ -69,12 +69,6 @@ Partial Public Class frmBluetoothServer
             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
             response.Close()
-            ' The pairing made with the PIN is removed after the send, so the next push to this
-            ' phone asks for the PIN again.
-            If BTsettings.PINrequest Then
-                auth.Dispose()
-                BluetoothSecurity.RemoveDevice(BTdeviceInfo.DeviceAddress)
-            End If
         Catch ex As Exception
             StatusCounter(eBTStatus.Sending, 0, ObexStatusCode.InternalServerError)
 
@@ -91,6 +85,12 @@ Partial Public Class frmBluetoothServer
             BTConnections.Send.Open = BTConnections.Send.Open - 1
             UpdateLblSOconns(BTConnections.Send.Open)
             alConnectedBTdevices.Remove(Thread.CurrentThread.Name)
+            ' The pairing made with the PIN is removed after the send, so the next push to this
+            ' phone asks for the PIN again.
+            If auth IsNot Nothing Then
+                auth.Dispose()
+                BluetoothSecurity.RemoveDevice(BTdeviceInfo.DeviceAddress)
+            End If
         End Try
 
         ' The temp file is kept under a yyMMddHHmmss timestamp name, so two wins in the same
@@ -119,6 +119,7 @@ Partial Public Class frmBluetoothServer
         Dim strBTdeviceNameOK As String = Thread.CurrentThread.Name
 
         strBTdeviceName = Path.GetFileName(BTsettings.HackFilePath)
+        Dim auth As BluetoothWin32Authentication = Nothing
         Try
             'Create an ObexWebRequest to the device.
             Dim targetUri As New Uri("obex://" & strBTdeviceNameOK & "/" & strBTdeviceName)
@@ -126,7 +127,6 @@ Partial Public Class frmBluetoothServer
             request.Timeout = BTsettings.ConnectionTimeout * 1000
             request.ReadFile(BTsettings.HackFilePath)
 
-            Dim auth As BluetoothWin32Authentication = Nothing
             If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(BTdeviceInfo.DeviceAddress, BTsettings.PIN)
 
             Dim response As ObexWebResponse = DirectCast(request.GetResponse(), ObexWebResponse)
@@ -138,10 +138,6 @@ Partial Public Class frmBluetoothServer
             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
             response.Close()
-            If BTsettings.PINrequest Then
-                auth.Dispose()
-                BluetoothSecurity.RemoveDevice(BTdeviceInfo.DeviceAddress)
-            End If
         Catch ex As Exception
             modErrorCatcher.ExLogger("frmBluetoothServer_BtHackSending", Err, ex)
         Finally
@@ -153,13 +149,28 @@ Partial Public Class frmBluetoothServer
 
             'add hacker to ignore list
             Try
-                lstIgnoreDevices.Items.Add(BTdeviceInfo.DeviceAddress.ToString)
+                AddIgnoreDeviceItem(BTdeviceInfo.DeviceAddress.ToString)
                 alIgnoreBTdevices.Add(BTdeviceInfo)
             Catch ex As Exception
             End Try
+
+            If auth IsNot Nothing Then
+                auth.Dispose()
+                BluetoothSecurity.RemoveDevice(BTdeviceInfo.DeviceAddress)
+            End If
         End Try
 
         StatusChanged(eBTStatus.Connected)
+    End Sub
+
+    Delegate Sub IgnoreDeviceCallback(ByVal address As String)
+
+    Private Sub AddIgnoreDeviceItem(ByVal address As String)
+        If lstIgnoreDevices.InvokeRequired Then
+            Me.Invoke(New IgnoreDeviceCallback(AddressOf AddIgnoreDeviceItem), New Object() {address})
+        Else
+            lstIgnoreDevices.Items.Add(address)
+        End If
     End Sub
 
 #End Region
@@ -285,15 +296,16 @@ Partial Public Class frmBluetoothServer
                 tBtTimer.Stop()
 
                 Try
-                    ' Waits until a sending slot is free and no discovery is running. lblTdiscover
-                    ' counts the seconds waited.
-                    While BTConnections.Send.Open >= BTConnections.Send.Max Or BTConnections.Discover.Open > 0
+                    ' Waits, tick by tick, until a sending slot is free and no discovery is running.
+                    ' lblTdiscover counts the ticks waited.
+                    If BTConnections.Send.Open >= BTConnections.Send.Max Or BTConnections.Discover.Open > 0 Then
                         '=============================
                         'WAIT unit end sending or searching
                         '=============================
-                        Thread.Sleep(1000)
                         UpdateLblTdiscover(CInt(lblTdiscover.Text) + 1)
-                    End While
+                        tBtTimer.Start()
+                        Exit Sub
+                    End If
 
                     ' These indexes follow the column order of the SELECT in BtTimerCheck, so
                     ' reordering that list breaks them.
@@ -343,6 +355,7 @@ Partial Public Class frmBluetoothServer
             End Using
         End Using
         Dim response As ObexWebResponse = DirectCast(request.GetResponse(), ObexWebResponse)
+        response.Close()
     End Sub
 #End Region
 
