@@ -12,7 +12,7 @@ Partial Public Class frmDataImportExport
     ''' file at a time.
     ''' </summary>
     Private Sub ExportAsText()
-        Dim fsoExport As StreamWriter
+        Dim fsoExport As StreamWriter = Nothing
         Dim i, j, k, m, n, o, p, q As Integer
 
 
@@ -216,6 +216,13 @@ Partial Public Class frmDataImportExport
             ' Any exception ends the whole export. Files finished earlier stay on disk, and later
             ' sets are not attempted.
             ErrorLogger("frmDataImportExport_ExportAsText", Err)
+            MsgBox("Export failed! " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
+            If fsoExport IsNot Nothing Then
+                Try
+                    fsoExport.Close()
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 #End Region
