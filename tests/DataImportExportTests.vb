@@ -63,6 +63,12 @@ Public Class DataImportExportTests
             Assert.Equal("", TableRows(folder))
             Import(f, ".txt")
             Assert.Equal(rows.Replace("tblLogos:ReportsLogo|C:\logo.png|89504E470D0A1A0A" & vbLf, ""), TableRows(folder))
+            ' A line break after the last record, as an editor leaves it, ends the import there.
+            File.AppendAllText(DataFile(folder, "saved_DLOG.txt"), vbCrLf)
+            CallPrivate(f, "EmptyData", False, True, False, False, False, False, False, False, False)
+            Dim importing As Task = Task.Run(Sub() CallPrivate(f, "ImportText", DataFile(folder, "saved_DLOG.txt")))
+            Assert.True(importing.Wait(30000))
+            Assert.Equal(1L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTLogD")))
 
             CallPrivate(f, "EmptyData", True, True, True, True, True, True, True, True, False)
             Import(f, ".xml")

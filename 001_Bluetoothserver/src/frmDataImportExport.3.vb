@@ -106,8 +106,10 @@ Partial Public Class frmDataImportExport
                 boolIgnore = CBool(Mid(strDevsData, Z, I - Z))
 
                 ' I = 0 means the final field had no closing "|", so the record is incomplete.
-                ' Leaving the loop here keeps that partial record out of the table.
-                If I = 0 Then Exit Do
+                ' Leaving the loop here keeps that partial record out of the table. An earlier
+                ' field without its "|" starts the search over at position 1, so the record then
+                ' ends no later than the last one did, as the bar's value holds.
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 'UpdateDevices
                 UpdateDevsTXT(strID, strName, CInt(intClass), dtLastSeen, dtLastUsed, boolRemembered, boolAuthenticated, boolConnected, boolIgnore)
@@ -178,7 +180,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strDlogData, strDelimiter, CompareMethod.Text)
                 strRadioName = CStr(Mid(strDlogData, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateLogDTXT(dtDateTime, intStatusID, intDevFound, intDevActive, intDevInactive, strMessage, boolSuccess, strRadioName)
 
@@ -244,7 +246,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strRSLogData, strDelimiter, CompareMethod.Text)
                 strRadioName = CStr(Mid(strRSLogData, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateLogRSTXT(dtDateTime, intStatusID, strDeviceID, strFileName, intFileSize, strMessage, intObexStatus, strRadioName)
 
@@ -299,7 +301,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strTimeData, strDelimiter, CompareMethod.Text)
                 strFileToSend = Mid(strTimeData, Z, I - Z)
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateTimerTXT(intSendingPeriod, dtDateTime, intSendTo, strDeviceID, intSendingFileType, strFileToSend)
 
@@ -370,7 +372,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strRADdata, strDelimiter, CompareMethod.Text)
                 intActionID = CShort(Mid(strRADdata, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateRadioTXT(strRadID, strRadName, intRadClass, intRadFriendlyName, boolRadFirstUse, intMaxDevices, intStatusID, boolSelected, intActionID)
 
@@ -409,7 +411,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strRSSMdata, strDelimiter, CompareMethod.Text)
                 boolVisible = CBool(Mid(strRSSMdata, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateRSSmenuTXT(strLink, strName, boolVisible)
 
@@ -456,7 +458,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strRSSFdata, strDelimiter, CompareMethod.Text)
                 boolReadRssFeeds = CBool(Mid(strRSSFdata, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateRSSfeedsTXT(strLinkRssFeeds, strNameRssFeeds, strReadDate, boolReadRssFeeds)
 
@@ -492,7 +494,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strCODdata, strDelimiter, CompareMethod.Text)
                 strPersonalCodesCode = Mid(strCODdata, Z, I - Z)
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdatePersonalCodesTXT(strPersonalCodesContact, strPersonalCodesCode)
 
@@ -547,7 +549,7 @@ Partial Public Class frmDataImportExport
                 I = InStr(Z, strCMPdata, strDelimiter, CompareMethod.Text)
                 boolSelected = CBool(Mid(strCMPdata, Z, I - Z))
 
-                If I = 0 Then Exit Do
+                If I = 0 Or I <= ProgressBar1.Value Then Exit Do
 
                 UpdateCampaignsTXT(intCampaignID, dapCampaignStart, dapCampaignEnd, intCampaignTarget, strMessage, boolSelected)
 
@@ -557,6 +559,7 @@ Partial Public Class frmDataImportExport
             objTextStream.Close()
         End If
 
+        objTextStream.Close()
     End Sub
     ''' <summary>
     ''' Inserts one device row. It opens and closes the shared connection for this single row, so
