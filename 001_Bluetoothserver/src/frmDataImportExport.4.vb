@@ -256,6 +256,7 @@ Partial Public Class frmDataImportExport
             If chkCampaigns.Checked = True Then dsCampaigns.WriteXml(strAppDataDir + "\" + txtExportFileName.Text + "_CMP.xml")
         Catch
             ErrorLogger("frmDataImportExport_ExportAsXml", Err())
+            MsgBox("Export failed! " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
         End Try
 
         'End progress bar
@@ -279,7 +280,7 @@ Partial Public Class frmDataImportExport
         End With
 
         'Import xml
-        On Error Resume Next
+        On Error GoTo ImportError
         'Import Bluetooth devices xml
         If InStr(strFilePath, "_DEVS.xml", CompareMethod.Text) > 0 Then
             ' ReadXml adds the file's rows to whatever the dataset already holds. The adapter
@@ -344,10 +345,16 @@ Partial Public Class frmDataImportExport
         End If
 
         'End progress bar
+ImportEnd:
         With ProgressBar1
             .Value = 100
             .Visible = False
         End With
+        Exit Sub
+ImportError:
+        ErrorLogger("frmDataImportExport_ImportXml", Err())
+        MsgBox("Import failed! " & Err.Description, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
+        Resume ImportEnd
     End Sub
 
     ''' <summary>
