@@ -157,10 +157,15 @@ Public Class DataImportExportTests
             CallPrivate(f, "chkBackupZIP_Click", f.chkBackupZIP, EventArgs.Empty)
             Assert.True(New clsBT().ZipBackup)
             Assert.Equal("Latest backup: Never done!", f.lblLatestBackup.Text)
-            ' The settings file regedit would write (it can't be had here; see the README).
+            ' regedit can't be had here (see the README): one that writes the exported file's header.
             Dim backup As String = Path.Combine(folder, "Data", "Backup")
-            File.WriteAllText(Path.Combine(backup, "Backup_Settings.reg"), "Windows Registry Editor Version 5.00" & vbCrLf)
+            Dim regedit As String = Path.Combine(folder, "regedit")
+            File.WriteAllText(regedit, "#!/bin/sh" & vbLf & "[ ""$1"" = /E ] && printf 'Windows Registry Editor Version 5.00\r\n' > ""$(printf %s ""$2"" | tr '\\' /)""" & vbLf)
+            Diagnostics.Process.Start("chmod", "+x " & regedit).WaitForExit()
+            Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", folder & ":" & searchPath)
             CallPrivate(f, "btnBackup_Click", f, EventArgs.Empty)
+            Environment.SetEnvironmentVariable("PATH", searchPath)
 
             ' The zip is the only file left in Data\Backup.
             Dim zip As String = New clsBT().ZipBackupLatest.Replace("\", "/")

@@ -184,10 +184,11 @@ Partial Public Class frmDataImportExport
             ' because either may contain spaces.
             strExportCmd = "regedit /E " & Chr(34) & strAppDataDir & "\" & strFileName & ".reg" & Chr(34) & " " & Chr(34) & "HKEY_LOCAL_MACHINE\Software\LansaVik Co\BlueMarket pro" & Chr(34)
 
-            ' Shell returns as soon as regedit has started and does not wait for it, so the file
-            ' may still be being written afterwards. The success message means only that the
-            ' process was launched. An export error inside regedit never reaches this Catch.
-            Shell(strExportCmd, AppWinStyle.Hide)
+            ' Shell waits for regedit to finish. Regedit gives no result code, so the export
+            ' counts as done only if the file exists afterwards; any older copy is removed first.
+            System.IO.File.Delete(strAppDataDir & "\" & strFileName & ".reg")
+            Shell(strExportCmd, AppWinStyle.Hide, True)
+            If Not System.IO.File.Exists(strAppDataDir & "\" & strFileName & ".reg") Then Throw New System.IO.FileNotFoundException("Settings file was not written.", strAppDataDir & "\" & strFileName & ".reg")
 
             If withMsgBox Then MsgBox("Settings exported successfuly!", MsgBoxStyle.Information, "Export data")
 
@@ -210,7 +211,7 @@ Partial Public Class frmDataImportExport
             strImportCmd = "regedit /S " & Chr(34) & strFileName & Chr(34)
 
             Dim Scr2 As Integer
-            ' As with export, Shell does not wait for regedit; Scr2 only receives its process ID.
+            ' Unlike export, Shell here does not wait for regedit; Scr2 only receives its process ID.
             Scr2 = Shell(strImportCmd, AppWinStyle.Hide)
             If withMsgBox Then MsgBox("Settings imported successfuly!", MsgBoxStyle.Information, "Import data")
 
@@ -292,26 +293,28 @@ Partial Public Class frmDataImportExport
                 strZipFilePath = Me.strAppPath & "\Data\" & "Backup\Backup_" & DateTime.Now.ToString("yyMMddHHmmss") & ".zip"
 
                 Dim objZFCreateNew As New ZipFile(strZipFilePath)
+                Try
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_CMP.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_COD.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_DEVS.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_DLOG.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_LOGO.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RAD.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSLOG.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSSF.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSSM.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_TIME.xml", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_Settings.reg", "")
+                    If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ErrorLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ErrorLog.txt", "")
+                    If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ServerLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ServerLog.txt", "")
+                    objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Database.mdb", "")
+                    ' ObtainPhoto names the logo by the extension of its stored path, and writes none without a logo row.
+                    For Each strLogo As String In System.IO.Directory.GetFiles(Me.strAppPath & "\Data\Backup", "ReportsLogo*") : objZFCreateNew.AddFile(strLogo, "") : Next
 
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_CMP.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_COD.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_DEVS.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_DLOG.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_LOGO.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RAD.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSLOG.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSSF.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_RSSM.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_TIME.xml", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Backup_Settings.reg", "")
-                If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ErrorLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ErrorLog.txt", "")
-                If System.IO.File.Exists(Me.strAppPath & "\Data\Backup\ServerLog.txt") Then objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\ServerLog.txt", "")
-                objZFCreateNew.AddFile(Me.strAppPath & "\Data\Backup\Database.mdb", "")
-                ' ObtainPhoto names the logo by the extension of its stored path, and writes none without a logo row.
-                For Each strLogo As String In System.IO.Directory.GetFiles(Me.strAppPath & "\Data\Backup", "ReportsLogo*") : objZFCreateNew.AddFile(strLogo, "") : Next
-
-                objZFCreateNew.Save()
-                objZFCreateNew.Dispose()
+                    objZFCreateNew.Save()
+                Finally
+                    objZFCreateNew.Dispose()
+                End Try
 
                 ' Recorded only after Save has succeeded.
                 BTsettings.ZipBackupLatest = strZipFilePath
@@ -432,7 +435,7 @@ Partial Public Class frmDataImportExport
                 UpdateCampaignsXML()
             End If
 
-            ' Settings are imported after the tables. As with export, regedit runs in the
+            ' Settings are imported after the tables. Unlike export, regedit runs in the
             ' background and its result is not checked.
             If System.IO.File.Exists(Me.strAppDataDir & "\Backup\" & "Backup_Settings.reg") Then ImportSettings(Me.strAppDataDir & "\Backup\" & "Backup_Settings.reg", False)
 
