@@ -42,6 +42,8 @@ Public Class frmDevicesList
         Catch
 
             fReadDatabasePath = strAppPath & "\Database.mdb"
+        Finally
+            If regGetValueN IsNot Nothing Then regGetValueN.Close()
         End Try
 
     End Function
@@ -81,6 +83,7 @@ Public Class frmDevicesList
         Dim itmX As ListViewItem
         Dim i As Integer
 
+        If dsDevs.Tables.Count = 0 Then Exit Sub
         lvwLogDevs.BeginUpdate()
         lvwLogDevs.Items.Clear()
         With pbLog
