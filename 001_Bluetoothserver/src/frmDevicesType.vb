@@ -75,6 +75,11 @@ Public Class frmDevicesType
         Dim lvItem As ListViewItem
         Dim x As Integer
 
+        If dsTypeDevs.Tables.Count = 0 Then
+            lvwDevsType.EndUpdate()
+            Exit Sub
+        End If
+
         With pbLog
             .Value = 0
             .Maximum = dsTypeDevs.Tables(0).Rows.Count
@@ -132,6 +137,7 @@ Public Class frmDevicesType
 
     Private Sub lvwDevsType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwDevsType.SelectedIndexChanged
         On Error Resume Next
+        If lvwDevsType.SelectedItems.Count = 0 Then Exit Sub
         Dim q As Integer = lvwDevsType.SelectedItems(0).Index
         ' Subitem 2 is the type and 3 is the ID, matching the order they were added in
         ' PopulateListViewDevs.
