@@ -96,7 +96,7 @@ Public Class frmIOExplorer
         With OpenDialog1
             .AddExtension = True
             .CheckFileExists = True
-            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
+            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
             ' FilterIndex is 1-based, so 5 selects "All files".
             .FilterIndex = 5
             .InitialDirectory = IO.Directory.GetCurrentDirectory
@@ -146,7 +146,7 @@ Public Class frmIOExplorer
         With OpenDialog1
             .AddExtension = True
             .CheckFileExists = True
-            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
+            .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|All files (*.*)|*.*"
             .FilterIndex = 5
             .InitialDirectory = IO.Directory.GetCurrentDirectory
             .Multiselect = True
@@ -230,36 +230,37 @@ Public Class frmIOExplorer
     Private Sub btnAddPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddPhone.Click
         'Added one phone folder into OUTBOX
         Dim tmpString As String = ""
-        Dim frmType As frmDevicesType = New frmDevicesType()
-        frmType.ShowDialog()
-        Select Case frmType.DialogResult
-            Case Windows.Forms.DialogResult.OK
-                tmpString = frmType.txtDeviceType.Text
-                If tmpString.Length <> 0 Then
-                    ' Under Option Compare Text this comparison ignores case, so typing the root
-                    ' label in any case does nothing.
-                    If tmpString = cboPhonesList.Items.Item(0) Then
-                        Exit Sub
-                    End If
-                    ' Windows accepts "/" here as well as "\", so this checks the same folder that
-                    ' the other handlers reach with "\".
-                    If IO.Directory.Exists(BTsettings.OutboxFolderPath & "/" & tmpString) Then
-                        MsgBox("Folder already exists!", MsgBoxStyle.Information, "Folder add info")
-                        Exit Sub
-                    End If
+        Using frmType As frmDevicesType = New frmDevicesType()
+            frmType.ShowDialog()
+            Select Case frmType.DialogResult
+                Case Windows.Forms.DialogResult.OK
+                    tmpString = frmType.txtDeviceType.Text
+                    If tmpString.Length <> 0 Then
+                        ' Under Option Compare Text this comparison ignores case, so typing the root
+                        ' label in any case does nothing.
+                        If tmpString = cboPhonesList.Items.Item(0) Then
+                            Exit Sub
+                        End If
+                        ' Windows accepts "/" here as well as "\", so this checks the same folder that
+                        ' the other handlers reach with "\".
+                        If IO.Directory.Exists(BTsettings.OutboxFolderPath & "/" & tmpString) Then
+                            MsgBox("Folder already exists!", MsgBoxStyle.Information, "Folder add info")
+                            Exit Sub
+                        End If
 
-                    Try
-                        IO.Directory.CreateDirectory(BTsettings.OutboxFolderPath & "/" & tmpString)
-                    Catch ex As Exception
-                        ErrorLogger("frmIOExplorer_btnAddPhone_Click", Err)
-                    End Try
-                    ReadOutboxFolders()
-                    ' On a DropDownList combo, setting Text selects the matching item and raises
-                    ' SelectedIndexChanged.
-                    cboPhonesList.Text = tmpString
-                    ReadOutboxFiles("\" & cboPhonesList.Text)
-                End If
-        End Select
+                        Try
+                            IO.Directory.CreateDirectory(BTsettings.OutboxFolderPath & "/" & tmpString)
+                        Catch ex As Exception
+                            ErrorLogger("frmIOExplorer_btnAddPhone_Click", Err)
+                        End Try
+                        ReadOutboxFolders()
+                        ' On a DropDownList combo, setting Text selects the matching item and raises
+                        ' SelectedIndexChanged.
+                        cboPhonesList.Text = tmpString
+                        ReadOutboxFiles("\" & cboPhonesList.Text)
+                    End If
+            End Select
+        End Using
     End Sub
 
     Private Sub btnRemovePhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemovePhone.Click
