@@ -43,7 +43,7 @@ Public Class frmLogViewer
         Catch
             ErrorLogger("frmLogViewer_ReadLog", Err)
         Finally
-            sr.Close()
+            If Not sr Is Nothing Then sr.Close()
             ProgressBar1.Visible = False
         End Try
         lstLog.EndUpdate()
@@ -60,7 +60,7 @@ Public Class frmLogViewer
         Catch
             Return 0
         Finally
-            sr.Close()
+            If Not sr Is Nothing Then sr.Close()
         End Try
     End Function
 
@@ -109,6 +109,8 @@ Public Class frmLogViewer
             End If
         Catch
             Return False
+        Finally
+            If Not baseReg Is Nothing AndAlso Not baseReg Is Registry.LocalMachine Then baseReg.Close()
         End Try
     End Function
 
