@@ -427,9 +427,9 @@ Public Class frmLogViewerExtended
                         ' sides.
                         strSelect &= " DateTime LIKE '%" & Format(Today, "dd.MM.yyyy") & "%'"
                     Case 2
-                        ' Month is not zero-padded, so in the third month the pattern is
-                        ' %3.<year>%.
-                        strSelect &= " DateTime LIKE '%" & Month(Today) & "." & Year(Today) & "%'"
+                        ' Month is zero-padded, so in the third month the pattern is
+                        ' %.03.<year>%.
+                        strSelect &= " DateTime LIKE '%." & Format(Today, "MM.yyyy") & "%'"
                     Case 3
                         strSelect &= " DateTime LIKE '%." & Year(Today) & "%'"
                     Case 4
@@ -479,7 +479,7 @@ Public Class frmLogViewerExtended
                     Case 1
                         strSelect &= " tblBTLogRS.[DateTime] LIKE '%" & Format(Today, "dd.MM.yyyy") & "%'"
                     Case 2
-                        strSelect &= " tblBTLogRS.[DateTime] LIKE '%" & Month(Today) & "." & Year(Today) & "%'"
+                        strSelect &= " tblBTLogRS.[DateTime] LIKE '%." & Format(Today, "MM.yyyy") & "%'"
                     Case 3
                         strSelect &= " tblBTLogRS.[DateTime] LIKE '%." & Year(Today) & "%'"
                     Case 4
@@ -636,11 +636,11 @@ Public Class frmLogViewerExtended
                     ' this Today pattern matches only at the start of the text.
                     recSelect = "CStr({tblBTLogD.DateTime}) LIKE '" & Format(Today, "dd.MM.yyyy") & "*'"
                 Case 2
-                    recSelect = "CStr({tblBTLogD.DateTime}) LIKE '*" & Month(Today) & "." & Year(Today) & "*'"
+                    recSelect = "CStr({tblBTLogD.DateTime}) LIKE '*." & Format(Today, "MM.yyyy") & "*'"
                 Case 3
                     recSelect = "CStr({tblBTLogD.DateTime}) LIKE '*." & Year(Today) & "*'"
                 Case 4
-                    recSelect = "({tblBTLogD.DateTime} >= CDATE('" & dtpFrom.Value.Date & "')) AND ({tblBTLogD.DateTime} <= CDATE('" & dtpTo.Value.Date & "'))"
+                    recSelect = "({tblBTLogD.DateTime} >= CDATE('" & dtpFrom.Value.Date & "')) AND ({tblBTLogD.DateTime} < CDATE('" & dtpTo.Value.Date.AddDays(1) & "'))"
                 Case Else
             End Select
 
@@ -746,11 +746,11 @@ Public Class frmLogViewerExtended
                 Case 1
                     recSelect = "CStr({tblBTLogRS.DateTime}) LIKE '" & Format(Today, "dd.MM.yyyy") & "*'"
                 Case 2
-                    recSelect = "CStr({tblBTLogRS.DateTime}) LIKE '*" & Month(Today) & "." & Year(Today) & "*'"
+                    recSelect = "CStr({tblBTLogRS.DateTime}) LIKE '*." & Format(Today, "MM.yyyy") & "*'"
                 Case 3
                     recSelect = "CStr({tblBTLogRS.DateTime}) LIKE '*." & Year(Today) & "*'"
                 Case 4
-                    recSelect = "({tblBTLogRS.DateTime} >= CDATE('" & dtpFromRS.Value.Date & "')) AND ({tblBTLogRS.DateTime} <= CDATE('" & dtpToRS.Value.Date & "'))"
+                    recSelect = "({tblBTLogRS.DateTime} >= CDATE('" & dtpFromRS.Value.Date & "')) AND ({tblBTLogRS.DateTime} < CDATE('" & dtpToRS.Value.Date.AddDays(1) & "'))"
                 Case Else
             End Select
         End If
