@@ -34,6 +34,8 @@ Public Class frmPersonalCodes
             End If
         Catch
             strTitleMain = "BlueMarket Reports"
+        Finally
+            If OutgoingRegKey IsNot Nothing AndAlso OutgoingRegKey IsNot Registry.LocalMachine Then OutgoingRegKey.Close()
         End Try
         Dim IncomingRegKey As RegistryKey = Registry.LocalMachine
         Dim objStrIn As Object
@@ -47,6 +49,8 @@ Public Class frmPersonalCodes
             End If
         Catch
             strTitlePersonalCodes = "(Personal codes)"
+        Finally
+            If IncomingRegKey IsNot Nothing AndAlso IncomingRegKey IsNot Registry.LocalMachine Then IncomingRegKey.Close()
         End Try
     End Sub
 
@@ -67,6 +71,8 @@ Public Class frmPersonalCodes
             End If
         Catch
             RetVal = strAppPath & "\Database.mdb"
+        Finally
+            If SettingsRegKey IsNot Nothing AndAlso SettingsRegKey IsNot Registry.LocalMachine Then SettingsRegKey.Close()
         End Try
         Return RetVal
     End Function
@@ -88,6 +94,8 @@ Public Class frmPersonalCodes
             End If
         Catch
             RetVal = strAppPath & "\Outbox"
+        Finally
+            If SettingsRegKey IsNot Nothing AndAlso SettingsRegKey IsNot Registry.LocalMachine Then SettingsRegKey.Close()
         End Try
         Return RetVal
     End Function
