@@ -70,9 +70,13 @@ Public Class frmRSSExplorer
     Private Sub WritteRegMenuName()
         Dim key As Microsoft.Win32.RegistryKey
         ' CreateSubKey opens the key with write access or creates it if absent. Writing under
-        ' HKEY_LOCAL_MACHINE needs rights to that key, and nothing here catches a failure.
-        key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Server")
-        key.SetValue("RSS menu name", Me.txtMenuName.Text)
+        ' HKEY_LOCAL_MACHINE needs rights to that key; a failure is logged and the name is not saved.
+        Try
+            key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Server")
+            key.SetValue("RSS menu name", Me.txtMenuName.Text)
+        Catch
+            ErrorLogger("frmRSSExplorer_WritteRegMenuName", Err())
+        End Try
 
     End Sub
     '=================================================================================
@@ -421,6 +425,7 @@ Public Class frmRSSExplorer
         ' Read from the new, still empty document, so a feed that fails to load shows nothing of the one before.
         nodeRss = rssDoc : nodeChannel = rssDoc
         rssDoc.Load(rssReader)
+        rssReader.Close()
 
         Dim n, i As Integer
         For i = 0 To rssDoc.ChildNodes.Count - 1
@@ -649,8 +654,12 @@ Public Class frmRSSExplorer
                     ' Items are matched by title, case-insensitively. When two items share a
                     ' title, the first one's description is shown. nodeChannel is the channel of
                     ' the feed loaded last.
-                    If nodeItem.Item("title").InnerText = Me.lvwNews.SelectedItems(0).Text Then
-                        txtContent.Text = StripHTML(nodeItem.Item("description").InnerText)
+                    If nodeItem.Item("title") IsNot Nothing AndAlso nodeItem.Item("title").InnerText = Me.lvwNews.SelectedItems(0).Text Then
+                        If nodeItem.Item("description") IsNot Nothing Then
+                            txtContent.Text = StripHTML(nodeItem.Item("description").InnerText)
+                        Else
+                            txtContent.Text = ""
+                        End If
                         Exit For
                     End If
                 End If
@@ -675,12 +684,12 @@ Public Class frmRSSExplorer
             ' Remove HTML Development formatting
             ' Replace line breaks with space
             ' because browsers inserts space
-            result = source.Replace("\r", " ")
+            result = source.Replace(vbCr, " ")
             ' Replace line breaks with space
             ' because browsers inserts space
-            result = result.Replace("\n", " ")
+            result = result.Replace(vbLf, " ")
             ' Remove step-formatting
-            result = result.Replace("\t", String.Empty)
+            result = result.Replace(vbTab, String.Empty)
             ' Remove repeating speces becuase browsers ignore them
             result = System.Text.RegularExpressions. _
               Regex.Replace(result, _
@@ -799,10 +808,10 @@ Public Class frmRSSExplorer
                        "&frasl;", "/", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             result = System.Text.RegularExpressions. _
               Regex.Replace(result, _
-                       "<", "<", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                       "&lt;", "<", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             result = System.Text.RegularExpressions. _
               Regex.Replace(result, _
-                       ">", ">", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                       "&gt;", ">", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             result = System.Text.RegularExpressions. _
               Regex.Replace(result, _
                        "&copy;", "(c)", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
@@ -819,7 +828,7 @@ Public Class frmRSSExplorer
                        "&(.{2,6});", String.Empty, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
             ' make line breaking consistent
-            result = result.Replace("\n", " ")
+            result = result.Replace(vbLf, " ")
 
             ' Remove extra line breaks and tabs:
             ' Prepare first to remove any whitespaces inbetween
