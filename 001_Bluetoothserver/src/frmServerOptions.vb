@@ -19,7 +19,7 @@ Public Class frmServerOptions
             .CheckFileExists = True
             .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                         "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                        "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                        "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                         "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                         "All files (*.*)|*.*"
             .FilterIndex = 5
@@ -290,7 +290,7 @@ Public Class frmServerOptions
     End Sub
     Private Sub chkFilesOrdering_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFilesOrdering.CheckedChanged
         chkSendRSSfeed.Enabled = chkFilesOrdering.Checked
-        Me.nudRSSfeedTimer.Enabled = chkFilesOrdering.Checked
+        Me.nudRSSfeedTimer.Enabled = chkFilesOrdering.Checked And Me.chkSendRSSfeed.Checked
         chkPersonalSending.Enabled = chkFilesOrdering.Checked
         ' Checking ordering with receive at 0 forces one receive connection. Unchecking it also
         ' disables RSS and personal sending, which only work through ordering.
@@ -324,7 +324,7 @@ Public Class frmServerOptions
             If Me.chkWatermarked.Checked = False Then
                 .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                               "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                              "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                              "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                               "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                               "All files (*.*)|*.*"
             Else
@@ -358,6 +358,7 @@ Public Class frmServerOptions
         Me.nudLottaryDiscNo.Enabled = Me.chkLottaryTicket.Checked
         Me.txtLottaryWinFile.Enabled = Me.chkLottaryTicket.Checked
         Me.btnLottaryWinFile.Enabled = Me.chkLottaryTicket.Checked
+        Me.chkWatermarked.Enabled = Me.chkLottaryTicket.Checked
         If Me.chkFilesOrdering.Checked = True And nudConnReceive.Value = 0 Then nudConnReceive.Value = 1
         chkSendRSSfeed.Enabled = chkFilesOrdering.Checked
         chkPersonalSending.Enabled = chkFilesOrdering.Checked
