@@ -56,6 +56,7 @@ Public Class frmTimer
         ' CreateSubKey opens the key if it exists, so repeated writes are fine.
         regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\LansaVik Co\BlueMarket pro\Timer")
         regKey.SetValue("Enabled", chkEnabled.Checked)
+        regKey.Close()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -223,12 +224,13 @@ Public Class frmTimer
             sqlConn.Open()
             Dim tmpCmd As New OleDb.OleDbCommand("DELETE FROM tblBTTimer " & _
                                                  " WHERE (SendingPeriod = " & cboSendingPeriod.SelectedIndex & _
-                                                 ") AND (CDbl([DateTime]) = '" & dtpDateTime.Value.ToOADate & _
-                                                 "') AND (SendTo = " & cboSendTo.SelectedIndex & _
+                                                 ") AND ([DateTime] = ?" & _
+                                                 ") AND (SendTo = " & cboSendTo.SelectedIndex & _
                                                  ") AND (DeviceID = ?" & _
                                                  ") AND (SendingFileType = " & cboFileToSend.SelectedIndex & _
                                                  ") AND (FileToSend = ?)", sqlConn)
             tmpCmd.CommandType = CommandType.Text
+            tmpCmd.Parameters.AddWithValue("@DateTime", dtpDateTime.Value)
             tmpCmd.Parameters.AddWithValue("@DeviceID", txtDeviceID.Text)
             tmpCmd.Parameters.AddWithValue("@FileToSend", txtFileToSend.Text)
             tmpCmd.ExecuteNonQuery()
@@ -263,7 +265,7 @@ Public Class frmTimer
             .CheckFileExists = True
             .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                       "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                      "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                      "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                       "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                       "All files (*.*)|*.*"
             ' FilterIndex is one-based, so 5 selects "All files".

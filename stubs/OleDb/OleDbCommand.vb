@@ -14,10 +14,8 @@
 '   DATEVALUE(x)                -> the date's midnight in stored form
 '   [DateTime] LIKE '...'       -> the date as "dd.MM.yyyy HH:mm:ss" LIKE '...' (the log viewer's
 '                                  day/month/year filters are written for that form)
-'   CDbl(x) = '<OADate>'        -> x = '<that date in stored form>'
 ' and a string literal that is exactly a date in the current culture (CStr of a Date) is rewritten
 ' in stored form. Brackets, COUNT (x), LEFT OUTER JOIN and ? need no change.
-Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -75,9 +73,6 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Shared Function Translate(ByVal sql As String) As String
-            sql = Regex.Replace(sql, "\bCDbl\s*\(([^()]*)\)\s*=\s*'([^']*)'", _
-                Function(m) m.Groups(1).Value & " = '" & OleDbParameter.DateText(Date.FromOADate(Double.Parse(m.Groups(2).Value, CultureInfo.CurrentCulture))) & "'", _
-                RegexOptions.IgnoreCase)
             Return Regex.Replace(sql, "'[^']*'|[^']+", AddressOf TranslatePart)
         End Function
 
