@@ -29,7 +29,11 @@ Public Class frmRecoveryMonitor
     Private Sub WritteAutoRecoveryLevel(ByVal level As Int16)
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\LansaVik Co\BlueMarket pro\Settings")
-        regKey.SetValue("Recovery Monitor Level", level)
+        Try
+            regKey.SetValue("Recovery Monitor Level", level)
+        Finally
+            regKey.Close()
+        End Try
     End Sub
 #End Region
 
@@ -109,7 +113,7 @@ Public Class frmRecoveryMonitor
         Try
             ' A failure reading the counter or refreshing the process is taken to mean the
             ' application is gone, so it is started again and this tick is skipped.
-            bCPUusgVal = CType(pCPUusg.NextValue(), Byte)
+            bCPUusgVal = CType(Math.Min(pCPUusg.NextValue(), CSng(Byte.MaxValue)), Byte)
             pMemUsg.Refresh()
         Catch ex As Exception
             Try
@@ -133,11 +137,14 @@ Public Class frmRecoveryMonitor
                     iNoOfTries = 0
                     ' The recovery flag is written before Kill, so it is recorded even if Kill or
                     ' the restart throws.
-                    WritteAutoRecovered(True)
+                    Try
+                        WritteAutoRecovered(True)
+                    Catch
+                    End Try
                     pMemUsg.Kill()
-                    Shell(Application.StartupPath & "\BlueMarket pro.exe", AppWinStyle.NormalFocus)
+                    Dim iNewId As Integer = Shell(Application.StartupPath & "\BlueMarket pro.exe", AppWinStyle.NormalFocus)
                     pPro = Process.GetProcessesByName("BlueMarket pro")
-                    pMemUsg = pPro(0)
+                    pMemUsg = Process.GetProcessById(iNewId)
                 Else
                     ' Below the limit, the count is kept and execution goes on to the screen
                     ' update.
@@ -165,8 +172,11 @@ Public Class frmRecoveryMonitor
     Private Sub WritteAutoRecovered(ByVal recovered As Boolean)
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\QuavoVel\BlueMarket pro\Settings")
-        regKey.SetValue("Recovered", recovered)
-        regKey.Flush()
+        Try
+            regKey.SetValue("Recovered", recovered)
+        Finally
+            regKey.Close()
+        End Try
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
