@@ -264,7 +264,7 @@ Public Class frmCampaignManager
             .CheckFileExists = True
             .Filter = "Phone Files (*.VCF;*.VCS;*.VMG;*.AMR;*.3GP)|*.VCF;*.VCS;*.VMG;*.AMR;*.3GP|" & _
                       "Video Files (*.MPG;*.AVI;*.3GP)|*.MPG;*.AVI;*.3GP|" & _
-                      "Audio Files (*.MP3;*.MID;.WAV)|*.MP3;*.MID;.WAV|" & _
+                      "Audio Files (*.MP3;*.MID;*.WAV)|*.MP3;*.MID;*.WAV|" & _
                       "Image Files (*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF|" & _
                       "All files (*.*)|*.*"
             ' FilterIndex is one-based, so 5 selects "All files".
