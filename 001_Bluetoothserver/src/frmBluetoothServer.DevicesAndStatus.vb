@@ -76,9 +76,7 @@ Partial Public Class frmBluetoothServer
     Catch x As Exception
       AddToList("Error in devices discover!", ObexStatusCode.NoContent)
       AddToLog(eBTStatus.Searching, "Error in devices discover!")
-      Dim intFound As Integer = 0
-      If bdi IsNot Nothing Then intFound = bdi.Length
-      AddBTLogD(2, intFound, alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
+      AddBTLogD(2, If(bdi Is Nothing, 0, bdi.Length), alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
                 "client discover button click")
       StatusChanged(eBTStatus.Connected)
       modErrorCatcher.ErrorLogger("frmBluetoothServer_btnDiscover_Click", Err)
