@@ -103,7 +103,7 @@ Partial Public Class frmBluetoothServer
                         thrSendHack.Start()
                         BTConnections.Send.Open += 1
                         UpdateLblSOconns(BTConnections.Send.Open)
-                        alConnectedBTdevices.Add(DirectCast(cbDevices.Items(tmpdev), BluetoothDeviceInfo).DeviceAddress.ToString)
+                        alConnectedBTdevices.Add(thrSendHack.Name)
                     End If
                 End If
                 If BTsettings.LottaryTicketActive Then
