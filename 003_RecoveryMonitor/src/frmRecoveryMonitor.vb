@@ -113,7 +113,7 @@ Public Class frmRecoveryMonitor
         Try
             ' A failure reading the counter or refreshing the process is taken to mean the
             ' application is gone, so it is started again and this tick is skipped.
-            bCPUusgVal = CType(Math.Min(pCPUusg.NextValue(), CSng(Byte.MaxValue)), Byte)
+            bCPUusgVal = CType(Math.Min(pCPUusg.NextValue(), Byte.MaxValue), Byte)
             pMemUsg.Refresh()
         Catch ex As Exception
             Try
