@@ -227,11 +227,11 @@ Partial Public Class frmBluetoothServer
             cbDevices.DataSource = bdi
             AddToList("Done, " & CStr(bdi.Length) & " Devices found.", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Devices found.: ", CStr(bdi.Length))
-            AddBTLogD(2, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, "client discover menu click")
+            AddBTLogD(eBTStatus.Searching, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, "client discover menu click")
         Catch ex As Exception
             AddToList("Error in devices discover!", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Searching, "Error in devices discover!", "")
-            AddBTLogD(2, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, "client discover menu click error")
+            AddBTLogD(eBTStatus.Searching, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, "client discover menu click error")
             ErrorLogger("frmBluetoothServer_mnuBtDeviceDiscover_Click", Err)
         Finally
             BTConnections.Discover.Open = CShort(BTConnections.Discover.Open - 1)

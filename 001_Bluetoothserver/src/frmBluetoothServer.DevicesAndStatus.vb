@@ -70,13 +70,13 @@ Partial Public Class frmBluetoothServer
       cbDevices.DataSource = bdi
       AddToList("Done, " & bdi.Length & " Devices found.", ObexStatusCode.NoContent)
       AddToLog(eBTStatus.Searching, "Devices found.: ", bdi.Length)
-      AddBTLogD(2, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, _
+      AddBTLogD(eBTStatus.Searching, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, _
                 "client discover button click")
       StatusChanged(eBTStatus.Connected)
     Catch x As Exception
       AddToList("Error in devices discover!", ObexStatusCode.NoContent)
       AddToLog(eBTStatus.Searching, "Error in devices discover!")
-      AddBTLogD(2, If(bdi Is Nothing, 0, bdi.Length), alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
+      AddBTLogD(eBTStatus.Searching, If(bdi Is Nothing, 0, bdi.Length), alActiveBTdevices.Count, alNotActiveBTdevices.Count, False, _
                 "client discover button click")
       StatusChanged(eBTStatus.Connected)
       modErrorCatcher.ErrorLogger("frmBluetoothServer_btnDiscover_Click", Err)

@@ -162,7 +162,7 @@ Partial Public Class frmBluetoothServer
                 RefreshDevicesArray()
                 AddToList("Done, " & bdi.Length & " Devices found. Total: " & iDevicesDiscoveredTotal, 36)
                 AddToLog(eBTStatus.Searching, "Devices found.: ", bdi.Length & "  Total: " & iDevicesDiscoveredTotal)
-                AddBTLogD(2, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, "server")
+                AddBTLogD(eBTStatus.Searching, bdi.Length, alActiveBTdevices.Count, alNotActiveBTdevices.Count, True, "server")
                 StatusChanged(eBTStatus.Connected)
 
                 'mark all devices as not active
@@ -233,7 +233,7 @@ LoopAround:
             Catch ex As Exception
                 AddToList("Error in devices discover!", 36)
                 AddToLog(eBTStatus.Searching, "Error in devices discover!", "")
-                AddBTLogD(2, 0, 0, 0, False, "server")
+                AddBTLogD(eBTStatus.Searching, 0, 0, 0, False, "server")
                 StatusChanged(eBTStatus.Connected)
                 ExLogger("frmBluetoothServer_BtDeviceDiscover", Err, ex)
             Finally
@@ -458,7 +458,7 @@ LoopAround:
                 Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                 AddToList("Sending to... Name:" & di.DeviceName.ToString & " - Address:" & di.DeviceAddress.ToString & " - File:" & sFileName, response.StatusCode)
                 AddToLog(eBTStatus.Sending, di.DeviceAddress.ToString, sFileName & " = " & response.StatusCode.ToString)
-                AddBTLogRS(4, di.DeviceAddress.ToString, sFileName, request.ContentLength, response.StatusCode, "client")
+                AddBTLogRS(eBTStatus.Sending, di.DeviceAddress.ToString, sFileName, request.ContentLength, response.StatusCode, "client")
                 StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
                 response.Close()
@@ -475,7 +475,7 @@ LoopAround:
                 AddToList("Error sending.", 36)
                 AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
                 If bdi IsNot Nothing Then
-                    AddBTLogRS(4, di.DeviceAddress.ToString, sFileName, 0, ObexStatusCode.BadRequest, "client error sending")
+                    AddBTLogRS(eBTStatus.Sending, di.DeviceAddress.ToString, sFileName, 0, ObexStatusCode.BadRequest, "client error sending")
                 End If
                 If AllowedDevice IsNot Nothing Then AllowedDevice.Dispose()
                 ExLogger("frmBluetoothServer_BTsending", Err, ex)

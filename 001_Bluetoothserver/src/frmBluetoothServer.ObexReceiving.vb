@@ -55,7 +55,7 @@ Partial Public Class frmBluetoothServer
                 rq.WriteFile(BTsettings.InboxFolderPath & "\" & sName)
                 AddToList("Received from: " & rep.Address.ToString & " - Name:" & sName & " - Length:" & rq.ContentLength64 & " - Type:" & rq.ContentType, Bluetooth.Net.ObexStatusCode.NoContent)
                 AddToLog(eBTStatus.Receiving, rep.Address.ToString, sName & " = " & Bluetooth.Net.ObexStatusCode.Ok.ToString)
-                AddBTLogRS(3, rep.Address.ToString, sName, rq.ContentLength64, ObexStatusCode.Accepted, "receiving")
+                AddBTLogRS(eBTStatus.Receiving, rep.Address.ToString, sName, rq.ContentLength64, ObexStatusCode.Accepted, "receiving")
 
                 If rq.InputStream.CanRead And (BTsettings.OrderingFilesActive Or BTsettings.ChatActive Or BTsettings.PPCActive) Then
 
@@ -201,7 +201,7 @@ Partial Public Class frmBluetoothServer
                                     Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                     AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & sFindFile, responseOB.StatusCode)
                                     AddToLog(eBTStatus.Sending, rep.Address.ToString, sFindFile & " = " & responseOB.StatusCode.ToString)
-                                    AddBTLogRS(4, rep.Address.ToString, sFindFile, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
+                                    AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, sFindFile, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
                                     StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                     responseOB.Close()
                                     If BTsettings.PINrequest Then
@@ -232,7 +232,7 @@ Partial Public Class frmBluetoothServer
                                         Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                         AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & Path.GetFileName(sKeyword.GetValue(intI)), responseOB.StatusCode)
                                         AddToLog(eBTStatus.Sending, rep.Address.ToString, Path.GetFileName(sKeyword.GetValue(intI)) & " = " & responseOB.StatusCode.ToString)
-                                        AddBTLogRS(4, rep.Address.ToString, Path.GetFileName(sKeyword.GetValue(intI)), requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
+                                        AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, Path.GetFileName(sKeyword.GetValue(intI)), requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
                                         StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                         responseOB.Close()
                                         If BTsettings.PINrequest Then
@@ -774,7 +774,7 @@ Partial Public Class frmBluetoothServer
                             Dim responseOB As ObexWebResponse = requestOB.GetResponse
                             AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & Path.GetFileName(strTempF), responseOB.StatusCode)
                             AddToLog(eBTStatus.Sending, rep.Address.ToString, Path.GetFileName(strTempF) & " = " & responseOB.StatusCode.ToString)
-                            AddBTLogRS(4, rep.Address.ToString, Path.GetFileName(strTempF), requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
+                            AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, Path.GetFileName(strTempF), requestOB.ContentLength, responseOB.StatusCode, "receiving/sending")
                             StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                             responseOB.Close()
                             If BTsettings.PINrequest Then
@@ -838,7 +838,7 @@ Partial Public Class frmBluetoothServer
                             End If
                             AddToList("Sending to... Name:" & dev.DeviceName.ToString & " - Address:" & dev.DeviceAddress.ToString & " - File:" & Path.GetFileName(strPersonalFile), responseOB.StatusCode)
                             AddToLog(eBTStatus.Sending, dev.DeviceAddress.ToString, Path.GetFileName(strPersonalFile) & " = " & responseOB.StatusCode.ToString)
-                            AddBTLogRS(4, dev.DeviceAddress.ToString, Path.GetFileName(strPersonalFile), requestOB.ContentLength, responseOB.StatusCode, "personal file")
+                            AddBTLogRS(eBTStatus.Sending, dev.DeviceAddress.ToString, Path.GetFileName(strPersonalFile), requestOB.ContentLength, responseOB.StatusCode, "personal file")
                             StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                             responseOB.Close()
                             If BTsettings.PINrequest Then
@@ -875,7 +875,7 @@ Partial Public Class frmBluetoothServer
                                 Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                 AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadFileList.txt", responseOB.StatusCode)
                                 AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadFileList.txt" & " = " & responseOB.StatusCode.ToString)
-                                AddBTLogRS(4, rep.Address.ToString, "ReadFileList.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, "ReadFileList.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                 StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                 responseOB.Close()
                                 If BTsettings.PINrequest Then
@@ -904,7 +904,7 @@ Partial Public Class frmBluetoothServer
                                     Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                     AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & strDeliv, responseOB.StatusCode)
                                     AddToLog(eBTStatus.Sending, rep.Address.ToString, strDeliv & " = " & responseOB.StatusCode.ToString)
-                                    AddBTLogRS(4, rep.Address.ToString, strDeliv, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                    AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, strDeliv, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                     StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                     responseOB.Close()
                                     If BTsettings.PINrequest Then
@@ -1078,7 +1078,7 @@ Partial Public Class frmBluetoothServer
                                         Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                         AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & strDlSpc, responseOB.StatusCode)
                                         AddToLog(eBTStatus.Sending, rep.Address.ToString, strDlSpc & " = " & responseOB.StatusCode.ToString)
-                                        AddBTLogRS(4, rep.Address.ToString, strDlSpc, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                        AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, strDlSpc, requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                         StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                         responseOB.Close()
                                         If BTsettings.PINrequest Then
@@ -1123,7 +1123,7 @@ Partial Public Class frmBluetoothServer
                                 Dim responseOB As ObexWebResponse = requestOB.GetResponse
                                 AddToList("Sending to... Name:" & rep.Address.ToString & " - Address:" & rep.Address.ToString & " - File:" & "ReadSettings.txt", responseOB.StatusCode)
                                 AddToLog(eBTStatus.Sending, rep.Address.ToString, "ReadSettings.txt" & " = " & responseOB.StatusCode.ToString)
-                                AddBTLogRS(4, rep.Address.ToString, "ReadSettings.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
+                                AddBTLogRS(eBTStatus.Sending, rep.Address.ToString, "ReadSettings.txt", requestOB.ContentLength, responseOB.StatusCode, "receiving/sending PPC")
                                 StatusCounter(eBTStatus.Sending, requestOB.ContentLength, responseOB.StatusCode)
                                 responseOB.Close()
                                 If BTsettings.PINrequest Then
@@ -1144,7 +1144,7 @@ Partial Public Class frmBluetoothServer
                     StatusCounter(eBTStatus.Receiving, 0, Bluetooth.Net.ObexStatusCode.InternalServerError)
                     AddToList("Error in receiving object!", Bluetooth.Net.ObexStatusCode.NoContent)
                     AddToLog(eBTStatus.Receiving, Bluetooth.Net.ObexStatusCode.RequestTimeout.ToString)
-                    AddBTLogRS(3, "xxx", "xxx", 0, Bluetooth.Net.ObexStatusCode.BadRequest, "receiving error")
+                    AddBTLogRS(eBTStatus.Receiving, "xxx", "xxx", 0, Bluetooth.Net.ObexStatusCode.BadRequest, "receiving error")
                     ExLogger("frmBluetoothServer_BtObexReceiving", Err, myEx)
                 End If
 

@@ -84,7 +84,7 @@ Partial Public Class frmBluetoothServer
 
             AddToLog(eBTStatus.Sending, bdi(cbDevices.SelectedIndex).DeviceAddress.ToString, _
                      Path.GetFileName(Thread.CurrentThread.Name) & " = " & ow.StatusCode.ToString)
-            AddBTLogRS(4, bdi(cbDevices.SelectedIndex).DeviceAddress.ToString, _
+            AddBTLogRS(eBTStatus.Sending, bdi(cbDevices.SelectedIndex).DeviceAddress.ToString, _
                        (Path.GetFileName(Thread.CurrentThread.Name)), _
                        requestProgress.ContentLength, ow.StatusCode, "client")
             StatusCounter(eBTStatus.Sending, requestProgress.ContentLength, ow.StatusCode)
@@ -103,7 +103,7 @@ Partial Public Class frmBluetoothServer
             AddToList("Error sending.", Bluetooth.Net.ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
             If Not bdi Is Nothing Then
-                AddBTLogRS(4, bdi(cbDevices.SelectedIndex).DeviceAddress.ToString, _
+                AddBTLogRS(eBTStatus.Sending, bdi(cbDevices.SelectedIndex).DeviceAddress.ToString, _
                            (Path.GetFileName(Thread.CurrentThread.Name)), _
                            0, ObexStatusCode.BadRequest, "client error sending")
             End If

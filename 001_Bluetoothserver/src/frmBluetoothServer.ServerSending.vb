@@ -152,18 +152,18 @@ Partial Public Class frmBluetoothServer
                                     iF_Res = 0
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(BTsettings.WelcomeFile), ObexStatusCode.OK Or ObexStatusCode.Final)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile) & " = OK, Final")
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server single file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server single file")
                                     StatusCounter(eBTStatus.Sending, req_singleFile.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final)
                                 Else
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(BTsettings.WelcomeFile), resp_singleFileFiase.StatusCode)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile) & " = " & resp_singleFileFiase.StatusCode.ToString)
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, resp_singleFileFiase.StatusCode, "server single file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, resp_singleFileFiase.StatusCode, "server single file")
                                     StatusCounter(eBTStatus.Sending, req_singleFile.ContentLength, resp_singleFileFiase.StatusCode)
                                 End If
                             Else
                                 AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(BTsettings.WelcomeFile), resp_singleFileFiase.StatusCode)
                                 AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile) & " = " & resp_singleFileFiase.StatusCode.ToString)
-                                AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, resp_singleFileFiase.StatusCode, "server single file")
+                                AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singleFile.ContentLength, resp_singleFileFiase.StatusCode, "server single file")
                                 StatusCounter(eBTStatus.Sending, req_singleFile.ContentLength, resp_singleFileFiase.StatusCode)
                             End If
                         End If
@@ -198,7 +198,7 @@ Partial Public Class frmBluetoothServer
                             ' is done per file.
                             AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & temp.Name, resp_mutliFile.StatusCode)
                             AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, temp.Name & " = " & resp_mutliFile.StatusCode.ToString)
-                            AddBTLogRS(4, btdiddy.DeviceAddress.ToString, temp.Name, req_multiFile.ContentLength, resp_mutliFile.StatusCode, "server multi file")
+                            AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, temp.Name, req_multiFile.ContentLength, resp_mutliFile.StatusCode, "server multi file")
                             StatusCounter(eBTStatus.Sending, req_multiFile.ContentLength, resp_mutliFile.StatusCode)
 
                             resp_mutliFile.Close()
@@ -287,18 +287,18 @@ Partial Public Class frmBluetoothServer
                                     iF_Res = 0
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), ObexStatusCode.OK Or ObexStatusCode.Final)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " =  = OK, Final")
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server random file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server random file")
                                     StatusCounter(eBTStatus.Sending, req_random.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final)
                                 Else
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_random.StatusCode)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_random.StatusCode.ToString)
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, resp_random.StatusCode, "server random file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, resp_random.StatusCode, "server random file")
                                     StatusCounter(eBTStatus.Sending, req_random.ContentLength, resp_random.StatusCode)
                                 End If
                             Else
                                 AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_random.StatusCode)
                                 AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_random.StatusCode.ToString)
-                                AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, resp_random.StatusCode, "server random file")
+                                AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_random.ContentLength, resp_random.StatusCode, "server random file")
                                 StatusCounter(eBTStatus.Sending, req_random.ContentLength, resp_random.StatusCode)
                             End If
                         End If
@@ -328,7 +328,7 @@ Partial Public Class frmBluetoothServer
                     ' response drives the accept and refusal bookkeeping below.
                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(BTsettings.WelcomeFile), resp_singlerandom1.StatusCode)
                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile) & " = " & resp_singlerandom1.StatusCode.ToString)
-                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singlerandom1.ContentLength, resp_singlerandom1.StatusCode, "server singlerandom file")
+                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(BTsettings.WelcomeFile), req_singlerandom1.ContentLength, resp_singlerandom1.StatusCode, "server singlerandom file")
                     StatusCounter(eBTStatus.Sending, req_singlerandom1.ContentLength, resp_singlerandom1.StatusCode)
 
                     ' Same empty-folder fallback and index range as the Random case.
@@ -391,18 +391,18 @@ Partial Public Class frmBluetoothServer
                                     iF_Res = 0
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), ObexStatusCode.OK Or ObexStatusCode.Final)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " =  = OK, Final")
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server singlerandom file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server singlerandom file")
                                     StatusCounter(eBTStatus.Sending, req_singlerandom2.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final)
                                 Else
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_singlerandom2.StatusCode)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_singlerandom2.StatusCode.ToString)
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode, "server singlerandom file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode, "server singlerandom file")
                                     StatusCounter(eBTStatus.Sending, req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode)
                                 End If
                             Else
                                 AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_singlerandom2.StatusCode)
                                 AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_singlerandom2.StatusCode.ToString)
-                                AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode, "server singlerandom file")
+                                AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode, "server singlerandom file")
                                 StatusCounter(eBTStatus.Sending, req_singlerandom2.ContentLength, resp_singlerandom2.StatusCode)
                             End If
                         End If
@@ -547,18 +547,18 @@ Partial Public Class frmBluetoothServer
                                     iF_Res = 0
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), ObexStatusCode.OK Or ObexStatusCode.Final)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " =  = OK, Final")
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server smart file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final, "server smart file")
                                     StatusCounter(eBTStatus.Sending, req_smart.ContentLength, ObexStatusCode.OK Or ObexStatusCode.Final)
                                 Else
                                     AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_smart.StatusCode)
                                     AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_smart.StatusCode.ToString)
-                                    AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, resp_smart.StatusCode, "server smart file")
+                                    AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, resp_smart.StatusCode, "server smart file")
                                     StatusCounter(eBTStatus.Sending, req_smart.ContentLength, resp_smart.StatusCode)
                                 End If
                             Else
                                 AddToList("Sending to... Name:" & btdiddy.DeviceName.ToString & " - Address:" & btdiddy.DeviceAddress.ToString & " - File:" & Path.GetFileName(fInfo(Number)), resp_smart.StatusCode)
                                 AddToLog(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)) & " = " & resp_smart.StatusCode.ToString)
-                                AddBTLogRS(4, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, resp_smart.StatusCode, "server smart file")
+                                AddBTLogRS(eBTStatus.Sending, btdiddy.DeviceAddress.ToString, Path.GetFileName(fInfo(Number)), req_smart.ContentLength, resp_smart.StatusCode, "server smart file")
                                 StatusCounter(eBTStatus.Sending, req_smart.ContentLength, resp_smart.StatusCode)
                             End If
                         End If
@@ -595,7 +595,7 @@ Partial Public Class frmBluetoothServer
             StatusCounter(eBTStatus.Sending, 0, ObexStatusCode.InternalServerError)
             AddToList("Error sending.", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
-            AddBTLogRS(4, "", "", 0, ObexStatusCode.BadRequest, "server error sending")
+            AddBTLogRS(eBTStatus.Sending, "", "", 0, ObexStatusCode.BadRequest, "server error sending")
             ' Under Option Compare Text this message comparison ignores case. Exceptions with this
             ' message are still counted and listed above, but are not passed to ExLogger.
             If Not ex.Message = "Index was outside the bounds of the array." Then ExLogger("frmBluetoothServer_BtRadioServerWelcomeSending", Err, ex)

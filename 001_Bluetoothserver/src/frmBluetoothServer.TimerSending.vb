@@ -79,7 +79,7 @@ Partial Public Class frmBluetoothServer
                                 ' counters. ContentLength is the size read from the file.
                                 AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(timerFileToSend)), response.StatusCode)
                                 AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend) & " = " & response.StatusCode.ToString)
-                                AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer single selected")
+                                AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer single selected")
                                 StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                 response.Close()
                             Catch exAuth As ExceptionAuthentication
@@ -111,7 +111,7 @@ Partial Public Class frmBluetoothServer
                                         Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                         AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                         AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                        AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single server")
+                                        AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single server")
                                         StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                         response.Close()
                                     Catch exAuth As ExceptionAuthentication
@@ -147,7 +147,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & FI.Name, response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer single server multi file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer single server multi file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch exAuth As ExceptionAuthentication
@@ -186,7 +186,7 @@ Partial Public Class frmBluetoothServer
                                         Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                         AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                         AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                        AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer single server random file")
+                                        AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer single server random file")
                                         StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                         response.Close()
                                     Catch exAuth As ExceptionAuthentication
@@ -225,7 +225,7 @@ Partial Public Class frmBluetoothServer
                                         Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                         AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                         AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                        AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "server single file")
+                                        AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "server single file")
                                         StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
                                         ' If the outbox is empty, it is replaced by a one-entry
@@ -258,7 +258,7 @@ Partial Public Class frmBluetoothServer
                                         response = DirectCast(request.GetResponse, ObexWebResponse)
                                         AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                         AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                        AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
+                                        AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
                                         StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                         response.Close()
                                     Catch ex As Exception
@@ -361,7 +361,7 @@ Partial Public Class frmBluetoothServer
                                         Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                         AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                         AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                        AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
+                                        AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
                                         ' Only a Smart send that returns moves the device from the
                                         ' active list to the not-active list. The Contains check
                                         ' keeps the not-active list free of duplicates. The other
@@ -409,7 +409,7 @@ Partial Public Class frmBluetoothServer
                                     Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                     AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(timerFileToSend)), response.StatusCode)
                                     AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend) & " = " & response.StatusCode.ToString)
-                                    AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer active selected")
+                                    AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer active selected")
                                     StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                     response.Close()
                                 Catch exAuth As ExceptionAuthentication
@@ -439,7 +439,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer active server")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer active server")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch exAuth As ExceptionAuthentication
@@ -471,7 +471,7 @@ Partial Public Class frmBluetoothServer
                                                 Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                                 AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & FI.Name, response.StatusCode)
                                                 AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name & " = " & response.StatusCode.ToString)
-                                                AddBTLogRS(4, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer active server multi file")
+                                                AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer active server multi file")
                                                 StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                                 response.Close()
                                             Catch exAuth As ExceptionAuthentication
@@ -509,7 +509,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer active server random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer active server random file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch exAuth As ExceptionAuthentication
@@ -544,7 +544,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
                                             ' An empty outbox falls back to the welcome file, as
@@ -572,7 +572,7 @@ Partial Public Class frmBluetoothServer
                                             response = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch ex As Exception
@@ -660,7 +660,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
                                             ' A successful Smart send moves the device to the
                                             ' not-active list, with no duplicate added.
                                             If alNotActiveBTdevices.Contains(btDevice) = False Then
@@ -706,7 +706,7 @@ Partial Public Class frmBluetoothServer
                                     Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                     AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(timerFileToSend)), response.StatusCode)
                                     AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend) & " = " & response.StatusCode.ToString)
-                                    AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer all selected")
+                                    AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(timerFileToSend), request.ContentLength, response.StatusCode, "timer all selected")
                                     StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                     response.Close()
                                 Catch exAuth As ExceptionAuthentication
@@ -736,7 +736,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer all server")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer all server")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch exAuth As ExceptionAuthentication
@@ -768,7 +768,7 @@ Partial Public Class frmBluetoothServer
                                                 Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                                 AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & FI.Name, response.StatusCode)
                                                 AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name & " = " & response.StatusCode.ToString)
-                                                AddBTLogRS(4, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer all server multi file")
+                                                AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, FI.Name, request.ContentLength, response.StatusCode, "timer all server multi file")
                                                 StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                                 response.Close()
                                             Catch exAuth As ExceptionAuthentication
@@ -804,7 +804,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer all server random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer all server random file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch exAuth As ExceptionAuthentication
@@ -837,7 +837,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(BTsettings.WelcomeFile)), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(BTsettings.WelcomeFile), request.ContentLength, response.StatusCode, "timer single file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
 
                                             ' An empty outbox falls back to the welcome file, so
@@ -865,7 +865,7 @@ Partial Public Class frmBluetoothServer
                                             response = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "timer random file")
                                             StatusCounter(eBTStatus.Sending, request.ContentLength, response.StatusCode)
                                             response.Close()
                                         Catch ex As Exception
@@ -949,7 +949,7 @@ Partial Public Class frmBluetoothServer
                                             Dim response As ObexWebResponse = DirectCast(request.GetResponse, ObexWebResponse)
                                             AddToList("Sending to... Name:" & btDevice.DeviceName.ToString & " - Address:" & btDevice.DeviceAddress.ToString & " - File:" & (Path.GetFileName(arrFilesInDir(iPlaceInList))), response.StatusCode)
                                             AddToLog(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)) & " = " & response.StatusCode.ToString)
-                                            AddBTLogRS(4, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
+                                            AddBTLogRS(eBTStatus.Sending, btDevice.DeviceAddress.ToString, System.IO.Path.GetFileName(arrFilesInDir(iPlaceInList)), request.ContentLength, response.StatusCode, "server random file")
                                             ' Even though this loop walks cbDevices, a Smart send
                                             ' still moves the device from the active list to the
                                             ' not-active list.
@@ -996,7 +996,7 @@ Partial Public Class frmBluetoothServer
             StatusCounter(eBTStatus.Sending, 0, ObexStatusCode.InternalServerError)
             AddToList("Error sending.", ObexStatusCode.NoContent)
             AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
-            AddBTLogRS(4, "", "", 0, ObexStatusCode.BadRequest, "timer error sending")
+            AddBTLogRS(eBTStatus.Sending, "", "", 0, ObexStatusCode.BadRequest, "timer error sending")
             ' Err holds the Visual Basic error for the exception caught here. It is passed to
             ' ErrorLogger only when it is set.
             If Err.Number <> 0 Then
