@@ -28,7 +28,7 @@ Partial Public Class frmBluetoothServer
         ' On Error Resume Next lets the restart go on when a thread field is Nothing or Abort
         ' fails.
         On Error Resume Next
-        AddToList("Restarting server...", 36)
+        AddToList("Restarting server...", ObexStatusCode.NoContent)
         ' thrSending holds only the most recently started sending thread; earlier ones are not
         ' aborted here.
         thrDiscovering.Abort()
@@ -37,7 +37,7 @@ Partial Public Class frmBluetoothServer
         thrDiscovering.Name = "Discovering"
         ' Sending threads are not restarted directly; the new discovery loop starts them again.
         thrDiscovering.Start()
-        AddToList("Server Restarted!", 36)
+        AddToList("Server Restarted!", ObexStatusCode.NoContent)
     End Sub
 
     Private Delegate Sub ROconnsCallback(ByVal [text] As String)
@@ -65,7 +65,7 @@ Partial Public Class frmBluetoothServer
                 End While
             End If
             StatusChanged(eBTStatus.Searching)
-            AddToList("Discovering Devices...", 36)
+            AddToList("Discovering Devices...", ObexStatusCode.NoContent)
             Try
                 ' Incremented inside the Try so the Finally always pairs it with a decrement, even
                 ' when discovery throws.
@@ -231,7 +231,7 @@ LoopAround:
                     End If
                 Next
             Catch ex As Exception
-                AddToList("Error in devices discover!", 36)
+                AddToList("Error in devices discover!", ObexStatusCode.NoContent)
                 AddToLog(eBTStatus.Searching, "Error in devices discover!", "")
                 AddBTLogD(eBTStatus.Searching, 0, 0, 0, False, "server")
                 StatusChanged(eBTStatus.Connected)
@@ -472,7 +472,7 @@ LoopAround:
                 ' A failure is counted with InternalServerError and zero bytes so the statistics
                 ' still record it.
                 StatusCounter(eBTStatus.Sending, 0, ObexStatusCode.InternalServerError)
-                AddToList("Error sending.", 36)
+                AddToList("Error sending.", ObexStatusCode.NoContent)
                 AddToLog(eBTStatus.Sending, "Error sending.", ObexStatusCode.BadRequest.ToString)
                 If bdi IsNot Nothing Then
                     AddBTLogRS(eBTStatus.Sending, di.DeviceAddress.ToString, sFileName, 0, ObexStatusCode.BadRequest, "client error sending")
