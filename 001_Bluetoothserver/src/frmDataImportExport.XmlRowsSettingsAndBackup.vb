@@ -210,9 +210,8 @@ Partial Public Class frmDataImportExport
             ' switch imports without a confirmation prompt.
             strImportCmd = "regedit /S " & Chr(34) & strFileName & Chr(34)
 
-            Dim Scr2 As Integer
-            ' Unlike export, Shell here does not wait for regedit; Scr2 only receives its process ID.
-            Scr2 = Shell(strImportCmd, AppWinStyle.Hide)
+            ' Unlike export, Shell here does not wait for regedit.
+            Shell(strImportCmd, AppWinStyle.Hide)
             If withMsgBox Then MsgBox("Settings imported successfuly!", MsgBoxStyle.Information, "Import data")
 
         Catch ex As Exception
