@@ -182,13 +182,14 @@ Partial Public Class frmDataImportExport
             ' without it. For example, "Backup\Backup_Settings" gives
             ' strAppDataDir\Backup\Backup_Settings.reg. Chr(34) quotes the path and the key
             ' because either may contain spaces.
-            strExportCmd = "regedit /E " & Chr(34) & strAppDataDir & "\" & strFileName & ".reg" & Chr(34) & " " & Chr(34) & "HKEY_LOCAL_MACHINE\Software\LansaVik Co\BlueMarket pro" & Chr(34)
+            Dim strRegFile As String = strAppDataDir & "\" & strFileName & ".reg"
+            strExportCmd = "regedit /E " & Chr(34) & strRegFile & Chr(34) & " " & Chr(34) & "HKEY_LOCAL_MACHINE\Software\LansaVik Co\BlueMarket pro" & Chr(34)
 
             ' Shell waits for regedit to finish. Regedit gives no result code, so the export
             ' counts as done only if the file exists afterwards; any older copy is removed first.
-            System.IO.File.Delete(strAppDataDir & "\" & strFileName & ".reg")
+            System.IO.File.Delete(strRegFile)
             Shell(strExportCmd, AppWinStyle.Hide, True)
-            If Not System.IO.File.Exists(strAppDataDir & "\" & strFileName & ".reg") Then Throw New System.IO.FileNotFoundException("Settings file was not written.", strAppDataDir & "\" & strFileName & ".reg")
+            If Not System.IO.File.Exists(strRegFile) Then Throw New System.IO.FileNotFoundException("Settings file was not written.", strRegFile)
 
             If withMsgBox Then MsgBox("Settings exported successfuly!", MsgBoxStyle.Information, "Export data")
 
