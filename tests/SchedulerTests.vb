@@ -60,7 +60,9 @@ Public Class SchedulerTests
                 f.dtpStop.Value = Date.Now.AddHours(2)
                 CallPrivate(f, "tTimer_Tick", f, EventArgs.Empty)
                 Assert.False(monitor.WaitForExit(1000))
-                f.dtpStop.Value = Date.Now
+                ' The next tick comes late, after the stop time's second has passed.
+                f.dtpStop.Value = Date.Now.AddSeconds(1)
+                Threading.Thread.Sleep(2000)
                 CallPrivate(f, "tTimer_Tick", f, EventArgs.Empty)
                 Assert.True(monitor.WaitForExit(10000))
             End Using

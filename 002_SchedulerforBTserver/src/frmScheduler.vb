@@ -111,51 +111,55 @@ Public Class frmScheduler
         End Try
     End Sub
 
+    ' The time of the previous tick, or of the timer's start.
+    Private dtLastTick As Date = Date.Now
+
+    ' True when dtTime's time of day has come since the previous tick, past midnight too.
+    Private Function Due(ByVal dtTime As Date, ByVal dtNow As Date) As Boolean
+        Dim dtDue As Date = dtLastTick.Date.Add(dtTime.TimeOfDay)
+        If dtDue <= dtLastTick Then dtDue = dtDue.AddDays(1)
+        Return dtDue <= dtNow
+    End Function
+
     ''' <summary>
-    ''' Runs once a second while enabled. An action fires only when the picker's hour, minute and
-    ''' second equal the current time, so the picker's date is ignored and each action repeats
-    ''' daily.
+    ''' Runs about once a second while enabled. An action fires once when the picker's time of day
+    ''' falls after the previous tick and no later than this one, so a late or skipped tick still
+    ''' fires it; the picker's date is ignored and each action repeats daily.
     ''' </summary>
     Private Sub tTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tTimer.Tick
+        Dim dtNow As Date = Date.Now
         'Scheduler for start
-        If dtpStart.Value.Hour = Date.Now.Hour Then
-            If dtpStart.Value.Minute = Date.Now.Minute Then
-                If dtpStart.Value.Second = Date.Now.Second Then
-                    Try
-                        Shell(Application.StartupPath & "\BlueMarket pro.exe", AppWinStyle.NormalFocus)
-                    Catch ex As Exception
-                    End Try
-                End If
-            End If
+        If Due(dtpStart.Value, dtNow) Then
+            Try
+                Shell(Application.StartupPath & "\BlueMarket pro.exe", AppWinStyle.NormalFocus)
+            Catch ex As Exception
+            End Try
         End If
 
         'Scheduler for stop
-        If dtpStop.Value.Hour = Date.Now.Hour Then
-            If dtpStop.Value.Minute = Date.Now.Minute Then
-                If dtpStop.Value.Second = Date.Now.Second Then
-                    Try
-                        Dim objProcessList As System.Diagnostics.Process()
-                        Dim objProcess As System.Diagnostics.Process
-                        objProcessList = System.Diagnostics.Process.GetProcessesByName("BlueMarket Recovery Monitor")
-                        ' Only the first process with this name is killed; if none runs, indexing
-                        ' the empty array throws and the Catch ignores it.
-                        objProcess = objProcessList(0)
-                        objProcess.Kill()
-                    Catch ex As Exception
-                    End Try
-                    ' A separate Try, so a failure stopping the monitor still lets the program be
-                    ' stopped.
-                    Try
-                        Dim objProcessList As System.Diagnostics.Process()
-                        Dim objProcess As System.Diagnostics.Process
-                        objProcessList = System.Diagnostics.Process.GetProcessesByName("BlueMarket pro")
-                        objProcess = objProcessList(0)
-                        objProcess.Kill()
-                    Catch ex As Exception
-                    End Try
-                End If
-            End If
+        If Due(dtpStop.Value, dtNow) Then
+            Try
+                Dim objProcessList As System.Diagnostics.Process()
+                Dim objProcess As System.Diagnostics.Process
+                objProcessList = System.Diagnostics.Process.GetProcessesByName("BlueMarket Recovery Monitor")
+                ' Only the first process with this name is killed; if none runs, indexing
+                ' the empty array throws and the Catch ignores it.
+                objProcess = objProcessList(0)
+                objProcess.Kill()
+            Catch ex As Exception
+            End Try
+            ' A separate Try, so a failure stopping the monitor still lets the program be
+            ' stopped.
+            Try
+                Dim objProcessList As System.Diagnostics.Process()
+                Dim objProcess As System.Diagnostics.Process
+                objProcessList = System.Diagnostics.Process.GetProcessesByName("BlueMarket pro")
+                objProcess = objProcessList(0)
+                objProcess.Kill()
+            Catch ex As Exception
+            End Try
         End If
+        dtLastTick = dtNow
     End Sub
 
     ''' <summary>
@@ -165,13 +169,24 @@ Public Class frmScheduler
     ''' </summary>
     Private Sub chkSchedulerState_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSchedulerState.Click
         GroupBox1.Enabled = Not chkSchedulerState.Checked
+        ' A key the user may not write (the machine-wide key without administrative rights) is
+        ' reported; the scheduler still runs or stops until the program ends.
         If chkSchedulerState.Checked = True Then
-            WritteRegValues()
+            Try
+                WritteRegValues()
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Scheduler")
+            End Try
+            dtLastTick = Date.Now
             tTimer.Start()
             chkSchedulerState.ImageIndex = 0
         Else : tTimer.Stop()
             chkSchedulerState.ImageIndex = 1
-            WritteRegSchedulerState()
+            Try
+                WritteRegSchedulerState()
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Scheduler")
+            End Try
         End If
     End Sub
 
