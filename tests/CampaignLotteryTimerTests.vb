@@ -89,7 +89,8 @@ Public Class CampaignLotteryTimerTests
             Assert.Contains("Campaign started!", CStr(f.lstLog.Items(0)))
             Assert.Equal(clsBT.eSendingType.Random, bt.SendingType)
             Assert.Equal(file, bt.WelcomeFile)
-            Assert.Equal(120000, f.tCampaign.Interval)
+            ' Started a minute late, it has a minute left.
+            Assert.InRange(f.tCampaign.Interval, 1, 60000)
 
             ' The next tick falls at the campaign's end.
             CallPrivate(f, "tCampaign_Tick", f, EventArgs.Empty)
@@ -297,6 +298,33 @@ Public Class CampaignLotteryTimerTests
                 Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "welcome.jpg")), phone)
                 Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "offer.txt")), phone)
             Next
+        Finally
+            CloseServer(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TimerSmartSendingToTheActiveDevicesReachesEachOfThemAndEndsTheEntry()
+        Dim folder As String = NewServerFolder()
+        Dim outbox As String = IO.Path.Combine(folder, "Outbox")
+        IO.Directory.CreateDirectory(outbox)
+        IO.File.WriteAllText(IO.Path.Combine(outbox, "offer.txt"), "offer")
+        AddTimerRow(folder, 0, 1, "", 1, "")
+        Dim f = OpenServerIn(folder)
+        Try
+            SetServerOptions(f, Sub(so) so.rbSendSmart.Checked = True)
+            ' The three phones in range are the active devices, as a discovery leaves them.
+            Dim active As ArrayList = CType(GetPrivate(f, "alActiveBTdevices"), ArrayList)
+            For Each phone As String In Phones
+                active.Add(New Bluetooth.Net.Sockets.BluetoothDeviceInfo(Bluetooth.Net.BluetoothAddress.Parse(phone)))
+            Next
+            CallPrivate(f, "BtTimerCheck")
+            CallPrivate(f, "tBtTimer_Tick", f, EventArgs.Empty)
+            WaitFor(Function() f.lblSOconns.Text = "0" And CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")) = 0, 15)
+            For Each phone As String In Phones
+                Assert.True(IO.File.Exists(IO.Path.Combine(folder, "bluetooth", phone, "offer.txt")), phone)
+            Next
+            Assert.Equal(0L, CLng(QueryScalar(folder, "SELECT COUNT(*) FROM tblBTTimer")))
         Finally
             CloseServer(f)
         End Try

@@ -185,9 +185,10 @@ Public Class ReceivingTests
         End Try
     End Sub
 
+    ' The item's style sheet runs over two lines, as feeds write them.
     Private Const Feed As String = "<?xml version=""1.0""?><rss version=""2.0""><channel><title>Town</title><link>http://127.0.0.1/</link>" &
         "<description>Town news</description><language>en</language><item><title>Harbour opens</title>" &
-        "<description>&lt;p&gt;The new &lt;b&gt;harbour&lt;/b&gt; opens today.&lt;/p&gt;</description></item></channel></rss>"
+        "<description>&lt;style&gt;p {" & vbLf & "color: navy }&lt;/style&gt;&lt;p&gt;The new &lt;b&gt;harbour&lt;/b&gt; opens today.&lt;/p&gt;</description></item></channel></rss>"
 
     ' A local web server handing out Feed.
     Private Shared Sub ServeFeed(ByVal result As IAsyncResult)
@@ -334,8 +335,11 @@ Public Class ReceivingTests
             Assert.True(Handled(f, 4))
             Assert.Equal("program", File.ReadAllText(Pushed(Phones(2), Path.GetFileName(program))))
 
-            Send(Phones(2), "PPC_cmd.txt", "PPC:DeleteFile-old.jpg")
+            Send(Phones(0), "PPC_cmd.txt", "PPC:DeleteFile-old.jpg")
             Assert.True(Handled(f, 5))
+            Assert.True(File.Exists(Path.Combine(outbox, "old.jpg")))
+            Send(Phones(2), "PPC_cmd.txt", "PPC:DeleteFile-old.jpg")
+            Assert.True(Handled(f, 6))
             Assert.False(File.Exists(Path.Combine(outbox, "old.jpg")))
         Finally
             Done(f)
@@ -370,19 +374,22 @@ Public Class ReceivingTests
         Try
             Dim s As clsBT = Admin(f)
             StartReceiving(f)
-            Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStart")
+            Send(Phones(0), "PPC_cmd.txt", "PPC:SendingStart")
             Assert.True(Handled(f, 1))
+            Assert.True(f.mnuServerStart.Enabled)
+            Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStart")
+            Assert.True(Handled(f, 2))
             Assert.False(f.mnuServerStart.Enabled)
             ' Starting runs the exe-size check, which puts the settings back to their defaults
             ' (remote admin off, Inbox beside the program): a stop sent now is not run...
             s.ReReadSettingsValues()
             Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStop")
-            Assert.True(Handled(f, 2))
+            Assert.True(Handled(f, 3))
             Assert.False(f.mnuServerStart.Enabled)
             ' ...until the stored server options are read again, as Server Options' OK does.
             s.ReReadServerOptionsValues()
             Send(Phones(2), "PPC_cmd.txt", "PPC:SendingStop")
-            Assert.True(Handled(f, 3))
+            Assert.True(Handled(f, 4))
             Assert.True(f.mnuServerStart.Enabled)
         Finally
             Done(f)

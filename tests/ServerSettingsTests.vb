@@ -311,10 +311,10 @@ Public Class ServerSettingsTests
             CallPrivate(f, "mnuSettings_Click", f.mnuSettings, EventArgs.Empty)
             Assert.Equal({"Settings"}, titles)
 
-            ' Its OK has read level B back: now the menus ask, and a wrong password is refused.
+            ' Its OK has read level B back: now the menus ask, and a password in another case is refused.
             titles = Answer(Sub(d)
                                 CType(d, frmPassword).txtUserName.Text = "admin"
-                                CType(d, frmPassword).txtPassword.Text = "guess"
+                                CType(d, frmPassword).txtPassword.Text = "SECRET"
                                 CType(d, frmPassword).btnOK.PerformClick()
                             End Sub,
                             Sub(box) box.Close())

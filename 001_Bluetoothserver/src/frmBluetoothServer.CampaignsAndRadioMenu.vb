@@ -159,12 +159,13 @@ Partial Public Class frmBluetoothServer
                         BTsettings.WelcomeFile = CStr(dsBTcampaign.Tables(0).Rows(0).Item(5))
                         AddToList("Campaign started!", ObexStatusCode.NoContent)
                         AddToLog(eBTStatus.Sending, "Campaign started!", "")
-                        ' Interval is the campaign's run time in milliseconds, so the next tick
-                        ' falls when the campaign should end. Example: 10:00 to 12:00 is 7200 s,
-                        ' which gives 7,200,000 ms. A zero or negative span, or one longer than
-                        ' Int32 milliseconds (about 24.8 days), makes this assignment throw, and
-                        ' the error is logged below.
-                        tCampaign.Interval = (CDate(dsBTcampaign.Tables(0).Rows(0).Item(3)).Subtract(CDate(dsBTcampaign.Tables(0).Rows(0).Item(2))).TotalSeconds * 1000)
+                        ' Interval is the time left until the campaign's stop in milliseconds, so
+                        ' the next tick falls when the campaign should end, also when it starts
+                        ' late. Example: at 11:00 for 10:00 to 12:00 it is 3600 s, which gives
+                        ' 3,600,000 ms. A stop already past, or one further than Int32
+                        ' milliseconds (about 24.8 days), makes this assignment throw, and the
+                        ' error is logged below.
+                        tCampaign.Interval = (CDate(dsBTcampaign.Tables(0).Rows(0).Item(3)).Subtract(Date.Now).TotalSeconds * 1000)
                     Catch ex As Exception
                         ExLogger("frmBluetoothServer_tCampaign_Tick", Err, ex)
                     End Try
@@ -286,7 +287,7 @@ Partial Public Class frmBluetoothServer
             frmPass.ShowDialog()
             Select Case frmPass.DialogResult
                 Case Windows.Forms.DialogResult.OK
-                    If strPassUserName = frmPass.txtUserName.Text And strPassPassword = frmPass.txtPassword.Text Then
+                    If strPassUserName = frmPass.txtUserName.Text And String.Equals(strPassPassword, frmPass.txtPassword.Text) Then
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical, "Password protection!")
                         Exit Sub
@@ -335,7 +336,7 @@ Partial Public Class frmBluetoothServer
             frmPass.ShowDialog()
             Select Case frmPass.DialogResult
                 Case Windows.Forms.DialogResult.OK
-                    If strPassUserName = frmPass.txtUserName.Text And strPassPassword = frmPass.txtPassword.Text Then
+                    If strPassUserName = frmPass.txtUserName.Text And String.Equals(strPassPassword, frmPass.txtPassword.Text) Then
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical, "Password protection!")
                         Exit Sub

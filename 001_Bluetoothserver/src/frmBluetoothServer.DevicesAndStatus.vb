@@ -290,7 +290,7 @@ Partial Public Class frmBluetoothServer
       frmUserName.ShowDialog()
       Dim A As DialogResult = frmUserName.DialogResult
       If (A = DialogResult.OK) Then
-        If Not (strPassUserName = frmUserName.txtUserName.Text And strPassPassword = frmUserName.txtPassword.Text) Then
+        If Not (strPassUserName = frmUserName.txtUserName.Text And String.Equals(strPassPassword, frmUserName.txtPassword.Text)) Then
           MsgBox("Invalid user name or password!", MsgBoxStyle.Critical, "Password protection!")
           Exit Sub
         End If

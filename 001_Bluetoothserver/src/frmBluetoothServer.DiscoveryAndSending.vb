@@ -477,7 +477,10 @@ LoopAround:
                 If bdi IsNot Nothing Then
                     AddBTLogRS(eBTStatus.Sending, di.DeviceAddress.ToString, sFileName, 0, ObexStatusCode.BadRequest, "client error sending")
                 End If
-                If AllowedDevice IsNot Nothing Then AllowedDevice.Dispose()
+                If AllowedDevice IsNot Nothing Then
+                    AllowedDevice.Dispose()
+                    BluetoothSecurity.RemoveDevice(di.DeviceAddress)
+                End If
                 ExLogger("frmBluetoothServer_BTsending", Err, ex)
             End Try
         Finally

@@ -327,8 +327,9 @@ Partial Public Class frmBluetoothServer
                 Dim frmPasswordW As New frmPassword()
                 Dim returnValue As DialogResult = frmPasswordW.ShowDialog()
                 If returnValue = DialogResult.OK Then
-                    ' Option Compare Text makes both checks case-insensitive.
-                    If strPassUserName = frmPasswordW.txtUserName.Text = True And strPassPassword = frmPasswordW.txtPassword.Text = True Then
+                    ' Option Compare Text makes the user name check case-insensitive; the password
+                    ' is compared exactly.
+                    If strPassUserName = frmPasswordW.txtUserName.Text = True And String.Equals(strPassPassword, frmPasswordW.txtPassword.Text) = True Then
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical, "Password protection!")
                         ExitCleanout()
@@ -872,7 +873,7 @@ Partial Public Class frmBluetoothServer
             'open connection
             If sqlConn.State = ConnectionState.Closed Then sqlConn.Open()
 
-            Dim sqlCmd As New OleDbCommand("SELECT ID FROM tblBTDevices WHERE Ignore = True", sqlConn)
+            Dim sqlCmd As New OleDbCommand("SELECT ID FROM tblBTDevices WHERE [Ignore] = True", sqlConn)
             sqlCmd.CommandType = CommandType.Text
             aIgnoreDevs.SelectCommand = sqlCmd
             aIgnoreDevs.Fill(dsIgnoreDevs)

@@ -121,9 +121,10 @@ Partial Public Class frmBluetoothServer
             Select Case frmDialog.DialogResult
 
                 Case Windows.Forms.DialogResult.OK
-                    ' Under Option Compare Text both comparisons ignore case.
+                    ' Under Option Compare Text the user name ignores case; the password is
+                    ' compared exactly.
                     If strPassUserName = frmDialog.txtUserName.Text And _
-                    strPassPassword = frmDialog.txtPassword.Text Then
+                    String.Equals(strPassPassword, frmDialog.txtPassword.Text) Then
                         'OK
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Password protection!")
@@ -167,7 +168,7 @@ Partial Public Class frmBluetoothServer
 
                 Case Windows.Forms.DialogResult.OK
                     If strPassUserName = frmDialog.txtUserName.Text And _
-                    strPassPassword = frmDialog.txtPassword.Text Then
+                    String.Equals(strPassPassword, frmDialog.txtPassword.Text) Then
                         'OK
                     Else
                         MsgBox("Invalid user name or password!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Password protection!")

@@ -24,6 +24,9 @@ Partial Public Class frmBluetoothServer
 
         Do While ol.IsListening
 
+            ' Outside the Try, so the Catch can release a PIN handler whose reply failed.
+            Dim auth As BluetoothWin32Authentication = Nothing
+            Dim rep As BluetoothEndPoint = Nothing
             Try
 
                 Dim ctx As ObexListenerContext = ol.GetContext(BTsettings.ReceiveFileSizeMax)
@@ -38,7 +41,7 @@ Partial Public Class frmBluetoothServer
                 If ctx Is Nothing Then Exit Do
 
                 Dim rq As ObexListenerRequest = ctx.Request
-                Dim rep As BluetoothEndPoint = ctx.Request.RemoteEndPoint
+                rep = ctx.Request.RemoteEndPoint
                 Dim sName As String = Path.GetFileName(rq.RawUrl2.TrimStart("/"c))
 
                 If sName.StartsWith("Upload_") And BTsettings.PPCActive And rep.Address.ToString = BTsettings.PPCAdminAddress Then
@@ -193,7 +196,7 @@ Partial Public Class frmBluetoothServer
                                     requestOB.ReadFile(sKeyword.GetValue(intI2))
 
                                     Thread.Sleep(500)
-                                    Dim auth As BluetoothWin32Authentication = Nothing
+                                    auth = Nothing
                                     If BTsettings.PINrequest Then
                                         auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                     End If
@@ -224,7 +227,7 @@ Partial Public Class frmBluetoothServer
                                         requestOB.ReadFile(sKeyword.GetValue(intI))
 
                                         Thread.Sleep(500)
-                                        Dim auth As BluetoothWin32Authentication = Nothing
+                                        auth = Nothing
                                         If BTsettings.PINrequest Then
                                             auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                         End If
@@ -766,7 +769,7 @@ Partial Public Class frmBluetoothServer
                             requestOB.ReadFile(strTempF)
 
                             Thread.Sleep(500)
-                            Dim auth As BluetoothWin32Authentication = Nothing
+                            auth = Nothing
                             If BTsettings.PINrequest Then
                                 auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                             End If
@@ -815,7 +818,7 @@ Partial Public Class frmBluetoothServer
                             requestOB.ReadFile(strPersonalFile)
 
                             Thread.Sleep(500)
-                            Dim auth As BluetoothWin32Authentication = Nothing
+                            auth = Nothing
                             If BTsettings.PINrequest Then
                                 auth = New BluetoothWin32Authentication(dev.DeviceAddress, BTsettings.PIN)
                             End If
@@ -867,7 +870,7 @@ Partial Public Class frmBluetoothServer
                                     End Using
                                 End Using
 
-                                Dim auth As BluetoothWin32Authentication = Nothing
+                                auth = Nothing
                                 If BTsettings.PINrequest Then
                                     auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                 End If
@@ -896,7 +899,7 @@ Partial Public Class frmBluetoothServer
                                     requestOB.ReadFile(strDelivFile)
 
                                     Thread.Sleep(500)
-                                    Dim auth As BluetoothWin32Authentication = Nothing
+                                    auth = Nothing
                                     If BTsettings.PINrequest Then
                                         auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                     End If
@@ -1039,22 +1042,28 @@ Partial Public Class frmBluetoothServer
 
                             Case sReverseText.Contains("PPC:RestartReceiving")
                                 'restart receiving
-                                AddToList("Received new admin command: Restart receiving!", Bluetooth.Net.ObexStatusCode.NoContent)
-                                AddToLog(eBTStatus.na, "Received new admin command: Restart receiving!")
-                                ' The form's thread restarts it, so this receiving thread ends with its listener.
-                                Me.BeginInvoke(New MethodInvoker(AddressOf RestartListener))
+                                If BTsettings.PPCAdminAddress = rep.Address.ToString Then
+                                    AddToList("Received new admin command: Restart receiving!", Bluetooth.Net.ObexStatusCode.NoContent)
+                                    AddToLog(eBTStatus.na, "Received new admin command: Restart receiving!")
+                                    ' The form's thread restarts it, so this receiving thread ends with its listener.
+                                    Me.BeginInvoke(New MethodInvoker(AddressOf RestartListener))
+                                End If
 
                             Case sReverseText.Contains("PPC:SendingStart")
                                 'start sending
-                                AddToList("Received new admin command: Sending start!", Bluetooth.Net.ObexStatusCode.NoContent)
-                                AddToLog(eBTStatus.na, "Received new admin command: Sending start!")
-                                ServerStart()
+                                If BTsettings.PPCAdminAddress = rep.Address.ToString Then
+                                    AddToList("Received new admin command: Sending start!", Bluetooth.Net.ObexStatusCode.NoContent)
+                                    AddToLog(eBTStatus.na, "Received new admin command: Sending start!")
+                                    ServerStart()
+                                End If
 
                             Case sReverseText.Contains("PPC:SendingStop")
                                 'stop sending
-                                AddToList("Received new admin command: Sending stop!", Bluetooth.Net.ObexStatusCode.NoContent)
-                                AddToLog(eBTStatus.na, "Received new admin command: Sending stop!")
-                                ServerStop()
+                                If BTsettings.PPCAdminAddress = rep.Address.ToString Then
+                                    AddToList("Received new admin command: Sending stop!", Bluetooth.Net.ObexStatusCode.NoContent)
+                                    AddToLog(eBTStatus.na, "Received new admin command: Sending stop!")
+                                    ServerStop()
+                                End If
 
                             Case sReverseText.Contains("PPC:DownloadSpc-")
                                 'send program
@@ -1070,7 +1079,7 @@ Partial Public Class frmBluetoothServer
                                         requestOB.ReadFile(strSpcFile)
 
                                         Thread.Sleep(500)
-                                        Dim auth As BluetoothWin32Authentication = Nothing
+                                        auth = Nothing
                                         If BTsettings.PINrequest Then
                                             auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                         End If
@@ -1090,11 +1099,13 @@ Partial Public Class frmBluetoothServer
 
                             Case sReverseText.Contains("PPC:DeleteFile-")
                                 'delete requested file
-                                Dim strDelFile As String = BTsettings.OutboxFolderPath & "\" & sReverseText.Remove(0, 15)
-                                If IsPlainFileName(sReverseText.Remove(0, 15)) AndAlso File.Exists(strDelFile) Then
-                                    File.Delete(strDelFile)
-                                    AddToList("Received new admin settings: Deleted file:'" & sReverseText.Remove(0, 15) & "'!", Bluetooth.Net.ObexStatusCode.NoContent)
-                                    AddToLog(eBTStatus.na, "Received new admin settings: Deleted file:'" & sReverseText.Remove(0, 15) & "'!")
+                                If BTsettings.PPCAdminAddress = rep.Address.ToString Then
+                                    Dim strDelFile As String = BTsettings.OutboxFolderPath & "\" & sReverseText.Remove(0, 15)
+                                    If IsPlainFileName(sReverseText.Remove(0, 15)) AndAlso File.Exists(strDelFile) Then
+                                        File.Delete(strDelFile)
+                                        AddToList("Received new admin settings: Deleted file:'" & sReverseText.Remove(0, 15) & "'!", Bluetooth.Net.ObexStatusCode.NoContent)
+                                        AddToLog(eBTStatus.na, "Received new admin settings: Deleted file:'" & sReverseText.Remove(0, 15) & "'!")
+                                    End If
                                 End If
 
                             Case sReverseText.Contains("PPC:ReadSettings")
@@ -1115,7 +1126,7 @@ Partial Public Class frmBluetoothServer
                                     End Using
                                 End Using
 
-                                Dim auth As BluetoothWin32Authentication = Nothing
+                                auth = Nothing
                                 If BTsettings.PINrequest Then
                                     auth = New BluetoothWin32Authentication(rep.Address, BTsettings.PIN)
                                 End If
@@ -1146,6 +1157,10 @@ Partial Public Class frmBluetoothServer
                     AddToLog(eBTStatus.Receiving, Bluetooth.Net.ObexStatusCode.RequestTimeout.ToString)
                     AddBTLogRS(eBTStatus.Receiving, "xxx", "xxx", 0, Bluetooth.Net.ObexStatusCode.BadRequest, "receiving error")
                     ExLogger("frmBluetoothServer_BtObexReceiving", Err, myEx)
+                End If
+                If auth IsNot Nothing Then
+                    auth.Dispose()
+                    BluetoothSecurity.RemoveDevice(rep.Address)
                 End If
 
             Finally

@@ -311,12 +311,12 @@ Partial Public Class frmBluetoothServer
             ' Remove HTML Development formatting
             ' Replace line breaks with space
             ' because browsers inserts space
-            result = source.Replace("\r", " ")
+            result = source.Replace(vbCr, " ")
             ' Replace line breaks with space
             ' because browsers inserts space
-            result = result.Replace("\n", " ")
+            result = result.Replace(vbLf, " ")
             ' Remove step-formatting
-            result = result.Replace("\t", String.Empty)
+            result = result.Replace(vbTab, String.Empty)
             ' Remove repeating spaces because browsers ignore them
             result = System.Text.RegularExpressions.Regex.Replace(result, "( )+", " ")
 
@@ -374,7 +374,7 @@ Partial Public Class frmBluetoothServer
             result = System.Text.RegularExpressions.Regex.Replace(result, "&(.{2,6});", String.Empty, RegexOptions.IgnoreCase)
 
             ' make line breaking consistent
-            result = result.Replace("\n", " ")
+            result = result.Replace(vbLf, " ")
 
             ' Remove extra line breaks and tabs:
             ' replace over 2 breaks with 2 and over 4 tabs with 4.

@@ -70,6 +70,8 @@ Partial Public Class frmBluetoothServer
         ' Declared outside the Try so the Catch can test it. If parsing the thread name fails, it
         ' stays Nothing and the list bookkeeping in the Catch is skipped.
         Dim btdiddy As BluetoothDeviceInfo = Nothing
+        ' Also outside the Try, so the Catch can release a PIN handler whose send failed.
+        Dim auth As BluetoothWin32Authentication = Nothing
         Try
 
             StatusChanged(eBTStatus.Sending)
@@ -89,7 +91,7 @@ Partial Public Class frmBluetoothServer
                     req_singleFile.Timeout = BTsettings.ConnectionTimeout * 1000
                     req_singleFile.ReadFile(BTsettings.WelcomeFile)
 
-                    Dim auth As BluetoothWin32Authentication = Nothing
+                    auth = Nothing
                     ' The authentication handler must exist before GetResponse so the PIN can be
                     ' supplied while the connection is made. It is disposed and the device
                     ' unpaired after the response is closed.
@@ -190,7 +192,7 @@ Partial Public Class frmBluetoothServer
                             req_multiFile.Timeout = BTsettings.ConnectionTimeout * 1000
                             req_multiFile.ReadFile(temp.FullName)
 
-                            Dim auth As BluetoothWin32Authentication = Nothing
+                            auth = Nothing
                             If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(btdiddy.DeviceAddress, BTsettings.PIN)
 
                             Dim resp_mutliFile As ObexWebResponse = CType(req_multiFile.GetResponse(), ObexWebResponse)
@@ -245,7 +247,7 @@ Partial Public Class frmBluetoothServer
                     req_random.Timeout = BTsettings.ConnectionTimeout * 1000
                     req_random.ReadFile(fInfo(Number))
 
-                    Dim auth As BluetoothWin32Authentication = Nothing
+                    auth = Nothing
                     If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(btdiddy.DeviceAddress, BTsettings.PIN)
 
                     Dim resp_random As ObexWebResponse = CType(req_random.GetResponse(), ObexWebResponse)
@@ -320,7 +322,7 @@ Partial Public Class frmBluetoothServer
                     req_singlerandom1.Timeout = BTsettings.ConnectionTimeout * 1000
                     req_singlerandom1.ReadFile(BTsettings.WelcomeFile)
 
-                    Dim auth As BluetoothWin32Authentication = Nothing
+                    auth = Nothing
                     If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(btdiddy.DeviceAddress, BTsettings.PIN)
 
                     Dim resp_singlerandom1 As ObexWebResponse = CType(req_singlerandom1.GetResponse(), ObexWebResponse)
@@ -504,7 +506,7 @@ Partial Public Class frmBluetoothServer
                     req_smart.Timeout = BTsettings.ConnectionTimeout * 1000
                     req_smart.ReadFile(fInfo(Number))
 
-                    Dim auth As BluetoothWin32Authentication = Nothing
+                    auth = Nothing
                     If BTsettings.PINrequest Then auth = New BluetoothWin32Authentication(btdiddy.DeviceAddress, BTsettings.PIN)
 
                     ' From here the Smart case follows the same accept, refusal and logging rules
@@ -599,6 +601,10 @@ Partial Public Class frmBluetoothServer
             ' Under Option Compare Text this message comparison ignores case. Exceptions with this
             ' message are still counted and listed above, but are not passed to ExLogger.
             If Not ex.Message = "Index was outside the bounds of the array." Then ExLogger("frmBluetoothServer_BtRadioServerWelcomeSending", Err, ex)
+            If auth IsNot Nothing Then
+                auth.Dispose()
+                BluetoothSecurity.RemoveDevice(btdiddy.DeviceAddress)
+            End If
         Finally
             ' Releases the connection slot for every path that got past the demo checks, including
             ' Exit Sub and exceptions. It mirrors the manual release in the early exits.

@@ -385,14 +385,16 @@ Partial Public Class frmBluetoothServer
 
 
                     End Select
-                ' Devices in alActiveBTdevices are sent to one at a time by index. A failure on
-                ' any device stops the loop for the rest.
+                ' Devices in alActiveBTdevices are sent to one at a time by index, from a copy,
+                ' since a Smart send removes its device from the list. A failure on any device
+                ' stops the loop for the rest.
                 Case 1 'ACTIVE DEVICES IN THE LIST (NOT SIGNALS CONTROLLER)
-                    For i = 0 To alActiveBTdevices.Count - 1
+                    Dim alTimerDevices As ArrayList = DirectCast(alActiveBTdevices.Clone, ArrayList)
+                    For i = 0 To alTimerDevices.Count - 1
                         Dim btDevice As BluetoothDeviceInfo
                         ' The list must hold BluetoothDeviceInfo objects, because anything else
                         ' fails the cast and ends the run.
-                        btDevice = DirectCast(alActiveBTdevices(i), BluetoothDeviceInfo)
+                        btDevice = DirectCast(alTimerDevices(i), BluetoothDeviceInfo)
                         Select Case timerSendingType
                             ' This sends the scheduled file as in the single-device case. Only the
                             ' log description differs.

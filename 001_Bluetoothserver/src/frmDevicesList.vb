@@ -129,7 +129,7 @@ Public Class frmDevicesList
         Try
 
             sqlConn.Open()
-            sqlCmd = New OleDb.OleDbCommand("SELECT ID,Name,Class,Ignore FROM tblBTDevices " _
+            sqlCmd = New OleDb.OleDbCommand("SELECT ID,Name,Class,[Ignore] FROM tblBTDevices " _
                      & "ORDER BY ID", sqlConn)
             sqlCmd.CommandType = CommandType.Text
             aDevs.SelectCommand = sqlCmd
